@@ -1,0 +1,6 @@
+''' <summary>
+''' Controls and the print-preview PrintForm2 are built in InitializeComponent.
+''' </summary>
+Class frmPrintReport
+
+End Class
