@@ -34,6 +34,8 @@ Module Displaying
         grid.AllowUserToResizeRows = False
         grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         grid.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
+        ' Mono does not size rows to their cells, and draws no text in a row too low for its font.
+        grid.RowTemplate.Height = 28
         grid.RowHeadersVisible = False
         grid.DefaultCellStyle.Font = New Font("Sans Serif", 12, FontStyle.Regular)
         grid.SelectionMode = DataGridViewSelectionMode.CellSelect
@@ -459,27 +461,27 @@ Module Displaying
                 measurement_tabpanes.Last.Add(New GraphPane)
                 ' The Y axis maximum is this analyzer's full-scale maximum for the measurement.
                 ' The graph is sized to the grid, so the grid properties must already be set.
-                measurement_tabpanes.Last(icounter) = setup_a_measurement_graph(measurement_tabpanes.Last(icounter), measurement_tabgraphs.Last(icounter), grid.Width, grid.Height, GlobalConfig.g_measure_disp_units(icounter2), GlobalConfig.g_fullscale_max.Item(analyzer_index)(icounter2), containing_tabcontrol)
-                measurement_tabpanes.Last(icounter).AddCurve(GlobalConfig.g_measure_list(icounter2), New RollingPointPairList(GlobalConfig.g_user_window), GlobalConfig.g_measure_colors(icounter2), SymbolType.None)
-                measurement_tabgraphs.Last(icounter).GraphPane = measurement_tabpanes.Last(icounter)
+                measurement_tabpanes.Last()(icounter) = setup_a_measurement_graph(measurement_tabpanes.Last()(icounter), measurement_tabgraphs.Last()(icounter), grid.Width, grid.Height, GlobalConfig.g_measure_disp_units(icounter2), GlobalConfig.g_fullscale_max.Item(analyzer_index)(icounter2), containing_tabcontrol)
+                measurement_tabpanes.Last()(icounter).AddCurve(GlobalConfig.g_measure_list(icounter2), New RollingPointPairList(GlobalConfig.g_user_window), GlobalConfig.g_measure_colors(icounter2), SymbolType.None)
+                measurement_tabgraphs.Last()(icounter).GraphPane = measurement_tabpanes.Last()(icounter)
 
                 'setup warning curves for the graph
 
-                measurement_tabpanes.Last(icounter) = add_alarm_curves(measurement_tabpanes.Last(icounter))
+                measurement_tabpanes.Last()(icounter) = add_alarm_curves(measurement_tabpanes.Last()(icounter))
 
-                measurement_tabpanes.Last(icounter) = add_time_base_stat_curves(measurement_tabpanes.Last(icounter))
+                measurement_tabpanes.Last()(icounter) = add_time_base_stat_curves(measurement_tabpanes.Last()(icounter))
 
                 'add a cursorline
-                measurement_tabpanes.Last(icounter) = add_a_cursorline(measurement_tabpanes.Last(icounter))
+                measurement_tabpanes.Last()(icounter) = add_a_cursorline(measurement_tabpanes.Last()(icounter))
 
-                measurement_tabgraphs.Last(icounter).AxisChange()
-                    measurement_tabgraphs.Last(icounter).Invalidate()
+                measurement_tabgraphs.Last()(icounter).AxisChange()
+                    measurement_tabgraphs.Last()(icounter).Invalidate()
 
                     'add the TabPage to the tabcontrol 
 
                     a_zedgraph.Name = GlobalConfig.g_measure_list(icounter2)
                     a_zedgraph.Text = GlobalConfig.g_measure_list(icounter2)
-                    a_zedgraph.Controls.Add(measurement_tabgraphs.Last(icounter))
+                    a_zedgraph.Controls.Add(measurement_tabgraphs.Last()(icounter))
 
                     measurement_tabcontrols.Last.TabPages.Add(a_zedgraph)
                     icounter += 1

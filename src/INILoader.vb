@@ -72,7 +72,7 @@ Public Class INILoader
             cur_color = m_ini.GetString("Measurements", "color_" + (i + 1).ToString(), "Black")
             cur_alarm_min = m_ini.GetString("Measurements", "alarm_min_" + (i + 1).ToString(), "0")
             cur_alarm_max = m_ini.GetString("Measurements", "alarm_max_" + (i + 1).ToString(), "0")
-            cur_fullscale_max = m_ini.GetString("Measurements", "fullscale_" + (i + 1).ToString(), "0")
+            cur_fullscale_max = m_ini.GetString("Measurements", "fullscale_max_" + (i + 1).ToString(), "0")
             cur_fullscale_min = m_ini.GetString("Measurements", "fullscale_min_" + (i + 1).ToString(), "0")
 
             ' A measurement with an empty name is skipped entirely. All GlobalConfig measurement

@@ -1278,7 +1278,7 @@ ReadErr:
     End Function
     '*********************************
     Private Function ClockTick() As Single
-        ClockTick = Timer
+        ClockTick = Microsoft.VisualBasic.Timer
     End Function
     Private Sub memcpy(ByRef tobuf() As Byte, ByRef frombuf() As Byte, ByVal ToStart As Short, ByVal FromStart As Short, ByVal size_Renamed As Short)
         Dim loop_Renamed As Short
@@ -1297,9 +1297,9 @@ ReadErr:
     End Function
     Private Sub Comm_Delay(ByRef dly As Single)
         Dim last As Single, now As Single
-        last = Timer
+        last = Microsoft.VisualBasic.Timer
         ' Busy-waits on Timer, blocking the calling thread.
-        Do : now = Timer = last : Loop Until Timer - last > dly
+        Do : now = Microsoft.VisualBasic.Timer = last : Loop Until Microsoft.VisualBasic.Timer - last > dly
     End Sub
     '*********************************
     '* Write Data Buffer From Port    *

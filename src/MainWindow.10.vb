@@ -124,6 +124,42 @@ Partial Public Class MainWindow
 
         Return True
     End Function
+    ''' <summary>
+    ''' Asks for a recorded session folder and opens each analyzer's file of it, past its header
+    ''' line, as file number index + 2. Returns False, starting nothing, when the user cancels or
+    ''' no analyzer's file is in the folder.
+    ''' </summary>
+    Private Function start_playback_session() As Boolean
+        Dim recordings As String = Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "InfraView")
+        If Directory.Exists(recordings) Then FolderBrowserDialog1.SelectedPath = recordings
+        If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return False
+
+        Dim earliest As Date = Date.MaxValue
+        playback_files_open.Clear()
+        For j As Integer = 0 To analyzer_list.Count - 1
+            Dim file_name As String = Path.Combine(FolderBrowserDialog1.SelectedPath, analyzer_list(j).name + ".csv")
+            playback_files_open.Add(File.Exists(file_name))
+            If playback_files_open(j) Then
+                ' The first row's timestamp starts the playback clock.
+                Dim first_row As String = File.ReadLines(file_name).Skip(1).FirstOrDefault()
+                Dim first_time As Date
+                If first_row IsNot Nothing AndAlso first_row.Split(","c).Length > 1 AndAlso Date.TryParse(first_row.Split(","c)(1).Trim(Chr(34)), first_time) Then
+                    If first_time < earliest Then earliest = first_time
+                End If
+                FileOpen(j + 2, file_name, OpenMode.Input)
+                LineInput(j + 2)
+            End If
+        Next j
+        If Not playback_files_open.Contains(True) Then Return False
+
+        earliest_playback_time = New XDate(If(earliest = Date.MaxValue, Now, earliest))
+        delaytime = 0
+        playback = True
+        playbackStarttime = Now
+        tmrPlayback.Interval = 1000
+        tmrPlayback.Enabled = True
+        Return True
+    End Function
     Private Function stop_playback_session() As Boolean
         Dim i As Integer
         ' playback is cleared before the timer stops so a tick already running does not turn the
@@ -253,10 +289,10 @@ Partial Public Class MainWindow
         zoom_in_buttons.Add(New Button)
         zoom_out_buttons.Add(New Button)
         mode_buttons.Add(New Button)
-        graph_labels.Add(New Label)
+        graph_labels.Add(New System.Windows.Forms.Label)
         txt_normalized_graph_max.Add(New TextBox)
         txt_record_notes.Add(New TextBox)
-        lbl_normalized_graph_min.Add(New Label)
+        lbl_normalized_graph_min.Add(New System.Windows.Forms.Label)
         txt_normalized_graph_min.Add(New TextBox)
 
         ' add  a reasonable "full_scale reading for the graphs."

@@ -135,7 +135,7 @@ Module mdlComm
         'Timer will wrap at that point
         '************************************************************************************
         Dim curTime As Single
-        curTime = Timer - startTime
+        curTime = Microsoft.VisualBasic.Timer - startTime
         ' Timer counts seconds since midnight and restarts at 0. A negative difference is
         ' corrected by adding a full day. For example, a start of 86399 and a current time of 1
         ' give 2.
@@ -368,7 +368,7 @@ Module mdlComm
         ' sends out the command and data and then tries to read the response.  The
         ' result of the call is passed back
         '*********************************************************************************
-        start_time = Timer
+        start_time = Microsoft.VisualBasic.Timer
         comctrl.ConnectionNumber = CN
         ' The command number is split into two bytes: the high byte goes in format and the low
         ' byte in command. For example, 5701 gives format 22 and command 69, and 3586 gives format
@@ -397,7 +397,7 @@ Module mdlComm
         ' with Read_Command, as Get_Version does.
         If timeout = 0 Then GoTo exit_write_cmd
         If out_val = 0 Then
-            end_time = Timer
+            end_time = Microsoft.VisualBasic.Timer
             Do
                 ' Each read overwrites Length, and the reply length is later taken from it, so it
                 ' is reset to 250 before every read.
@@ -407,11 +407,11 @@ Module mdlComm
 
                 ' Every 55 seconds the loop pumps window messages so the form keeps responding
                 ' during long waits.
-                If (Timer - end_time > 55.0#) Then
+                If (Microsoft.VisualBasic.Timer - end_time > 55.0#) Then
                     System.Windows.Forms.Application.DoEvents()
-                    end_time = Timer
+                    end_time = Microsoft.VisualBasic.Timer
                 End If
-                current_time = Timer
+                current_time = Microsoft.VisualBasic.Timer
                 Thread.Sleep(100)
             Loop Until (comctrl.ConnectionNumber = CN) Or ((current_time - start_time) > timeout) Or r_status = 9000
             With r_command
@@ -446,13 +446,13 @@ exit_write_cmd:
         Dim r_param_count As Integer
         Dim out_val As Integer
 
-        start_time = Timer
+        start_time = Microsoft.VisualBasic.Timer
         Do
             comctrl.Length = 250
             r_status = comctrl.ReadData()
             If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.format_Renamed), "cmd:" & Hex(comctrl.command_Renamed), "data:" & New String(comctrl.data), "err:" & comctrl.Error_Renamed, r_status))
 
-        Loop Until (r_status = 0 And comctrl.ConnectionNumber = CN) Or ((Timer - start_time > timeout)) Or r_status = 9000
+        Loop Until (r_status = 0 And comctrl.ConnectionNumber = CN) Or ((Microsoft.VisualBasic.Timer - start_time > timeout)) Or r_status = 9000
         r_param_count = comctrl.Length
         With r_command
             .r_format = comctrl.format_Renamed
@@ -477,13 +477,13 @@ exit_write_cmd:
         Dim i As Short
 
         Dim out_val As Integer
-        start_time = Timer
+        start_time = Microsoft.VisualBasic.Timer
         Do
             comctrl.Length = 250
             r_status = comctrl.ReadData()
             If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.format_Renamed), "cmd:" & Hex(comctrl.command_Renamed), "data:" & New String(comctrl.data), "err:" & comctrl.Error_Renamed, r_status))
 
-        Loop Until (r_status = 0 And comctrl.ConnectionNumber = CN) Or ((Timer - start_time > timeout)) Or r_status = 9000
+        Loop Until (r_status = 0 And comctrl.ConnectionNumber = CN) Or ((Microsoft.VisualBasic.Timer - start_time > timeout)) Or r_status = 9000
         rlength = comctrl.Length
         With r_command
             .r_format = comctrl.format_Renamed
@@ -513,7 +513,7 @@ exit_write_cmd:
         End If
 
         Status_Line = "Opening Comm Port..."
-        start_time = Timer
+        start_time = Microsoft.VisualBasic.Timer
         comctrl.PortOpen = True
         out_val = comctrl.Error_Renamed
 

@@ -53,7 +53,7 @@ Partial Public Class MainWindow
 
         AddHandler data_grids(index).CellValueChanged, AddressOf Me.fullscale_max_min_changed
 
-        AddHandler measurement_tabcontrols(index).SelectedIndexChanged, AddressOf Me.measurement_tab_changed
+        AddHandler measurement_tabcontrols(index).SelectedIndexChanged, AddressOf Me.measurement_tab_switched
 
         AddHandler list_views(index).ItemActivate, AddressOf Me.route_list_view_activation
         AddHandler mode_buttons(index).Click, AddressOf Me.Mode_Change

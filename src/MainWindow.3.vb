@@ -318,7 +318,7 @@ Partial Public Class MainWindow
 
         For jj = 0 To (data_graphs.Count - 1)
 			'' Convert pixel position to scale value:
-            pt1 = data_panes(tag_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.Pane)
+            pt1 = data_panes(tag_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
             ' A fraction of 0.5 zooms in, while Zoom_Out passes 2 to zoom out.
             data_graphs(jj).ZoomPane(data_panes(jj), 0.5, pt1, True)
             For Each gg In measurement_tabs_graphs(jj)
@@ -342,10 +342,10 @@ Partial Public Class MainWindow
 
         For jj = 0 To (data_graphs.Count - 1)
             '' Convert pixel position to scale value:
-            pt1 = data_panes(jj).GeneralTransform(New PointF(cursorPos, 0), CoordType.Pane)
+            pt1 = data_panes(jj).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
             data_graphs(jj).ZoomPane(data_panes(jj), 2, pt1, False)
             For Each gg In measurement_tabs_graphs(jj)
-                pt1 = measurement_tabs_panes(jj)(dev_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.Pane)
+                pt1 = measurement_tabs_panes(jj)(dev_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
                 gg.ZoomPane(measurement_tabs_panes(jj)(dev_index), 2, pt1, False)
                 dev_index = dev_index + 1
             Next

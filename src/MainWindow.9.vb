@@ -45,8 +45,8 @@ Partial Public Class MainWindow
 
                 ' The analyzer stores the value in display units, and the alarm limits below are
                 ' compared against these converted values.
-                analyzer_list(cur).set_measurement_value(g_measure_list(mnum), newval)
-                analyzer_list(cur).get_measurement(g_measure_list(mnum)).am_valid = True
+                analyzer_list(cur).measurement_value(g_measure_list(mnum)) = newval
+                analyzer_list(cur).measurement(g_measure_list(mnum)).am_valid = True
 
                 If summary_dict.ContainsKey(g_measure_list(mnum)) Then
                     ' Colours are only updated while realtime and in measurement mode or playback,
@@ -60,15 +60,15 @@ Partial Public Class MainWindow
                             ' The high alarm is active only when alarm_max is above zero, and the
                             ' low alarm only fires for readings above zero, so a zero reading
                             ' never counts as a low alarm.
-                            If newval >= analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max > 0 Then
+                            If newval >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
                                 DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
                                 flag = True
-                                last_alarm_value = analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max
+                                last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
 
-                            ElseIf newval <= analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
+                            ElseIf newval <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
                                 DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
                                 flag = True
-                                last_alarm_value = analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min
+                                last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
                             ElseIf newval < g_fullscale_min(cur)(mnum) Or newval > g_fullscale_max(cur)(mnum) Then
                                 DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Gray
                             Else
@@ -78,7 +78,7 @@ Partial Public Class MainWindow
 
                     End If
 
-                    val = newval.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                    val = newval.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
 
                     If analyzer_list(cur).the_enabled_measurements(mnum) And g_is_realtime Then
                         summary_index = summary_dict(g_measure_list(mnum))
@@ -108,13 +108,13 @@ Partial Public Class MainWindow
                     playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
 
                     If g_is_realtime Then
-                        If newval >= analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max > 0 Then
+                        If newval >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
                             data_grids(cur)(1, playback_measure).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max
+                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
                             flag = True
-                        ElseIf newval <= analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
+                        ElseIf newval <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
                             data_grids(cur)(1, playback_measure).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min
+                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
                             flag = True
 
                         ElseIf newval < g_fullscale_min(cur)(mnum) Or newval > g_fullscale_max(cur)(mnum) Then
@@ -135,12 +135,12 @@ Partial Public Class MainWindow
                     ' leave the cell unchanged.
                     Dim min_max_val As Single = analyzer_list(cur)(g_measure_list(mnum))
                     If min_max_val > Integer.MinValue Then
-                        data_grids(cur)(5, playback_measure).Value = min_max_val.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                        data_grids(cur)(5, playback_measure).Value = min_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                     End If
 
-                    min_max_val = analyzer_list(cur).get_the_min_value(g_measure_list(mnum))
+                    min_max_val = analyzer_list(cur).the_min_value(g_measure_list(mnum))
                     If min_max_val > Integer.MinValue Then
-                        data_grids(cur)(4, playback_measure).Value = min_max_val.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                        data_grids(cur)(4, playback_measure).Value = min_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                     End If
 
                     data_grids(cur)(4, playback_measure).ReadOnly = True
@@ -152,9 +152,9 @@ Partial Public Class MainWindow
                     If flag Then
 
                         ' bugfix: repetitive beep
-                        If Timer - last_alarm > 1 Then
+                        If Microsoft.VisualBasic.Timer - last_alarm > 1 Then
                             Beep()
-                            last_alarm = Timer
+                            last_alarm = Microsoft.VisualBasic.Timer
                         End If
 
                     End If
@@ -170,14 +170,14 @@ Partial Public Class MainWindow
                     If analyzer_list(cur).the_enabled_measurements(mnum) Then
                         ' These comparisons use the unconverted vals(mnum), and there is no gray
                         ' full-scale colouring in this branch.
-                        If vals(mnum) >= analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max > 0 Then
+                        If vals(mnum) >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
                             DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max
+                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
                             flag = True
 
-                        ElseIf vals(mnum) <= analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min And vals(mnum) > 0 Then
+                        ElseIf vals(mnum) <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And vals(mnum) > 0 Then
                             DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min
+                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
                             flag = True
 
                         Else
@@ -188,7 +188,7 @@ Partial Public Class MainWindow
 
                     End If
 
-                    val = vals(mnum).ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                    val = vals(mnum).ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                     DataGridView1(fs_index, summary_index).Value = val
                     DataGridView1(0, summary_index).ReadOnly = True
                 End If
@@ -229,7 +229,7 @@ Partial Public Class MainWindow
                     If lst IsNot Nothing Then
                         If analyzer_list(cur).measurement_mode = True Or playback Then
 
-                            Dim my_analyzer As Object = analyzer_list(cur).get_measurement_value(g_measure_list(mnum))
+                            Dim my_analyzer As Object = analyzer_list(cur).measurement_value(g_measure_list(mnum))
                             Dim running_total As Double = 0
                             Dim the_avg As Double
 
@@ -269,9 +269,9 @@ Partial Public Class MainWindow
                                 ' The summary cell becomes "value / avg", which relies on the cell
                                 ' having been rewritten with the plain value earlier in this same
                                 ' pass.
-                                cell.Value = cell.Value + " / " + the_avg.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                                cell.Value = cell.Value + " / " + the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
 
-                                data_grids(cur)("Avg", playback_measure).Value = the_avg.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                                data_grids(cur)("Avg", playback_measure).Value = the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                             End If
 
                         Else
@@ -298,7 +298,7 @@ Partial Public Class MainWindow
                                 lst.Add(item_time, stat_max_val)
 
                                 If g_is_realtime Then
-                                    data_grids(cur)("Statistical Max", playback_measure).Value = stat_max_val.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                                    data_grids(cur)("Statistical Max", playback_measure).Value = stat_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                                 End If
 
                             End If
@@ -326,7 +326,7 @@ Partial Public Class MainWindow
                                 lst.Add(item_time, stat_min_val)
 
                                 If g_is_realtime Then
-                                    data_grids(cur)("Statistical Min", playback_measure).Value = stat_min_val.ToString(analyzer_list(cur).get_measurement(g_measure_list(mnum)).format)
+                                    data_grids(cur)("Statistical Min", playback_measure).Value = stat_min_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                                 End If
 
                             End If
@@ -370,7 +370,7 @@ Partial Public Class MainWindow
                 Dim the_list As IPointListEdit = TryCast(lst.Points, IPointListEdit)
                 If the_list IsNot Nothing Then
                     If analyzer_list(cur).measurement_mode = True Or playback Then
-                        Dim myval = analyzer_list(cur).get_measurement_value(g_measure_list(mnum))
+                        Dim myval = analyzer_list(cur).measurement_value(g_measure_list(mnum))
                         the_list.Add(item_time, CType(myval, Double))
                     Else
                         ' Outside measurement mode, a NaN gap is added only once measure mode has
@@ -387,10 +387,10 @@ Partial Public Class MainWindow
                 the_list = TryCast(lst.Points, IPointListEdit)
                 If the_list IsNot Nothing Then
                     If analyzer_list(cur).measurement_mode = True Or playback Then
-                        the_list.Add(item_time, CType(analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min, Double))
+                        the_list.Add(item_time, CType(analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min, Double))
                     Else
                         If measure_mode_activated Then
-                            the_list.Add(item_time, CType(analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_min, Double))
+                            the_list.Add(item_time, CType(analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min, Double))
                         End If
 
                     End If
@@ -401,11 +401,11 @@ Partial Public Class MainWindow
                 the_list = TryCast(lst.Points, IPointListEdit)
                 If the_list IsNot Nothing Then
                     If analyzer_list(cur).measurement_mode = True Or playback Then
-                        the_list.Add(item_time, CType(analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max, Double))
+                        the_list.Add(item_time, CType(analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max, Double))
                     Else
                         If measure_mode_activated Then
 
-                            the_list.Add(item_time, CType(analyzer_list(cur).get_measurement(g_measure_list(mnum)).alarm_max, Double))
+                            the_list.Add(item_time, CType(analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max, Double))
 
                         End If
                     End If

@@ -87,14 +87,14 @@ Partial Public Class MainWindow
     Public data_panes As List(Of GraphPane)
     Public list_views As List(Of ListView)
     Public status_bars As List(Of StatusStrip)
-    Public lbl_normalized_graph_min As List(Of Label)
+    Public lbl_normalized_graph_min As List(Of System.Windows.Forms.Label)
     Public txt_normalized_graph_max As List(Of TextBox)
     Public txt_normalized_graph_min As List(Of TextBox)
     Public txt_record_notes As List(Of TextBox)
     Public zoom_in_buttons As List(Of Button)
     Public zoom_out_buttons As List(Of Button)
     Public mode_buttons As List(Of Button)
-    Public graph_labels As List(Of Label)
+    Public graph_labels As List(Of System.Windows.Forms.Label)
     Public measurement_tabcontrols As List(Of TabControl)
     ''' <summary>
     ''' These are nested lists. Both the outer and inner list must exist before an element is

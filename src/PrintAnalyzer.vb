@@ -68,8 +68,8 @@ Module PrintAnalyzer
                 ' means a measurement with no stored setting is shown.
                 If GetSetting(My.Application.Info.Title, "printing_info", g_measure_list.Item(col), CStr(True)) Then
                     lblData(j).Text = g_measure_list.Item(col)
-                    Dim Data As Single = MainWindow.analyzer_list(index).get_measurement_value(g_measure_list.Item(col))
-                    txtData(j).Text = Data.ToString(MainWindow.analyzer_list(index).get_measurement(g_measure_list.Item(col)).format) & " " & g_measure_disp_units.Item(col)
+                    Dim Data As Single = MainWindow.analyzer_list(index).measurement_value(g_measure_list.Item(col))
+                    txtData(j).Text = Data.ToString(MainWindow.analyzer_list(index).measurement(g_measure_list.Item(col)).format) & " " & g_measure_disp_units.Item(col)
                     j = j + 1
                 End If
             Next col
@@ -284,7 +284,7 @@ FoundError:
                                 prt.Print(SPC(6), "= " + g_measure_disp_units.Item(k))
                             Else
                                 Dim total As Single = MainWindow.DataGridView1.Item(j + 1, k).Value
-                                Dim str As String = total.ToString(alist.Item(j).get_measurement(g_measure_list.Item(k)).Format)
+                                Dim str As String = total.ToString(alist.Item(j).measurement(g_measure_list.Item(k)).Format)
                                 prt.Print(SPC(6), "= " & str & " " & g_measure_disp_units.Item(k))   'J + 1 as skipping col 0
                             End If
                         End If

@@ -391,7 +391,7 @@ Partial Public Class config_app
             For analyzer_index = 0 To MainWindow.analyzer_list.Count - 1
                 ' The precision becomes a fixed-point format string: 2 gives "F2", which shows
                 ' 3.14159 as "3.14".
-                MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).format = "F" & changed_sig_figs.Item(measure_index).ToString
+                MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format = "F" & changed_sig_figs.Item(measure_index).ToString
 
             Next
 
@@ -409,21 +409,21 @@ Partial Public Class config_app
                     ' The converted limit passes through the measurement's format string before it
                     ' is stored, so it is rounded to the chosen decimals: with "F1", 12.345
                     ' becomes 12.3.
-                    g_alarm_min.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_min.Item(measure_index), measure_index).ToString(MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).format)
-                    g_alarm_max.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_max.Item(measure_index), measure_index).ToString(MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).format)
+                    g_alarm_min.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_min.Item(measure_index), measure_index).ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
+                    g_alarm_max.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_max.Item(measure_index), measure_index).ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
 
                     ' The analyzer's minimum and current reading are converted to the new unit and
                     ' written back.
-                    temp_val1 = MainWindow.analyzer_list.Item(analyzer_index).get_the_min_value(g_measure_list.Item(measure_index))
+                    temp_val1 = MainWindow.analyzer_list.Item(analyzer_index).the_min_value(g_measure_list.Item(measure_index))
                     temp_val2 = MainWindow.analyzer_list.Item(analyzer_index)(g_measure_list.Item(measure_index))
                     temp_val1 = MainWindow.convert_disp_units(temp_val1, measure_index)
                     temp_val2 = MainWindow.convert_disp_units(temp_val2, measure_index)
 
-                    MainWindow.analyzer_list.Item(analyzer_index).set_the_min_value(g_measure_list.Item(measure_index), temp_val1)
+                    MainWindow.analyzer_list.Item(analyzer_index).the_min_value(g_measure_list.Item(measure_index)) = temp_val1
                     MainWindow.analyzer_list.Item(analyzer_index)(g_measure_list.Item(measure_index)) = temp_val2
 
-                    MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).alarm_max = MainWindow.convert_disp_units(MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).alarm_max, measure_index)
-                    MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).alarm_min = MainWindow.convert_disp_units(MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).alarm_min, measure_index)
+                    MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_max = MainWindow.convert_disp_units(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_max, measure_index)
+                    MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_min = MainWindow.convert_disp_units(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_min, measure_index)
 
 
                     ' measurement_dicts maps a measurement name to its grid row. Measurements this
@@ -435,10 +435,10 @@ Partial Public Class config_app
                         ' above the Int32 maximum, is not written. Column 5 takes the current
                         ' reading and column 4 the minimum.
                         If temp_val2 > -2147483648 Then
-                            MainWindow.data_grids.Item(analyzer_index)(5, data_grid_row_index).Value = temp_val2.ToString(MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).format)
+                            MainWindow.data_grids.Item(analyzer_index)(5, data_grid_row_index).Value = temp_val2.ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
                         End If
                         If temp_val1 < 2147483647 Then
-                            MainWindow.data_grids.Item(analyzer_index)(4, data_grid_row_index).Value = temp_val1.ToString(MainWindow.analyzer_list.Item(analyzer_index).get_measurement(g_measure_list.Item(measure_index)).format)
+                            MainWindow.data_grids.Item(analyzer_index)(4, data_grid_row_index).Value = temp_val1.ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
                         End If
                     End If
 

@@ -99,11 +99,11 @@ Public Class edit_analyzer
             For j = 0 To GlobalConfig.g_measure_list.Count - 1
                 ' Negative entries are skipped, so they change neither the device nor the file.
                 If Not Val(changed_alarm_min.Item(i).Item(j)) < 0 Then
-                    MainWindow.analyzer_list(i).get_measurement(GlobalConfig.g_measure_list(j)).alarm_min = Val(changed_alarm_min.Item(i).Item(j))
+                    MainWindow.analyzer_list(i).measurement(GlobalConfig.g_measure_list(j)).alarm_min = Val(changed_alarm_min.Item(i).Item(j))
                     MainWindow.my_ini.WriteString("Devices", "alarm_min_" + (i + 1).ToString() + "_" + GlobalConfig.g_measure_list(j), changed_alarm_min.Item(i).Item(j))
                 End If
                 If Not Val(changed_alarm_max.Item(i).Item(j)) < 0 Then
-                    MainWindow.analyzer_list(i).get_measurement(GlobalConfig.g_measure_list(j)).alarm_max = Val(changed_alarm_max.Item(i).Item(j))
+                    MainWindow.analyzer_list(i).measurement(GlobalConfig.g_measure_list(j)).alarm_max = Val(changed_alarm_max.Item(i).Item(j))
                     MainWindow.my_ini.WriteString("Devices", "alarm_max_" + (i + 1).ToString() + "_" + GlobalConfig.g_measure_list(j), changed_alarm_max.Item(i).Item(j))
                 End If
             Next
@@ -168,8 +168,8 @@ Public Class edit_analyzer
             For j = 0 To GlobalConfig.g_measure_list.Count - 1
                 ' Str adds a leading space to non-negative numbers, e.g. Str(5) is " 5". Val reads
                 ' it back as 5, and the INI stores the string with the space.
-                changed_alarm_max(i)(j) = Str(MainWindow.analyzer_list(i).get_measurement(GlobalConfig.g_measure_list(j)).alarm_max)
-                changed_alarm_min(i)(j) = Str(MainWindow.analyzer_list(i).get_measurement(GlobalConfig.g_measure_list(j)).alarm_min)
+                changed_alarm_max(i)(j) = Str(MainWindow.analyzer_list(i).measurement(GlobalConfig.g_measure_list(j)).alarm_max)
+                changed_alarm_min(i)(j) = Str(MainWindow.analyzer_list(i).measurement(GlobalConfig.g_measure_list(j)).alarm_min)
             Next
         Next
         lst_measurements.Items.Clear()
@@ -314,11 +314,11 @@ Public Class edit_analyzer
         For i = 0 To GlobalConfig.g_measure_list.Count - 1
             changed_alarm_max(device)(i) = GlobalConfig.g_alarm_max(i)
             changed_alarm_min(device)(i) = GlobalConfig.g_alarm_min(i)
-            MainWindow.analyzer_list(device).get_measurement(GlobalConfig.g_measure_list(i)).alarm_min = GlobalConfig.g_alarm_min(i)
+            MainWindow.analyzer_list(device).measurement(GlobalConfig.g_measure_list(i)).alarm_min = GlobalConfig.g_alarm_min(i)
             ' The file gets "-1" here, while the device and the pending lists get the global
             ' values. This is written at once, even if the dialog is then cancelled.
             MainWindow.my_ini.WriteString("Devices", "alarm_min_" + (device + 1).ToString() + "_" + GlobalConfig.g_measure_list(i), "-1")
-            MainWindow.analyzer_list(device).get_measurement(GlobalConfig.g_measure_list(i)).alarm_max = GlobalConfig.g_alarm_max(i)
+            MainWindow.analyzer_list(device).measurement(GlobalConfig.g_measure_list(i)).alarm_max = GlobalConfig.g_alarm_max(i)
             MainWindow.my_ini.WriteString("Devices", "alarm_max_" + (device + 1).ToString() + "_" + GlobalConfig.g_measure_list(i), "-1")
         Next
         ' Refreshes the alarm boxes with the new pending values. The handler ignores its
