@@ -17,7 +17,7 @@ Partial Class IRComm
     Private components As System.ComponentModel.IContainer
 
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents MSComm As System.IO.Ports.SerialPort
+    Friend WithEvents MSComm As Stubs.PolledSerialPort
     'NOTE: The following procedure is required by the Control Designer
     'It can be modified using the Control Designer.
     'Do not modify it using the code editor.
@@ -25,7 +25,7 @@ Partial Class IRComm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.MSComm = New System.IO.Ports.SerialPort(Me.components)
+        Me.MSComm = New Stubs.PolledSerialPort(Me.components)
         Me.SuspendLayout()
         '
         'MSComm

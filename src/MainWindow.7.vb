@@ -30,14 +30,14 @@ Partial Public Class MainWindow
                     barometer_timer.Interval = 5000
                 End If
                 ircoms(k1).RThreshold = 18
-                ' Stale bytes are dropped before the receive handler is attached, so old data is
-                ' not processed as new.
-                ircoms(k1).DiscardInBuffer()
                 AddHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
                 cmdarr = {&H50, &H0}
                 ' If the port fails to open, measurement_mode stays False. Skip then resets the
                 ' status and closes file 1.
                 If ircoms(k1).OpenComm(ircoms(k1).MSComm, ircoms(k1).PortNumber, 2400, 20, 2) <> 0 Then GoTo Skip
+                ' Stale bytes are dropped once the port is open, so old data is not processed as
+                ' new.
+                ircoms(k1).DiscardInBuffer()
                 ircoms(k1).WriteComm(ircoms(k1).MSComm, cmdarr, cmdarr.Count)
                 analyzer_list(k1).measurement_mode = True
                 barometer_timer.Enabled = True

@@ -1,0 +1,51 @@
+' Stand-in for the serial port's receive event under Mono, whose SerialPort never raises
+' DataReceived and throws on ReceivedBytesThreshold. This port keeps the threshold itself and
+' raises DataReceived, on the thread that made it (a Windows Forms timer), while at least that
+' many bytes wait.
+Imports System.IO.Ports
+Imports System.Reflection
+
+Namespace Stubs
+
+    Public Class PolledSerialPort
+        Inherits SerialPort
+
+        Private WithEvents poll As New Timer With {.Interval = 20}
+        Private m_threshold As Integer = 1
+
+        Public Shadows Event DataReceived As SerialDataReceivedEventHandler
+
+        Public Sub New(ByVal container As ComponentModel.IContainer)
+            MyBase.New(container)
+            poll.Start()
+        End Sub
+
+        Public Shadows Property ReceivedBytesThreshold As Integer
+            Get
+                Return m_threshold
+            End Get
+            Set(ByVal value As Integer)
+                If value <= 0 Then Throw New ArgumentOutOfRangeException(NameOf(value))
+                m_threshold = value
+            End Set
+        End Property
+
+        Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
+            If Not IsOpen OrElse BytesToRead < m_threshold Then Return
+            ' SerialDataReceivedEventArgs has no public constructor.
+            Dim args = CType(Activator.CreateInstance(GetType(SerialDataReceivedEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {SerialData.Chars}, Nothing), SerialDataReceivedEventArgs)
+            poll.Stop()
+            Try
+                RaiseEvent DataReceived(Me, args)
+            Finally
+                poll.Start()
+            End Try
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then poll.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
+End Namespace

@@ -1,0 +1,56 @@
+Imports InfraView
+
+Public Class MeasurementTests
+
+    ''' <summary>Clicks an item of the selected device tab's list view, as a user does.</summary>
+    Friend Shared Sub Activate(ByVal w As MainWindow, ByVal device As Integer, ByVal item As String)
+        w.TabControl1.SelectedIndex = device + 1
+        Dim view = w.list_views(device)
+        view.SelectedItems.Clear()
+        view.Items(item).Selected = True
+        GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub AnalyzerReadingsReachTheGridsUntilStopped()
+        Using devices As New Devices("120 0.5 14.2 1.1 800 760")
+            devices.Start(3, "analyzer")
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       Activate(w, 0, "Measurement Mode")
+                       Assert.Equal("Stop Measurement Mode", w.list_views(0).Items("Measurement Mode").Text)
+                       Assert.True(WaitUntil(Function() CStr(w.data_grids(0)(1, 0).Value) = "120", 10), "no reading in the device grid")
+                       Assert.Equal("0.50", w.data_grids(0)(1, 1).Value)
+                       Assert.Equal("14.20", w.data_grids(0)(1, 2).Value)
+                       Assert.Equal("800", w.data_grids(0)(1, 4).Value)
+                       Assert.Equal("120", w.DataGridView1(1, 0).Value)
+                       Assert.Equal("800", w.DataGridView1(1, 4).Value)
+                       ' The readings file is read again for each frame.
+                       File.WriteAllText(devices.Readings, "130 0.5 14.2 1.1 800 760")
+                       Assert.True(WaitUntil(Function() CStr(w.DataGridView1(1, 0).Value) = "130", 10))
+                       Activate(w, 0, "Measurement Mode")
+                       Assert.Equal("Start Measurement Mode", w.list_views(0).Items("Measurement Mode").Text)
+                       Assert.False(CBool(w.analyzer_list(0).measurement_mode))
+                   End Sub)
+            Assert.Contains("command 0204", File.ReadAllText(devices.LogOf(3)))
+        End Using
+    End Sub
+
+
+    <Fact>
+    Public Sub BarometerPressureReachesThePressureRow()
+        Using devices As New Devices("0 0 0 0 0 755.5")
+            devices.Start(4, "barometer")
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       Activate(w, 1, "Measurement Mode")
+                       Assert.True(WaitUntil(Function() CStr(w.data_grids(1)(1, 0).Value) = "755.50", 10), "no pressure in the device grid")
+                       Assert.Equal("755.50", w.DataGridView1(2, w.summary_dict("Pressure")).Value)
+                       Activate(w, 1, "Measurement Mode")
+                       Assert.Equal("Start Measurement Mode", w.list_views(1).Items("Measurement Mode").Text)
+                   End Sub)
+            Assert.True(WaitUntil(Function() File.ReadAllText(devices.LogOf(4)).Trim().EndsWith("-"), 5), "no stop sent")
+        End Using
+    End Sub
+
+End Class
