@@ -288,11 +288,11 @@ Public Class calibration_wizard
             If (value = "") Then
                 tags.Add("0")
             Else
-                Dim tag = tags_grid.Rows(tags_grid.RowCount - 1).HeaderCell.ToolTipText
+                Dim tag = tags_grid.Rows(i).HeaderCell.ToolTipText
                 For j = 0 To g_measure_list.Count - 1
                     If tag = g_measure_list(j) Then
-                        If g_measure_disp_units(index) <> g_measure_data_units(index) Then
-                            value = Str(MainWindow.convert_disp_units(value, index))
+                        If g_measure_disp_units(j) <> g_measure_data_units(j) Then
+                            value = Str(MainWindow.convert_disp_units(value, j))
                         End If
                     End If
                 Next

@@ -32,11 +32,11 @@ Partial Public Class MainWindow
         Dim perform_zero As Integer
 
         ' The first tab is not an analyzer, so tab n maps to port n-1. Any other selection returns
-        ' -1 without sending.
+        ' False without sending.
         If sensor_index >= 0 And sensor_index <= ircoms.Count - 1 Then
             perform_zero = Zero_Analyzer(ircoms(sensor_index), True)
         Else
-            Return -1
+            Return False
         End If
 
 
@@ -247,9 +247,9 @@ Module mdlComm
 
             If out_val = 0 Then
                 param = ""
-                ' Length is 3 plus the data length, so indices 0..Length-4 cover exactly the data
-                ' bytes.
-                For i = 0 To comctrl.Length - 4
+                ' Length is 4 plus the data length (connection, format and the status word), so
+                ' indices 0..Length-5 cover exactly the data bytes.
+                For i = 0 To comctrl.Length - 5
                     offset = r_command.r_param(i)
                     param = param & Chr(offset)
 

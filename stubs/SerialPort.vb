@@ -17,6 +17,8 @@ Namespace Stubs
 
         Public Sub New(ByVal container As ComponentModel.IContainer)
             MyBase.New(container)
+            ' Mono's SerialPort leaves the container out; the port is disposed with it.
+            container.Add(Me)
             poll.Start()
         End Sub
 

@@ -37,6 +37,7 @@ Public Class Devices
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.ClosePorts()
         For Each p In processes
             Try
                 p.Kill()
@@ -78,6 +79,8 @@ Public Class PtyPeer
                                                    SyncLock received
                                                        received.AddRange(buffer.Take(n))
                                                    End SyncLock
+                                                   ' A device answers the program's SAUM with UA.
+                                                   If buffer.Take(n).SequenceEqual(New Byte() {&H7E, 1, &HF2, &HC}) Then Send({&H7E, 1, &HC6, &H38})
                                                Loop While n > 0
                                            End Sub) With {.IsBackground = True}
         reader.Start()
@@ -109,6 +112,7 @@ Public Class PtyPeer
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.ClosePorts()
         SyncLock write_lock
             running = False
         End SyncLock

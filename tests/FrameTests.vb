@@ -20,9 +20,7 @@ Public Class FrameTests
     Private Shared Function Opened(ByVal peer As PtyPeer) As IRComm
         Dim com As New IRComm With {.PortNumber = 7, .PortBaud = 19200, .OpenMode = 242}
         com.PortOpen = True
-        Assert.Equal(New Byte() {&H7E, 1, &HF2, &HC}, peer.Take().Where(Function(b) b <> 0).ToArray())
-        peer.Send({&H7E, 1, &HC6, &H38})
-        Threading.Thread.Sleep(200)
+        Assert.Equal(New Byte() {&H7E, 1, &HF2, &HC}, peer.Take())
         Return com
     End Function
 

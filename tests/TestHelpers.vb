@@ -25,6 +25,10 @@ Public Module Ui
             ui_thread.Start()
             ready.WaitOne()
         End If
+        If Thread.CurrentThread Is ui_thread Then
+            body()
+            Return
+        End If
         Dim failure As Exception = Nothing
         ui_form.Invoke(Sub()
                            Try
@@ -54,10 +58,24 @@ Public Module Ui
         Next
     End Sub
 
+    ''' <summary>
+    ''' Closes the main window's ports, with their controls, before a test's devices go away.
+    ''' </summary>
+    Public Sub ClosePorts()
+        Run(Sub()
+                Dim window = Global.InfraView.My.MyProject.Forms.m_MainWindow
+                If window Is Nothing Then Return
+                For Each port As IDisposable In CType(GetType(MainWindow).GetField("ircoms", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), IEnumerable)
+                    port.Dispose()
+                Next
+            End Sub)
+    End Sub
+
     ''' <summary>The shipped settings file back in place, then the main window built anew.</summary>
     Public Function FreshMainWindow(Optional ByVal edit_settings As Action(Of IniFile) = Nothing) As MainWindow
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pristine.ini"), MainWindow.settings_path, True)
         If edit_settings IsNot Nothing Then edit_settings(New IniFile(MainWindow.settings_path))
+        ClosePorts()
         Global.InfraView.My.MyProject.Forms.MainWindow = Nothing
         ResetGlobals()
         Dim window = Global.InfraView.My.MyProject.Forms.MainWindow
@@ -66,3 +84,34 @@ Public Module Ui
         Return window
     End Function
 End Module
+
+''' <summary>
+''' Answers the message boxes the program shows while it lives (on the UI thread): each box's text
+''' is kept in Texts and the box is closed with Answer.
+''' </summary>
+Public Class MessageBoxes
+    Implements IDisposable
+
+    Public ReadOnly Texts As New List(Of String)
+    Public Answer As DialogResult = DialogResult.OK
+    Private WithEvents poll As System.Windows.Forms.Timer
+
+    Public Sub New()
+        ' A timer ticks on the thread that made it.
+        Ui.Run(Sub()
+                   poll = New System.Windows.Forms.Timer With {.Interval = 50}
+                   poll.Start()
+               End Sub)
+    End Sub
+
+    Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
+        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
+            box.DialogResult = Answer
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Run(AddressOf poll.Dispose)
+    End Sub
+End Class

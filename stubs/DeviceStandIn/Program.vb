@@ -186,9 +186,11 @@ Module Program
                 send_message(cn, fmt, {})
             Case &H203
                 send_message(cn, fmt, {})
+                ' The first frame comes a period later: the program drops what waits just after
+                ' its start command, and a dropped frame breaks the frame numbering.
                 SyncLock write_lock
                     data_period = Math.Max(1, If(params.Length > 1, params(1), 1))
-                    next_data = Date.Now.AddSeconds(0.5)
+                    next_data = Date.Now.AddSeconds(data_period)
                 End SyncLock
             Case &H204
                 SyncLock write_lock
