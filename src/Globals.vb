@@ -6,7 +6,8 @@ Module Globals
     Public playback As Boolean
     Public playbackStarttime As Date
     Public startRecord As Date
-    Public startRecordInterval As Date
+    ''' <summary>When each device's last recorded row was written, by device index.</summary>
+    Public startRecordInterval As New List(Of Date)
     Public fileopen_Renamed As Boolean
     Public InMeasureMode As Boolean
     Public stillrunning As Boolean
@@ -29,6 +30,7 @@ Module Globals
         For i As Integer = 0 To count - 1
             ContDataOffset(i) = 4 * i
         Next
+        startRecordInterval = Enumerable.Repeat(Date.MinValue, g_device_ports.Count).ToList()
         DataPackets = 0
         Num_raw_data = 0
         playbackindex = 0

@@ -33,7 +33,7 @@ Partial Public Class MainWindow
 
         isCancel = False
         listf = Date.Now
-        currenttime = listf.Subtract(startRecordInterval)
+        currenttime = listf.Subtract(startRecordInterval(cur))
 
         If playback = True And playback_files_open.Contains(True) Then
             If playback_files_open(cur) = True Then
@@ -148,6 +148,8 @@ Partial Public Class MainWindow
                         Exit Sub
 
                     End If
+                    ' This file has no record left to show while the others play on.
+                    Exit Sub
 
                 End If
             End If
@@ -206,12 +208,13 @@ Partial Public Class MainWindow
                         ' since the last one. For example, with 5 and the last row at 10:00:00,
                         ' 10:00:04 is skipped and 10:00:05 is written.
                         If currenttime.TotalSeconds >= g_device_record_speed Then
-                            startRecordInterval = listf
+                            startRecordInterval(cur) = listf
                             Dim data_to_Write As String
-                            ' Barometer rows hold a quoted timestamp and quoted values, each
-                            ' followed by a comma, then the quoted note. Both branches add the
-                            ' comma, so the note is always its own column.
-                            data_to_Write = Chr(34) & listf.ToString & Chr(34) & ","
+                            ' Barometer rows hold, as analyzer rows do, the unquoted seconds since
+                            ' startRecord, a quoted timestamp and quoted values, each followed by a
+                            ' comma, then the quoted note. Both branches add the comma, so the note
+                            ' is always its own column.
+                            data_to_Write = listf.Subtract(startRecord).TotalSeconds.ToString & "," & Chr(34) & listf.ToString & Chr(34) & ","
                             For i = 0 To g_measure_list.Count - 1
                                 If i <> (g_measure_list.Count - 1) Then
                                     data_to_Write = data_to_Write & Chr(34) & Concentration(i).ToString & Chr(34) & ","
@@ -223,8 +226,7 @@ Partial Public Class MainWindow
                             ' The note is reset to a single space so it is attached to one row
                             ' only.
                             txt_record_notes(cur).Text = " "
-                            FileOpen(cur + 2, analyzer_list(cur).name + ".csv", OpenMode.Output)
-                            WriteLine(cur + 2, data_to_Write.ToCharArray)
+                            My.Computer.FileSystem.WriteAllText(analyzer_list(cur).name + ".csv", data_to_Write + vbNewLine, True)
                         End If
                     End If
 
@@ -274,10 +276,10 @@ Partial Public Class MainWindow
                     Dim recordtime As TimeSpan
 
                     If fileopen_Renamed Then
-                        currenttime = listf.Subtract(startRecordInterval)
+                        currenttime = listf.Subtract(startRecordInterval(cur))
                         recordtime = listf.Subtract(startRecord)
                         If currenttime.TotalSeconds >= g_device_record_speed Then
-                            startRecordInterval = listf
+                            startRecordInterval(cur) = listf
                             Dim data_to_Write As String
                             Dim intertime As Double
                             intertime = recordtime.TotalSeconds

@@ -2,13 +2,10 @@ Imports InfraView
 
 Public Class MeasurementTests
 
-    ''' <summary>Clicks an item of the selected device tab's list view, as a user does.</summary>
+    ''' <summary>Clicks an item of a device tab's list view, that tab selected.</summary>
     Friend Shared Sub Activate(ByVal w As MainWindow, ByVal device As Integer, ByVal item As String)
         w.TabControl1.SelectedIndex = device + 1
-        Dim view = w.list_views(device)
-        view.SelectedItems.Clear()
-        view.Items(item).Selected = True
-        GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {EventArgs.Empty})
+        Ui.Click(w.list_views(device), item)
     End Sub
 
     <Fact>

@@ -51,6 +51,13 @@ Public Module Ui
         Return condition()
     End Function
 
+    ''' <summary>Clicks an item of a list view, as a user does.</summary>
+    Public Sub Click(ByVal view As ListView, ByVal item As String)
+        view.SelectedItems.Clear()
+        view.Items(item).Selected = True
+        GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Clears what INILoader.Load appends to, so the next load starts empty.</summary>
     Public Sub ResetGlobals()
         For Each list As IList In New IList() {g_measure_list, g_measure_types, g_measure_data_types, g_measure_data_units, g_measure_disp_units, g_measure_disp_precision, g_measure_colors, g_formatings, g_alarm_min, g_alarm_max, g_device_ports, g_fullscale_max, g_fullscale_min, g_default_fullscale_max, g_default_fullscale_min}
@@ -86,14 +93,16 @@ Public Module Ui
 End Module
 
 ''' <summary>
-''' Answers the message boxes the program shows while it lives (on the UI thread): each box's text
-''' is kept in Texts and the box is closed with Answer.
+''' Answers the message boxes and common dialogs the program shows while it lives (on the UI
+''' thread): each message box's text is kept in Texts, and each is closed with Answer.
 ''' </summary>
 Public Class MessageBoxes
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
     Public Answer As DialogResult = DialogResult.OK
+    ''' <summary>Runs before a common dialog (a folder or print choice) is answered.</summary>
+    Public OnDialog As Action
     Private WithEvents poll As System.Windows.Forms.Timer
 
     Public Sub New()
@@ -105,8 +114,12 @@ Public Class MessageBoxes
     End Sub
 
     Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
-        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            Texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
+        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.GetType().Name.EndsWith("Form")).ToList()
+            If box.GetType().Name = "MessageBoxForm" Then
+                Texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
+            ElseIf OnDialog IsNot Nothing Then
+                OnDialog()
+            End If
             box.DialogResult = Answer
         Next
     End Sub
