@@ -318,7 +318,7 @@ Partial Public Class MainWindow
 
         For jj = 0 To (data_graphs.Count - 1)
 			'' Convert pixel position to scale value:
-            pt1 = data_panes(tag_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
+            pt1 = data_panes(jj).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
             ' A fraction of 0.5 zooms in, while Zoom_Out passes 2 to zoom out.
             data_graphs(jj).ZoomPane(data_panes(jj), 0.5, pt1, True)
             For Each gg In measurement_tabs_graphs(jj)
@@ -454,7 +454,7 @@ Partial Public Class MainWindow
                             ' example, min 100, max 600 and raw 350 give 50. Abs folds points
                             ' below min upward, so raw 50 gives 10, not -10. When max equals min,
                             ' the Double division yields Infinity or NaN rather than throwing.
-                            new_point = Abs(measurement_tabs_panes(tag_index)(jj).CurveList(0).Points(ii).Y - GlobalConfig.g_fullscale_min(tag_index)(jj)) / (GlobalConfig.g_fullscale_max(tag_index)(jj) - GlobalConfig.g_fullscale_min(tag_index)(jj)) * 100
+                            new_point = Abs(measurement_tabs_panes(tag_index)(jj).CurveList(0).Points(ii).Y - GlobalConfig.g_fullscale_min(tag_index)(index)) / (GlobalConfig.g_fullscale_max(tag_index)(index) - GlobalConfig.g_fullscale_min(tag_index)(index)) * 100
                             ' Normalized curve jj on the data pane is paired by position with raw
                             ' curve 0 of measurement pane jj, so both must keep grid-row order.
                             data_panes(tag_index).CurveList(jj).Points(ii).Y = new_point

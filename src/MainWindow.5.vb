@@ -71,7 +71,7 @@ Partial Public Class MainWindow
                         Next
 
                         data_grids(tab_index).Item(1, nCurve).Value = Format(np0.Y, analyzer_list(tab_index).measurement(g_measure_list(i)).format)
-                        Me.DataGridView1.Item(tab_index + 1, nCurve).Value = Format(np0.Y, analyzer_list(tab_index).measurement(g_measure_list(i)).format)
+                        Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(i))).Value = Format(np0.Y, analyzer_list(tab_index).measurement(g_measure_list(i)).format)
 
                         ' An upper limit of zero or less turns the high alarm off. The low alarm
                         ' only fires for readings above zero.
@@ -129,7 +129,7 @@ Partial Public Class MainWindow
 
                             ' Appends the average to the reading written into this cell above, so
                             ' the overview shows "value / average".
-                            Me.DataGridView1.Item(tab_index + 1, index).Value = Me.DataGridView1.Item(tab_index + 1, index).Value + _
+                            Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(jcc))).Value = Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(jcc))).Value + _
                                     " / " + Format(np1.Y, analyzer_list(tab_index).measurement(g_measure_list(jcc)).format)
 
                         End If

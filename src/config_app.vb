@@ -464,16 +464,16 @@ Partial Public Class config_app
                         Next
 
                         If g_stats_enabled = True Then
-                            ' Statistics curves follow the same pattern, at positions 3 to 5 and
-                            ' under the names avg, stat_min and stat_max.
+                            ' Statistics curves follow the same pattern, at positions 3 to 5 under
+                            ' the names avg, stat_max and stat_min.
                             For barInterval = 0 To MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("avg").Points.Count - 1
                                 temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(3).Points.Item(barInterval).Y, measure_index)
                                 MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("avg").Points.Item(barInterval).Y = temp_val1
 
-                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(4).Points.Item(barInterval).Y, measure_index)
+                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(5).Points.Item(barInterval).Y, measure_index)
                                 MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("stat_min").Points.Item(barInterval).Y = temp_val1
 
-                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(5).Points.Item(barInterval).Y, measure_index)
+                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(4).Points.Item(barInterval).Y, measure_index)
                                 MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("stat_max").Points.Item(barInterval).Y = temp_val1
                             Next
 
