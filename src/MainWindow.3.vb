@@ -36,13 +36,13 @@ Partial Public Class MainWindow
                 data_grids(ii - 1).Columns(key).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 data_grids(ii - 1).Columns(key).SortMode = DataGridViewColumnSortMode.NotSortable
             End If
-            key1 = "Statistical Min"
+            key1 = "Statistical Max"
             If (data_grids(ii - 1).Columns.Contains(key1) = False) Then
                 data_grids(ii - 1).Columns.Add(key1, key1)
                 data_grids(ii - 1).Columns(key1).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 data_grids(ii - 1).Columns(key1).SortMode = DataGridViewColumnSortMode.NotSortable
             End If
-            key2 = "Statistical Max"
+            key2 = "Statistical Min"
             If (data_grids(ii - 1).Columns.Contains(key2) = False) Then
                 data_grids(ii - 1).Columns.Add(key2, key2)
                 data_grids(ii - 1).Columns(key2).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter

@@ -150,6 +150,19 @@ Public Class GraphTests
                    Assert.Equal("200", w.data_grids(0)("Statistical Max", 0).Value)
                    Assert.Equal("100", w.data_grids(0)("Statistical Min", 0).Value)
                    Assert.Equal("300 / 150", w.DataGridView1(1, 0).Value)
+                   ' The cursor in static mode reads the statistics of its point into their columns.
+                   Feed(w, 0, HC(400))
+                   w.TabControl1.SelectedIndex = 1
+                   w.mode_buttons(0).PerformClick()
+                   w.measurement_tabcontrols(0).SelectedIndex = 1
+                   Dim graph = w.measurement_tabs_graphs(0)(0)
+                   graph.AxisChange()
+                   graph.Refresh()
+                   Dim pixel = graph.GraphPane.GeneralTransform(New PointF(3, 150), CoordType.AxisXYScale)
+                   w.ZedGraphControl1_MouseMoveEvent_Measurement_Graphs(graph, New MouseEventArgs(MouseButtons.None, 0, CInt(pixel.X), CInt(pixel.Y), 0))
+                   Assert.Equal("300", w.data_grids(0)(1, 0).Value)
+                   Assert.Equal("200", w.data_grids(0)("Statistical Max", 0).Value)
+                   Assert.Equal("100", w.data_grids(0)("Statistical Min", 0).Value)
                End Sub)
     End Sub
 
