@@ -217,7 +217,7 @@ Partial Public Class MainWindow
             For Each gas_name As String In g_measure_list
                 ' Only gases that this analyzer has a pane for are relabelled; measurement_dicts
                 ' maps a gas name to that pane's index.
-                If measurement_dicts(each_analyzer).ContainsKey(gas_name) Then
+                If gas_name = g_measure_list(measurement_index) AndAlso measurement_dicts(each_analyzer).ContainsKey(gas_name) Then
                     Dim the_gas_index As Integer = measurement_dicts(each_analyzer).Item(gas_name)
                     measurement_tabs_panes(each_analyzer)(the_gas_index).YAxis.Title.Text = new_label
                     measurement_tabs_graphs(each_analyzer)(the_gas_index).Invalidate()

@@ -354,7 +354,8 @@ Partial Public Class MainWindow
 
             i = gas_index
 
-            If g_measure_disp_units(gas_index) <> g_measure_data_units(gas_index) Then
+            ' Callers convert only when the display unit differs: from the data unit, or from the
+            ' display unit that a configuration change leaves.
 
                 ' Values at or beyond plus or minus 2147483647 are returned unchanged.
                 If tmp_val > -2147483647 And tmp_val < 2147483647 Then
@@ -378,21 +379,19 @@ Partial Public Class MainWindow
 
                         Case "PSIA"
                             ' local_atmospheric_pressure is read as an integer with a default of
-                            ' 0. For example, 760 becomes about 14.698 plus that setting. "MMHG"
+                            ' 0. For example, 760 becomes about 14.698 plus that setting. "mmHg"
                             ' reverses this step.
                             tmp_val = tmp_val * 0.01934 + my_ini.GetInteger("General", "local_atmospheric_pressure", 0)
 
-                        Case "MMHG"
+                        Case "mmHg"
                             tmp_val = (tmp_val - my_ini.GetInteger("General", "local_atmospheric_pressure", 0)) / 0.01934
 
-                        Case "INHG"
+                        Case "inHg"
                             ' For example, 760 becomes about 29.92.
                             tmp_val = tmp_val * 0.03937008
                     End Select
                 End If
 
-
-            End If
         End With
         Return tmp_val
     End Function

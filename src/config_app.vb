@@ -122,7 +122,7 @@ Partial Public Class config_app
         Me.txt_record_speed.Text = MainWindow.my_ini.GetString("General", "recording_sample_speed", "0.1")
         changed_recording_speed = Me.txt_record_speed.Text
 
-        Me.txt_update_speed.Text = GetSetting(My.Application.Info.Title, "owner_info", "update_speed", "1")
+        Me.txt_update_speed.Text = MainWindow.my_ini.GetString("General", "update_sample_speed", "1")
         changed_update_speed = Me.txt_update_speed.Text
         ' Val returns 0 for text with no leading number, so an unreadable stored value gives an
         ' update speed of 0.
@@ -354,7 +354,7 @@ Partial Public Class config_app
             g_update_speed = Val(changed_update_speed)
             ' This comparison runs before the SaveSetting below, so the analyzers restart only
             ' when the speed actually changed.
-            If changed_update_speed <> GetSetting(My.Application.Info.Title, "owner_info", "update_speed", "1") Then
+            If changed_update_speed <> MainWindow.my_ini.GetString("General", "update_sample_speed", "1") Then
                 MainWindow.restart_analyzers(False, Nothing)
             End If
             SaveSetting(My.Application.Info.Title, "owner_info", "update_speed", changed_update_speed)
@@ -401,16 +401,21 @@ Partial Public Class config_app
 
             MainWindow.update_yaxis_label(changed_disp_units.Item(measure_index), measure_index)
 
+            ' The unit changes once, for the global limits and for every analyzer.
+            Dim unit_changed As Boolean = changed_disp_units.Item(measure_index) <> g_measure_disp_units.Item(measure_index)
+            If unit_changed Then
+                g_measure_disp_units.Item(measure_index) = changed_disp_units.Item(measure_index)
+
+                ' The converted limit passes through the measurement's format string before it
+                ' is stored, so it is rounded to the chosen decimals: with "F1", 12.345
+                ' becomes 12.3.
+                g_alarm_min.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_min.Item(measure_index), measure_index).ToString("F" & changed_sig_figs.Item(measure_index).ToString)
+                g_alarm_max.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_max.Item(measure_index), measure_index).ToString("F" & changed_sig_figs.Item(measure_index).ToString)
+            End If
+
             For analyzer_index = 0 To MainWindow.analyzer_list.Count - 1
 
-                If changed_disp_units.Item(measure_index) <> g_measure_disp_units.Item(measure_index) Then
-                    g_measure_disp_units.Item(measure_index) = changed_disp_units.Item(measure_index)
-
-                    ' The converted limit passes through the measurement's format string before it
-                    ' is stored, so it is rounded to the chosen decimals: with "F1", 12.345
-                    ' becomes 12.3.
-                    g_alarm_min.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_min.Item(measure_index), measure_index).ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
-                    g_alarm_max.Item(measure_index) = MainWindow.convert_disp_units(g_alarm_max.Item(measure_index), measure_index).ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
+                If unit_changed Then
 
                     ' The analyzer's minimum and current reading are converted to the new unit and
                     ' written back.

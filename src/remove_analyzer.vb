@@ -1,9 +1,10 @@
 Public Class remove_analyzer
 
     ''' <summary>
-    ''' Runs on every activation, so ticks never survive losing and regaining focus.
+    ''' Runs on every activation, so ticks never survive losing and regaining focus, and on showing:
+    ''' Mono raises no Activated for a dialog.
     ''' </summary>
-    Private Sub i_am_visible(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub i_am_visible(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.VisibleChanged
 
         CheckedListBox1.Items.Clear()
         For i = 0 To MainWindow.analyzer_list.Count - 1
@@ -37,34 +38,36 @@ Public Class remove_analyzer
             If confirm_removal.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
                 If checkedLists.Count < MainWindow.analyzer_list.Count Then
-                    ' analyzer_list.Count is not reduced inside this loop, so every pass reads
-                    ' from and clears the same slot, number Count.
-                    For i = 0 To checkedLists.Count - 1
+                    ' Devices go from the last checked to the first, each replaced by the last
+                    ' device still in the file, so every pass moves a device that stays.
+                    For i = checkedLists.Count - 1 To 0 Step -1
+                        Dim last As Integer = MainWindow.analyzer_list.Count - (checkedLists.Count - 1 - i)
 
                         For k = 0 To MainWindow.analyzer_list.Count - 1
 
                             If MainWindow.analyzer_list(k).name = checkedLists(i) Then
                                 '1. Copy the last analyzer to the position of the one we want to remove
-                                MainWindow.my_ini.WriteString("Devices", "name_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "name_" & (MainWindow.analyzer_list.Count).ToString, ""))
-                                MainWindow.my_ini.WriteString("Devices", "port_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "port_" & (MainWindow.analyzer_list.Count).ToString, ""))
-                                MainWindow.my_ini.WriteString("Devices", "barometer_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "barometer_" & (MainWindow.analyzer_list.Count).ToString, "no"))
+                                MainWindow.my_ini.WriteString("Devices", "disabled_" & (k + 1).ToString & "_gases", MainWindow.my_ini.GetString("Devices", "disabled_" & last.ToString & "_gases", ""))
+                                MainWindow.my_ini.WriteString("Devices", "name_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "name_" & last.ToString, ""))
+                                MainWindow.my_ini.WriteString("Devices", "port_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "port_" & last.ToString, ""))
+                                MainWindow.my_ini.WriteString("Devices", "barometer_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "barometer_" & last.ToString, "no"))
 
                                 '2. Mark the entries of the last analyzer for deletion
-                                MainWindow.my_ini.WriteString("Devices", "name_" & (MainWindow.analyzer_list.Count).ToString, "2234098572423096721-0856450694756097092723409276")
-                                MainWindow.my_ini.WriteString("Devices", "port_" & (MainWindow.analyzer_list.Count).ToString, "")
-                                MainWindow.my_ini.WriteString("Devices", "barometer_" & (MainWindow.analyzer_list.Count).ToString, "no")
+                                MainWindow.my_ini.WriteString("Devices", "name_" & last.ToString, "2234098572423096721-0856450694756097092723409276")
+                                MainWindow.my_ini.WriteString("Devices", "port_" & last.ToString, "")
+                                MainWindow.my_ini.WriteString("Devices", "barometer_" & last.ToString, "no")
 
                                 '3. Copy the thresholds of the last analyzer, or restore default thresholds
                                 For j = 0 To g_measure_list.Count - 1
                                     ' If reading the last slot's threshold throws, the global
                                     ' default for that measure is written instead.
                                     Try
-                                        MainWindow.my_ini.WriteString("Devices", "alarm_min_" & (k + 1).ToString & "_" & g_measure_list(j), MainWindow.my_ini.GetString("Devices", "alarm_min_" & (MainWindow.analyzer_list.Count).ToString & "_" & g_measure_list(j), "-1"))
+                                        MainWindow.my_ini.WriteString("Devices", "alarm_min_" & (k + 1).ToString & "_" & g_measure_list(j), MainWindow.my_ini.GetString("Devices", "alarm_min_" & last.ToString & "_" & g_measure_list(j), "-1"))
                                     Catch
                                         MainWindow.my_ini.WriteString("Devices", "alarm_min_" & (k + 1).ToString & "_" & g_measure_list(j), g_alarm_min(j))
                                     End Try
                                     Try
-                                        MainWindow.my_ini.WriteString("Devices", "alarm_max_" & (k + 1).ToString & "_" & g_measure_list(j), MainWindow.my_ini.GetString("Devices", "alarm_max_" & (MainWindow.analyzer_list.Count).ToString & "_" & g_measure_list(j), "-1"))
+                                        MainWindow.my_ini.WriteString("Devices", "alarm_max_" & (k + 1).ToString & "_" & g_measure_list(j), MainWindow.my_ini.GetString("Devices", "alarm_max_" & last.ToString & "_" & g_measure_list(j), "-1"))
                                     Catch
                                         MainWindow.my_ini.WriteString("Devices", "alarm_max_" & (k + 1).ToString & "_" & g_measure_list(j), g_alarm_max(j))
                                     End Try
@@ -77,12 +80,12 @@ Public Class remove_analyzer
                                 ' Each Replace matches only the exact key=value text written
                                 ' above, so this must run after those writes. The removed text
                                 ' leaves its line break behind.
-                                ttext = ttext.Replace("name_" & MainWindow.analyzer_list.Count.ToString & "=2234098572423096721-0856450694756097092723409276", "")
-                                ttext = ttext.Replace("port_" & MainWindow.analyzer_list.Count.ToString & "=", "")
-                                ttext = ttext.Replace("barometer_" & MainWindow.analyzer_list.Count.ToString & "=no", "")
+                                ttext = ttext.Replace("name_" & last.ToString & "=2234098572423096721-0856450694756097092723409276", "")
+                                ttext = ttext.Replace("port_" & last.ToString & "=", "")
+                                ttext = ttext.Replace("barometer_" & last.ToString & "=no", "")
                                 For j = 0 To g_measure_list.Count - 1
-                                    ttext = ttext.Replace("alarm_min_" & MainWindow.analyzer_list.Count.ToString & "_" & g_measure_list(j) & "=-1", "")
-                                    ttext = ttext.Replace("alarm_max_" & MainWindow.analyzer_list.Count.ToString & "_" & g_measure_list(j) & "=-1", "")
+                                    ttext = ttext.Replace("alarm_min_" & last.ToString & "_" & g_measure_list(j) & "=-1", "")
+                                    ttext = ttext.Replace("alarm_max_" & last.ToString & "_" & g_measure_list(j) & "=-1", "")
                                 Next
                                 Dim str As New System.IO.StreamWriter(MainWindow.my_ini.FileName, False)
                                 str.Write(ttext)

@@ -5,7 +5,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub ZeroEndsWithTheAnalyzersAnswer()
-        Using devices As New Devices(), boxes As New MessageBoxes()
+        Using devices As New Devices(), boxes As New Dialogs()
             devices.Start(3, "analyzer")
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
@@ -41,7 +41,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub ResetAndVersionOfTheHM50Form()
-        Using devices As New Devices(), boxes As New MessageBoxes()
+        Using devices As New Devices(), boxes As New Dialogs()
             devices.Start(3, "analyzer")
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
@@ -60,7 +60,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub VersionOfTheFGA4FormHasATime()
-        Using devices As New Devices(), boxes As New MessageBoxes()
+        Using devices As New Devices(), boxes As New Dialogs()
             devices.Start(3, "analyzer", "--version FGA4000-m4-r210-Jan_01_2015-1030")
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()

@@ -25,7 +25,7 @@ Public Class Devices
         Dim link = Path.Combine(Folder, "COM" & port)
         File.Delete(link)
         File.Delete(LogOf(port))
-        Dim standin = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DeviceStandIn.exe")
+        Dim standin = Path.Combine(Path.GetDirectoryName(GetType(Ui).Assembly.Location), "DeviceStandIn.exe")
         Dim info As New ProcessStartInfo("socat", String.Format("pty,link={0},raw,echo=0 ""EXEC:mono {1} {2} {3} --log {4} {5}""", link, standin, mode, Readings, LogOf(port), extra)) With {.UseShellExecute = False}
         ' The stand-in needs no serial-line redirection.
         info.EnvironmentVariables.Remove("LD_PRELOAD")

@@ -7,7 +7,7 @@ Imports ZedGraph
 ''' </summary>
 Public Class GraphTests
 
-    Private Shared Sub Feed(ByVal w As MainWindow, ByVal device As Integer, ParamArray readings()() As Single)
+    Friend Shared Sub Feed(ByVal w As MainWindow, ByVal device As Integer, ParamArray readings()() As Single)
         w.analyzer_list(device).measurement_mode = True
         For Each values In readings
             w.display_data(values, device, 0)

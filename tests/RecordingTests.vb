@@ -51,7 +51,7 @@ Public Class RecordingTests
         Dim header = """Elapsed Time"",""Timestamp"",""HC"",""CO"",""CO2"",""O2"",""RPM"",""Pressure"",""Notes"""
         File.WriteAllLines(Path.Combine(folder, "Analyzer.csv"), {header, "0.5,""12/01/2026 09:00:01"",""310"",""1.5"",""13"",""2"",""2500"",""0"",""cold start""", "1.5,""12/01/2026 09:00:02"",""320"",""1.25"",""13"",""2"",""2400"",""0"","" """})
         File.WriteAllLines(Path.Combine(folder, "Barometer.csv"), {header, "0.5,""12/01/2026 09:00:01"",""0"",""0"",""0"",""0"",""0"",""761.25"","""""})
-        Using boxes As New MessageBoxes()
+        Using boxes As New Dialogs()
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
                        boxes.OnDialog = Sub() w.FolderBrowserDialog1.SelectedPath = folder

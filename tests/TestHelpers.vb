@@ -80,7 +80,7 @@ Public Module Ui
 
     ''' <summary>The shipped settings file back in place, then the main window built anew.</summary>
     Public Function FreshMainWindow(Optional ByVal edit_settings As Action(Of IniFile) = Nothing) As MainWindow
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pristine.ini"), MainWindow.settings_path, True)
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(Ui).Assembly.Location), "pristine.ini"), MainWindow.settings_path, True)
         If edit_settings IsNot Nothing Then edit_settings(New IniFile(MainWindow.settings_path))
         ClosePorts()
         Global.InfraView.My.MyProject.Forms.MainWindow = Nothing
@@ -93,16 +93,20 @@ Public Module Ui
 End Module
 
 ''' <summary>
-''' Answers the message boxes and common dialogs the program shows while it lives (on the UI
-''' thread): each message box's text is kept in Texts, and each is closed with Answer.
+''' Answers the modal windows the program shows while it lives (on the UI thread): a message
+''' box's text is kept in Texts; a form of the program goes to its handler in Handlers, by
+''' class name; the rest, message boxes and common dialogs (after OnDialog), close with Answer.
 ''' </summary>
-Public Class MessageBoxes
+Public Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
+    Public ReadOnly Handlers As New Dictionary(Of String, Action(Of Form))
     Public Answer As DialogResult = DialogResult.OK
-    ''' <summary>Runs before a common dialog (a folder or print choice) is answered.</summary>
     Public OnDialog As Action
+    ''' <summary>What a handler threw; Dispose throws it again.</summary>
+    Public Failure As Exception
+    Private ReadOnly handled As New HashSet(Of Form)
     Private WithEvents poll As System.Windows.Forms.Timer
 
     Public Sub New()
@@ -114,8 +118,27 @@ Public Class MessageBoxes
     End Sub
 
     Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
-        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.GetType().Name.EndsWith("Form")).ToList()
-            If box.GetType().Name = "MessageBoxForm" Then
+        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso Not handled.Contains(f)).ToList()
+            handled.Add(box)
+            ' A dialog shown again is answered again.
+            AddHandler box.VisibleChanged, Sub() If Not box.Visible Then handled.Remove(box)
+            Dim name = box.GetType().Name
+            If Handlers.ContainsKey(name) Then
+                ' Run from the message loop, not inside this tick, so that the boxes the handler
+                ' opens are answered by later ticks.
+                Dim handler = Handlers(name)
+                box.BeginInvoke(Sub()
+                                    Application.DoEvents()
+                                    Try
+                                        handler(box)
+                                    Catch ex As Exception
+                                        Failure = ex
+                                    End Try
+                                    ' A dialog its handler left open would hold the test.
+                                    If box.Visible Then box.Close()
+                                End Sub)
+                Continue For
+            ElseIf name = "MessageBoxForm" Then
                 Texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
             ElseIf OnDialog IsNot Nothing Then
                 OnDialog()
@@ -126,5 +149,6 @@ Public Class MessageBoxes
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Run(AddressOf poll.Dispose)
+        If Failure IsNot Nothing Then Throw New Exception("A dialog handler failed: " & Failure.Message, Failure)
     End Sub
 End Class

@@ -1,0 +1,167 @@
+Imports InfraView
+
+''' <summary>Tools > Configuration and the Summary tab's analyzer dialogs, through their own handlers.</summary>
+Public Class ConfigTests
+
+    Private Shared Function Forms() As Global.InfraView.My.MyProject.MyForms
+        Return Global.InfraView.My.MyProject.Forms
+    End Function
+
+    <Fact>
+    Public Sub UnitChangeConvertsValuesAndLimitsOnEveryAnalyzerAndBack()
+        Using dialogs As New Dialogs()
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       GraphTests.Feed(w, 0, {120, 0.5, 14, 1, 800, 0})
+                       Dim choose = Sub(unit As String)
+                                        dialogs.Handlers("config_app") = Sub(f)
+                                                                             Dim c = CType(f, config_app)
+                                                                             c.ListBox1.SelectedIndex = 1
+                                                                             c.cmb_disp_unit.Text = unit
+                                                                             c.editButton.PerformClick()
+                                                                         End Sub
+                                        w.ConfigurationToolStripMenuItem.PerformClick()
+                                    End Sub
+                       choose("PPM")
+                       Assert.Equal("PPM", g_measure_disp_units(1))
+                       Assert.Equal("5000000.00", g_alarm_max(1))
+                       ' Every analyzer's limit, not only the first one's.
+                       Assert.Equal(5000000.0F, w.analyzer_list(0).measurement("CO").alarm_max)
+                       Assert.Equal(5000000.0F, w.analyzer_list(1).measurement("CO").alarm_max)
+                       Assert.Equal(500000.0, w.measurement_tabs_panes(0)(1).CurveList(0).Points(0).Y, 1)
+                       Assert.Equal("500000.00", w.data_grids(0)(5, 1).Value)
+                       Assert.Equal("CO (PPM)", w.DataGridView1(0, 1).Value)
+                       ' Only CO's graph is relabelled.
+                       Assert.Equal("PPM", w.measurement_tabs_panes(0)(1).YAxis.Title.Text)
+                       Assert.Equal("PPM", w.measurement_tabs_panes(0)(0).YAxis.Title.Text)
+                       Assert.Equal("%", w.measurement_tabs_panes(0)(2).YAxis.Title.Text)
+                       Assert.Equal("PPM", w.my_ini.GetString("Measurements", "disp_units_2", ""))
+                       ' Back to the data unit.
+                       choose("%")
+                       Assert.Equal("5.00", g_alarm_max(1))
+                       Assert.Equal(5.0F, w.analyzer_list(1).measurement("CO").alarm_max, 3)
+                       Assert.Equal(0.5, w.measurement_tabs_panes(0)(1).CurveList(0).Points(0).Y, 3)
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PressureUnitsConvertAndCancelChangesNothing()
+        Using dialogs As New Dialogs()
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       dialogs.Handlers("config_app") = Sub(f)
+                                                            Dim c = CType(f, config_app)
+                                                            c.ListBox1.SelectedIndex = 5
+                                                            c.cmb_disp_unit.Text = "inHg"
+                                                            c.txt_update_speed.Text = "3"
+                                                            c.mycancelButton.PerformClick()
+                                                        End Sub
+                       w.ConfigurationToolStripMenuItem.PerformClick()
+                       Assert.Equal("mmHg", g_measure_disp_units(5))
+                       Assert.Equal(1.0, g_update_speed)
+                       Assert.Equal("1", w.my_ini.GetString("General", "update_sample_speed", ""))
+                       dialogs.Handlers("config_app") = Sub(f)
+                                                            Dim c = CType(f, config_app)
+                                                            Assert.Equal("1", c.txt_update_speed.Text)
+                                                            c.ListBox1.SelectedIndex = 5
+                                                            c.cmb_disp_unit.Text = "inHg"
+                                                            c.txt_update_speed.Text = "3"
+                                                            c.chk_statistics.CheckState = CheckState.Checked
+                                                            c.editButton.PerformClick()
+                                                        End Sub
+                       w.ConfigurationToolStripMenuItem.PerformClick()
+                       Assert.Equal(29.92, w.convert_disp_units(760, 5), 2)
+                       Assert.Equal(3.0, g_update_speed)
+                       Assert.Equal("3", w.my_ini.GetString("General", "update_sample_speed", ""))
+                       Assert.Equal("yes", w.my_ini.GetString("Statistics", "enabled", ""))
+                       Assert.True(w.data_grids(1).Columns.Contains("Avg"))
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddedAnalyzerGetsItsTabColumnAndSettings()
+        Using dialogs As New Dialogs()
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       dialogs.Handlers("add_new_analyzer") = Sub(f)
+                                                                  Dim a = CType(f, add_new_analyzer)
+                                                                  ' This machine names no port COMn; the dialog offers one.
+                                                                  a.ComboBox1.Items.Add("COM5")
+                                                                  a.ComboBox1.SelectedIndex = a.ComboBox1.Items.Count - 1
+                                                                  a.TextBox1.Text = "Analyzer"
+                                                                  a.editButton.PerformClick()
+                                                                  a.TextBox1.Text = "Bench 2"
+                                                                  a.editButton.PerformClick()
+                                                              End Sub
+                       Ui.Click(w.analyzerView, "Add An Analyzer")
+                       Assert.Contains("Analyzer names must be unique.  Another analyzer already has this name", dialogs.Texts)
+                       Assert.Equal("Bench 2", w.TabControl1.TabPages(3).Text)
+                       Assert.Equal("Bench 2", w.DataGridView1.Columns(3).Name)
+                       Assert.Equal(6, w.DataGridView1.RowCount)
+                       Assert.Equal(6, w.data_grids(2).RowCount)
+                       Assert.Equal(3, w.my_ini.GetInteger("Devices", "device_count", 0))
+                       Assert.Equal("Bench 2", w.my_ini.GetString("Devices", "name_3", ""))
+                       Assert.Equal("5", w.my_ini.GetString("Devices", "port_3", ""))
+                       Assert.Equal("no", w.my_ini.GetString("Devices", "barometer_3", ""))
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditRenamesTheTabAndColumnAndRefusesDuplicates()
+        Using dialogs As New Dialogs()
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       dialogs.Handlers("edit_analyzer") = Sub(f)
+                                                               Dim d = CType(f, edit_analyzer)
+                                                               d.lst_devices.SelectedIndex = 1
+                                                               d.txt_name.Text = "Analyzer"
+                                                               d.editButton.PerformClick()
+                                                               d.txt_name.Text = "Room"
+                                                               d.lst_measurements.SelectedIndex = 5
+                                                               d.txt_alarm_max.Text = "780"
+                                                               d.editButton.PerformClick()
+                                                           End Sub
+                       Ui.Click(w.analyzerView, "Edit An Analyzer")
+                       Assert.Equal({"Each analyzer must have a unique name."}, dialogs.Texts)
+                       Assert.Equal("Room", w.TabControl1.TabPages(2).Text)
+                       Assert.Equal("Room", w.DataGridView1.Columns(2).HeaderText)
+                       Assert.Equal("Room", w.my_ini.GetString("Devices", "name_2", ""))
+                       Assert.Equal(780.0F, w.analyzer_list(1).measurement("Pressure").alarm_max)
+                       Assert.Equal(780.0, Val(w.my_ini.GetString("Devices", "alarm_max_2_Pressure", "")))
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemovingTwoAtOnceKeepsTheOthers()
+        Using dialogs As New Dialogs()
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow(Sub(ini)
+                                                   ini.WriteInteger("Devices", "device_count", 3)
+                                                   ini.WriteString("Devices", "name_3", "Bench")
+                                                   ini.WriteString("Devices", "port_3", "5")
+                                                   ini.WriteString("Devices", "disabled_3_gases", "RPM,Pressure")
+                                               End Sub)
+                       dialogs.Handlers("remove_analyzer") = Sub(f)
+                                                                 Dim r = CType(f, remove_analyzer)
+                                                                 r.CheckedListBox1.SetItemChecked(0, True)
+                                                                 r.CheckedListBox1.SetItemChecked(1, True)
+                                                                 r.removeButton.PerformClick()
+                                                             End Sub
+                       Ui.Click(w.analyzerView, "Remove An Analyzer")
+                       Assert.Equal("Changes were successfully made to your configuration file and will appear next time you start the application", dialogs.Texts.Single())
+                       Assert.Equal(3, w.analyzer_list.Count)
+                       ' The next start.
+                       Dim settings = File.ReadAllText(MainWindow.settings_path)
+                       w = FreshMainWindow(Sub(ini) File.WriteAllText(ini.FileName, settings))
+                       Assert.Equal({"Bench"}, w.analyzer_list.Select(Function(a) CStr(a.name)).ToArray())
+                       Assert.Equal(4, w.data_grids(0).RowCount)
+                       Assert.Equal(5, g_device_ports.Single())
+                   End Sub)
+        End Using
+    End Sub
+
+End Class
