@@ -13,7 +13,12 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = My.Forms.MainWindow
+            ' "--inspection" starts the inspection form; a plain start, the analyzer window.
+            If Me.CommandLineArgs.Contains("--inspection") Then
+                Me.MainForm = My.Forms.frmApplication
+            Else
+                Me.MainForm = My.Forms.MainWindow
+            End If
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
