@@ -486,6 +486,7 @@ Public Class frmApplication
                 If testResult And tstPass Then
                     lblMessage.Text = "Test PASSED"
                 Else : lblMessage.Text = "Test FAILED"
+                    message_button = "Test Failed"
                 End If
 
                 MsgBox(message_button)
@@ -783,8 +784,8 @@ Public Class frmApplication
     End Sub
 
     ''' <summary>
-    ''' Builds the schema and seeds limits only when the database file is absent. An existing file
-    ''' is used as it is.
+    ''' Builds the schema and seeds limits only when the database file is absent or empty. An
+    ''' existing file with content is used as it is.
     ''' </summary>
     Private Sub CreateDB()
         Dim sql As String
@@ -800,8 +801,8 @@ Public Class frmApplication
         Directory.SetCurrentDirectory("InfraView")
 
         ' Checked before Open, because opening a missing SQLite file creates an empty one, after
-        ' which the file would always exist.
-        bExists = File.Exists(DBfilename)
+        ' which the file would always exist. An empty file, left by an earlier open, counts as none.
+        bExists = File.Exists(DBfilename) AndAlso New FileInfo(DBfilename).Length > 0
         mySQLdb.ConnectionString = "Data Source=" + DBfilename + ";"
 
         mySQLdb.Open()
