@@ -33,7 +33,7 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
     Public Class PrintForm
         Inherits Component
 
-        Private m_settings As New PrinterSettings
+        Private m_settings As New PrinterSettingsStandIn
 
         Public Sub New()
         End Sub
@@ -48,11 +48,11 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
         Public Property PrintAction As PrintAction = PrintAction.PrintToPrinter
 
         ''' <summary>Assigning Nothing (no saved settings) keeps the current settings.</summary>
-        Public Property PrinterSettings As PrinterSettings
+        Public Property PrinterSettings As PrinterSettingsStandIn
             Get
                 Return m_settings
             End Get
-            Set(ByVal value As PrinterSettings)
+            Set(ByVal value As PrinterSettingsStandIn)
                 If value IsNot Nothing Then m_settings = value
             End Set
         End Property
@@ -83,6 +83,25 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
                 image.Save(file_name, ImageFormat.Png)
             End Using
         End Sub
+    End Class
+
+    ''' <summary>
+    ''' The stand-in printer's settings, which PrintForm keeps: Mono's PrinterSettings throws on its
+    ''' page settings while no printer is installed, as here.
+    ''' </summary>
+    Public Class PrinterSettingsStandIn
+        Public Property PrinterName As String = ""
+        Public ReadOnly Property DefaultPageSettings As New PageSettingsStandIn
+
+        ''' <summary>The designers assign saved settings (none here) as a PrinterSettings.</summary>
+        Public Shared Widening Operator CType(ByVal settings As PrinterSettings) As PrinterSettingsStandIn
+            Return If(settings Is Nothing, Nothing, New PrinterSettingsStandIn With {.PrinterName = settings.PrinterName})
+        End Operator
+    End Class
+
+    Public Class PageSettingsStandIn
+        Public Property Landscape As Boolean
+        Public ReadOnly Property Margins As New Margins
     End Class
 
 End Namespace
