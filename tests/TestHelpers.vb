@@ -47,6 +47,31 @@ Public Module Ui
         Return condition()
     End Function
 
+    ''' <summary>
+    ''' Runs body while a timer answers each modal dialog that it opens (message box, input box,
+    ''' print dialog): types answer into an input box and presses the default button. Returns the
+    ''' messages and other dialogs' titles in order. each_tick, if given, runs at each tick first.
+    ''' </summary>
+    Public Function Answering(ByVal body As Action, Optional ByVal answer As String = "", Optional ByVal each_tick As Action = Nothing) As List(Of String)
+        Dim said As New List(Of String)
+        Using t As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   If each_tick IsNot Nothing Then each_tick()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                       said.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                                       If f.GetType() Is GetType(Form) Then f.Controls.OfType(Of TextBox).Single().Text = answer
+                                       f.AcceptButton.PerformClick()
+                                   Next
+                                   t.Start()
+                               End Sub
+            t.Start()
+            body()
+        End Using
+        Return said
+    End Function
+
     ''' <summary>Clears what INILoader.Load appends to, so the next load starts empty.</summary>
     Public Sub ResetGlobals()
         For Each list As IList In New IList() {g_measure_list, g_measure_types, g_measure_data_types, g_measure_data_units, g_measure_disp_units, g_measure_disp_precision, g_measure_colors, g_formatings, g_alarm_min, g_alarm_max, g_device_ports, g_fullscale_max, g_fullscale_min, g_default_fullscale_max, g_default_fullscale_min}
