@@ -10,6 +10,7 @@ Namespace Stubs
     Public Class PolledSerialPort
         Inherits SerialPort
 
+        ' Close disposes the port, which opens again afterwards: the poll is not disposed with it.
         Private WithEvents poll As New Timer With {.Interval = 20}
         Private m_threshold As Integer = 1
 
@@ -40,11 +41,6 @@ Namespace Stubs
             Finally
                 poll.Start()
             End Try
-        End Sub
-
-        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            If disposing Then poll.Dispose()
-            MyBase.Dispose(disposing)
         End Sub
     End Class
 
