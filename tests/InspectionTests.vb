@@ -157,30 +157,22 @@ Public Class InspectionTests
     End Sub
 
     <Fact>
-    Public Sub StartTestJudges2500RpmThenIdle()
+    Public Sub StartTestJudges2500RpmThenIdleAndStopTestAbortsTheNext()
         Using devices As New Devices("120 0.5 14.2 1.1 2500 760")
             devices.Start(3, "analyzer")
             Ui.Run(Sub()
-                       FreshMainWindow()
+                       Dim w = FreshMainWindow()
                        Dim f = Customer()
                        ' Model year 2000 is judged by the 2500 row: HC 350, CO 2.5.
                        Dim said = Answering(Sub() Run(f, "btnStartMeasure_Click"), each_tick:=Sub() If f.lblMessage.Text.Contains("Idle") Then File.WriteAllText(devices.Readings, "400 0.5 14.2 1.1 900 760"))
                        Assert.Equal({"Please set the transmission to PARK.", "Test Failed"}, said)
                        Assert.Equal({"120", "400", "PASS", "FAIL", "Test FAILED"}, {f.txtHC.Text, f.txtIdleHC.Text, f.lbl2500Result.Text, f.lblIdleResult.Text, f.lblMessage.Text})
                        Assert.Equal({"2500", "900"}, {f.txtRPM.Text, f.txtIdleRPM.Text})
-                   End Sub)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub StopTestAbortsAndStopsMeasuring()
-        Using devices As New Devices("120 0.5 14.2 1.1 800 760")
-            devices.Start(3, "analyzer")
-            Ui.Run(Sub()
-                       Dim w = FreshMainWindow()
-                       Dim f = Customer()
-                       Answering(Sub() Run(f, "btnStartMeasure_Click"), each_tick:=Sub() If f.lblMessage.Text.Contains("2500") Then Run(f, "btnStartMeasure_Click"))
-                       Assert.Equal({"Test Aborted", "Start Test"}, {f.lblMessage.Text, f.btnStartMeasure.Text})
+                       ' The next test gets readings; Stop Test ends it once they show, or after 10 s.
+                       File.WriteAllText(devices.Readings, "130 0.5 14.2 1.1 900 760")
+                       Dim deadline = Date.Now.AddSeconds(10)
+                       Answering(Sub() Run(f, "btnStartMeasure_Click"), each_tick:=Sub() If f.lblMessage.Text.Contains("2500") AndAlso (CStr(w.DataGridView1(1, 0).Value) = "130" OrElse Date.Now > deadline) Then Run(f, "btnStartMeasure_Click"))
+                       Assert.Equal({"130", "Test Aborted", "Start Test"}, {CStr(w.DataGridView1(1, 0).Value), f.lblMessage.Text, f.btnStartMeasure.Text})
                        Assert.False(CBool(w.analyzer_list(0).measurement_mode))
                    End Sub)
         End Using
