@@ -152,7 +152,7 @@ Public Class ConfigTests
                                                                  r.removeButton.PerformClick()
                                                              End Sub
                        Ui.Click(w.analyzerView, "Remove An Analyzer")
-                       Assert.Equal("Changes were successfully made to your configuration file and will appear next time you start the application", dialogs.Texts.Single())
+                       Assert.Contains("Changes were successfully made to your configuration file and will appear next time you start the application", dialogs.Texts)
                        Assert.Equal(3, w.analyzer_list.Count)
                        ' The next start.
                        Dim settings = File.ReadAllText(MainWindow.settings_path)

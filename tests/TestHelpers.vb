@@ -93,9 +93,10 @@ Public Module Ui
 End Module
 
 ''' <summary>
-''' Answers the modal windows the program shows while it lives (on the UI thread): a message
-''' box's text is kept in Texts; a form of the program goes to its handler in Handlers, by
-''' class name; the rest, message boxes and common dialogs (after OnDialog), close with Answer.
+''' Answers the modal windows the program shows while it lives (on the UI thread): a form of the
+''' program goes to its handler in Handlers, by class name; the rest, message boxes, input boxes
+''' and common dialogs (after OnDialog), are answered with Answer, their texts or titles kept in
+''' Texts.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
@@ -104,6 +105,10 @@ Public Class Dialogs
     Public ReadOnly Handlers As New Dictionary(Of String, Action(Of Form))
     Public Answer As DialogResult = DialogResult.OK
     Public OnDialog As Action
+    ''' <summary>Typed into an input box before it is answered.</summary>
+    Public Input As String = ""
+    ''' <summary>Runs at each tick, before the dialogs are answered.</summary>
+    Public OnTick As Action
     ''' <summary>What a handler threw; Dispose throws it again.</summary>
     Public Failure As Exception
     Private ReadOnly handled As New HashSet(Of Form)
@@ -118,6 +123,7 @@ Public Class Dialogs
     End Sub
 
     Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
+        If OnTick IsNot Nothing Then OnTick()
         For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso Not handled.Contains(f)).ToList()
             handled.Add(box)
             ' A dialog shown again is answered again.
@@ -140,10 +146,16 @@ Public Class Dialogs
                 Continue For
             ElseIf name = "MessageBoxForm" Then
                 Texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
-            ElseIf OnDialog IsNot Nothing Then
-                OnDialog()
+            Else
+                Texts.Add(box.Text)
+                If box.GetType() Is GetType(Form) Then box.Controls.OfType(Of TextBox).Single().Text = Input
+                If OnDialog IsNot Nothing Then OnDialog()
             End If
-            box.DialogResult = Answer
+            If Answer = DialogResult.OK AndAlso box.AcceptButton IsNot Nothing Then
+                box.AcceptButton.PerformClick()
+            Else
+                box.DialogResult = Answer
+            End If
         Next
     End Sub
 
