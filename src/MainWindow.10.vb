@@ -183,7 +183,7 @@ Partial Public Class MainWindow
         Or (dialog_result = Windows.Forms.DialogResult.Yes) Then
 
             Dim found_printer = False
-            For i = 0 To Printers.Count
+            For i = 0 To Printers.Count - 1
                 If Printers(i).DeviceName = frmCustomer.PrintDialog1.PrinterSettings.PrinterName Then
                     found_printer = True
                     the_printer_name = Printers(i).DeviceName

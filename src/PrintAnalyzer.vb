@@ -137,7 +137,7 @@ Module PrintAnalyzer
 
             Dim Is_Printer_On As Boolean = False    'assume not available
 
-            For i As Integer = 0 To (Printers.Count)
+            For i As Integer = 0 To (Printers.Count - 1)
                 If Printers.Item(i).DeviceName = .PrintDialog1.PrinterSettings.PrinterName Then
                     Is_Printer_On = True
                     prt = Printers(i)
@@ -198,13 +198,13 @@ FoundError:
                 ' in from the edge.
                 prt.CurrentX = (prt.ScaleWidth / 2) : prt.ScaleLeft = -1
                 prt.CurrentX = 0
-                prt.Print(GetSetting(My.Application.Info.Title, "Owner", "Name", ""))
+                prt.Print(GetSetting(My.Application.Info.Title, "owner_info", "owner_name", ""))
                 prt.CurrentX = 0
-                prt.Print(GetSetting(My.Application.Info.Title, "Owner", "Address1", ""))
-                prt.Print(GetSetting(My.Application.Info.Title, "Owner", "Address2", ""))
-                prt.Print(GetSetting(My.Application.Info.Title, "Owner", "Address3", ""))
+                prt.Print(GetSetting(My.Application.Info.Title, "owner_info", "owner_addr1", ""))
+                prt.Print(GetSetting(My.Application.Info.Title, "owner_info", "owner_addr2", ""))
+                prt.Print(GetSetting(My.Application.Info.Title, "owner_info", "owner_addr3", ""))
                 prt.CurrentX = 0
-                prt.Print(GetSetting(My.Application.Info.Title, "Owner", "Phone", ""))
+                prt.Print(GetSetting(My.Application.Info.Title, "owner_info", "owner_phone", ""))
 
                 prt.Print(" ")
                 prt.CurrentX = 0

@@ -58,29 +58,35 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
         End Property
 
         ''' <summary>
-        ''' Takes the form's image from the screen (Mono's DrawToBitmap paints only the form's
-        ''' background), turned to the page's orientation, and writes it as a PNG: to
-        ''' PrintFileName when printing to a file, else to the printer folder.
+        ''' Prints the form as it is on screen (taken from the screen: Mono's DrawToBitmap paints only
+        ''' the form's background) on a letter page at 100 dots an inch, in the page settings'
+        ''' orientation, inside their margins and made smaller to fit. The page is written as a PNG:
+        ''' to PrintFileName when printing to a file, else to the printer folder.
         ''' </summary>
         Public Sub Print()
             If Form Is Nothing Then Return
             Form.Refresh()
             Application.DoEvents()
             Dim bounds As Rectangle = Form.RectangleToScreen(Form.ClientRectangle)
-            Using image As New Bitmap(Math.Max(1, bounds.Width), Math.Max(1, bounds.Height))
+            Dim page = m_settings.DefaultPageSettings
+            Using image As New Bitmap(Math.Max(1, bounds.Width), Math.Max(1, bounds.Height)), sheet As New Bitmap(If(page.Landscape, 1100, 850), If(page.Landscape, 850, 1100))
                 Using g As Graphics = Graphics.FromImage(image)
                     g.CopyFromScreen(bounds.Location, Point.Empty, bounds.Size)
                 End Using
-                If m_settings.DefaultPageSettings.Landscape <> (image.Width > image.Height) Then
-                    image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-                End If
+                Using g As Graphics = Graphics.FromImage(sheet)
+                    g.Clear(Color.White)
+                    Dim margins = page.Margins
+                    Dim area As New Rectangle(margins.Left, margins.Top, sheet.Width - margins.Left - margins.Right, sheet.Height - margins.Top - margins.Bottom)
+                    Dim scale As Double = Math.Min(1, Math.Min(area.Width / image.Width, area.Height / image.Height))
+                    g.DrawImage(image, area.X, area.Y, CInt(image.Width * scale), CInt(image.Height * scale))
+                End Using
                 Dim file_name As String
                 If PrintAction = PrintAction.PrintToFile AndAlso Not String.IsNullOrEmpty(PrintFileName) Then
                     file_name = PrintFileName
                 Else
                     file_name = NextJobFile(DocumentName, ".png")
                 End If
-                image.Save(file_name, ImageFormat.Png)
+                sheet.Save(file_name, ImageFormat.Png)
             End Using
         End Sub
     End Class

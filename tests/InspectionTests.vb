@@ -149,7 +149,7 @@ Public Class InspectionTests
                    Assert.Equal({"Sara", "120", "90", "PASS"}, {report.txtOwnerName.Text, report.txtHCa.Text, report.txtHCb.Text, report.txtResulta.Text})
                    Dim written = Directory.GetFiles(printer, "*.png").Except(before).Single()
                    Using image As New Drawing.Bitmap(written)
-                       Assert.Equal(report.ClientSize.Height, image.Height)
+                       Assert.Equal(New Size(850, 1100), image.Size)
                    End Using
                End Sub)
     End Sub
