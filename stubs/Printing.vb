@@ -70,8 +70,10 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
             Dim bounds As Rectangle = Form.RectangleToScreen(Form.ClientRectangle)
             Dim page = m_settings.DefaultPageSettings
             Using image As New Bitmap(Math.Max(1, bounds.Width), Math.Max(1, bounds.Height)), sheet As New Bitmap(If(page.Landscape, 1100, 850), If(page.Landscape, 850, 1100))
+                ' Only the part of the form that is on the screen can be taken.
+                Dim shown As Rectangle = Rectangle.Intersect(bounds, Screen.FromControl(Form).Bounds)
                 Using g As Graphics = Graphics.FromImage(image)
-                    g.CopyFromScreen(bounds.Location, Point.Empty, bounds.Size)
+                    If Not shown.IsEmpty Then g.CopyFromScreen(shown.Location, New Point(shown.X - bounds.X, shown.Y - bounds.Y), shown.Size)
                 End Using
                 Using g As Graphics = Graphics.FromImage(sheet)
                     g.Clear(Color.White)

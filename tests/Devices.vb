@@ -41,7 +41,6 @@ Public Class Devices
         For Each p In processes
             Try
                 p.Kill()
-                p.WaitForExit(2000)
             Catch ex As InvalidOperationException
             End Try
         Next
@@ -118,7 +117,6 @@ Public Class PtyPeer
         End SyncLock
         Try
             socat.Kill()
-            socat.WaitForExit(2000)
         Catch ex As InvalidOperationException
         End Try
     End Sub
