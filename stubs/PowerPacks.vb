@@ -8,7 +8,6 @@ Namespace Microsoft.VisualBasic.PowerPacks
         Inherits Component
         Public Property Name As String
         Public Property BorderWidth As Integer = 1
-        Public Property BorderColor As Color = SystemColors.WindowText
         Public MustOverride Sub Draw(ByVal g As Graphics)
     End Class
 
@@ -18,7 +17,7 @@ Namespace Microsoft.VisualBasic.PowerPacks
         Public Property Size As Size
 
         Public Overrides Sub Draw(ByVal g As Graphics)
-            Using pen As New Pen(BorderColor, BorderWidth)
+            Using pen As New Pen(SystemColors.WindowText, BorderWidth)
                 g.DrawRectangle(pen, New Rectangle(Location, Size))
             End Using
         End Sub

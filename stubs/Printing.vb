@@ -1,7 +1,7 @@
 ' Stand-in for the printing part of Microsoft.VisualBasic.PowerPacks (PrintForm and the VB6
 ' Printer), which is not on this machine. The printer itself is a device: this stand-in printer
-' writes each job to a file in PrinterFolder (Documents/InfraView/Printer): an image (PNG) of the
-' form for PrintForm, the text for Printer.
+' writes each job to a file in PrinterFolder (Documents/InfraView/Printer): a PNG of the page with
+' the form for PrintForm, the text for Printer.
 Imports System.ComponentModel
 Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
@@ -123,7 +123,6 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
     Public Class Printer
         Private lines As New List(Of String)
         Private current_line As Text.StringBuilder
-        Private m_scale_mode As Integer = 1
 
         Public Property DeviceName As String = New PrinterSettings().PrinterName
         Public Property CurrentX As Single
@@ -134,18 +133,11 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
         Public Property FontItalic As Boolean
 
         ''' <summary>1 twips, 5 inches; the page is 8.5 inches wide.</summary>
-        Public Property ScaleMode As Integer
-            Get
-                Return m_scale_mode
-            End Get
-            Set(ByVal value As Integer)
-                m_scale_mode = value
-            End Set
-        End Property
+        Public Property ScaleMode As Integer = 1
 
         Private ReadOnly Property units_per_inch As Single
             Get
-                Return If(m_scale_mode = 5, 1, 1440)
+                Return If(ScaleMode = 5, 1, 1440)
             End Get
         End Property
 
