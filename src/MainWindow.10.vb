@@ -141,9 +141,9 @@ Partial Public Class MainWindow
             playback_files_open.Add(File.Exists(file_name))
             If playback_files_open(j) Then
                 ' The first row's timestamp starts the playback clock.
-                Dim first_row As String = File.ReadLines(file_name).Skip(1).FirstOrDefault()
+                Dim first_row() As String = (File.ReadLines(file_name).Skip(1).FirstOrDefault() & "").Split(","c)
                 Dim first_time As Date
-                If first_row IsNot Nothing AndAlso first_row.Split(","c).Length > 1 AndAlso Date.TryParse(first_row.Split(","c)(1).Trim(Chr(34)), first_time) Then
+                If first_row.Length > 1 AndAlso Date.TryParse(first_row(1).Trim(Chr(34)), first_time) Then
                     If first_time < earliest Then earliest = first_time
                 End If
                 FileOpen(j + 2, file_name, OpenMode.Input)
