@@ -23,18 +23,24 @@ Public Class Devices
     ''' <summary>Starts a stand-in on COMn and waits for its link.</summary>
     Public Sub Start(ByVal port As Integer, ByVal mode As String, Optional ByVal extra As String = "")
         Dim link = Path.Combine(Folder, "COM" & port)
-        File.Delete(link)
         File.Delete(LogOf(port))
         Dim standin = Path.Combine(Path.GetDirectoryName(GetType(Ui).Assembly.Location), "DeviceStandIn.exe")
-        Dim info As New ProcessStartInfo("socat", String.Format("pty,link={0},raw,echo=0 ""EXEC:mono {1} {2} {3} --log {4} {5}""", link, standin, mode, Readings, LogOf(port), extra)) With {.UseShellExecute = False}
-        ' The stand-in needs no serial-line redirection.
+        processes.Add(Socat(link, String.Format("""EXEC:mono {0} {1} {2} --log {3} {4}""", standin, mode, Readings, LogOf(port), extra), False))
+    End Sub
+
+    ''' <summary>Starts socat between a pseudo-terminal linked at link and other, and waits for the link.</summary>
+    Friend Shared Function Socat(ByVal link As String, ByVal other As String, ByVal redirect As Boolean) As Process
+        File.Delete(link)
+        Dim info As New ProcessStartInfo("socat", String.Format("pty,link={0},raw,echo=0 {1}", link, other)) With {.UseShellExecute = False, .RedirectStandardInput = redirect, .RedirectStandardOutput = redirect}
+        ' socat and the stand-in need no serial-line redirection.
         info.EnvironmentVariables.Remove("LD_PRELOAD")
-        processes.Add(Process.Start(info))
+        Dim started = Process.Start(info)
         Dim deadline = Date.Now.AddSeconds(10)
         While Not File.Exists(link) AndAlso Date.Now < deadline
             Threading.Thread.Sleep(50)
         End While
-    End Sub
+        Return started
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.ClosePorts()
@@ -61,15 +67,7 @@ Public Class PtyPeer
     Private running As Boolean = True
 
     Public Sub New(ByVal port As Integer)
-        Dim link = Path.Combine(Environment.GetEnvironmentVariable("INFRAVIEW_SERIAL_DIR"), "COM" & port)
-        File.Delete(link)
-        Dim info As New ProcessStartInfo("socat", String.Format("pty,link={0},raw,echo=0 STDIO", link)) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
-        info.EnvironmentVariables.Remove("LD_PRELOAD")
-        socat = Process.Start(info)
-        Dim deadline = Date.Now.AddSeconds(10)
-        While Not File.Exists(link) AndAlso Date.Now < deadline
-            Threading.Thread.Sleep(50)
-        End While
+        socat = Devices.Socat(Path.Combine(Environment.GetEnvironmentVariable("INFRAVIEW_SERIAL_DIR"), "COM" & port), "STDIO", True)
         Dim reader As New Threading.Thread(Sub()
                                                Dim buffer(255) As Byte
                                                Dim n As Integer
