@@ -22,7 +22,8 @@ Module GlobalConfig
     Public g_default_fullscale_min As New List(Of List(Of Object))
 
     Public g_user_window As Integer
-    Public g_stat_began As Integer
+    ' The statistics window's first point, one per device.
+    Public g_stat_began As New List(Of Integer)
     Public g_time_period As Double
     Public g_update_speed As Double
     Public g_device_record_speed As Double

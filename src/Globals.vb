@@ -31,6 +31,7 @@ Module Globals
             ContDataOffset(i) = 4 * i
         Next
         startRecordInterval = Enumerable.Repeat(Date.MinValue, g_device_ports.Count).ToList()
+        g_stat_began = Enumerable.Repeat(0, g_device_ports.Count).ToList()
         DataPackets = 0
         Num_raw_data = 0
         playbackindex = 0

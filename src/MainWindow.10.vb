@@ -270,6 +270,7 @@ Partial Public Class MainWindow
         ' add a port for the new device
         g_device_ports.Add(port)
         startRecordInterval.Add(Date.MinValue)
+        g_stat_began.Add(0)
 
         Dim enables_ As New List(Of Integer)
         For j As Integer = 0 To g_measure_list.Count - 1

@@ -58,8 +58,8 @@ Partial Public Class MainWindow
             Next
         Next
         GlobalConfig.g_stats_enabled = True
-        ' g_stat_began is reset on every enable and left alone on disable.
-        GlobalConfig.g_stat_began = 0
+        ' Each device's g_stat_began is reset on every enable and left alone on disable.
+        GlobalConfig.g_stat_began = Enumerable.Repeat(0, g_device_ports.Count).ToList()
 
     End Sub
 

@@ -233,10 +233,10 @@ Partial Public Class MainWindow
                             Dim running_total As Double = 0
                             Dim the_avg As Double
 
-                            ' Statistics cover the main curve from g_stat_began to its end. The
+                            ' Statistics cover the main curve from this device's g_stat_began to its end. The
                             ' current value is not included yet, because it is added to the main
                             ' curve further down.
-                            For cc = g_stat_began To points.Count - 1
+                            For cc = g_stat_began(cur) To points.Count - 1
                                 running_total += points(cc).Y
 
                                 If points(cc).Y < stat_min_val Then
@@ -250,16 +250,16 @@ Partial Public Class MainWindow
                             Next
 
                             ' With no points the average is 0. With one point it is that point's
-                            ' Y, whatever g_stat_began is.
+                            ' Y, whatever g_stat_began(cur) is.
                             If (points.Count <= 0) Then
                                 the_avg = 0
                             ElseIf points.Count = 1 Then
                                 the_avg = points(0).Y
                             Else
-                                ' With 50 points and g_stat_began = 20, the 30 points from index
-                                ' 20 to 49 are summed and divided by 30. When g_stat_began is 0,
+                                ' With 50 points and g_stat_began(cur) = 20, the 30 points from index
+                                ' 20 to 49 are summed and divided by 30. When g_stat_began(cur) is 0,
                                 ' the divisor is simply the point count.
-                                the_avg = running_total / Math.Min(points.Count - g_stat_began, points.Count)
+                                the_avg = running_total / Math.Min(points.Count - g_stat_began(cur), points.Count)
                             End If
 
                             lst.Add(item_time, CType(the_avg, Double))
@@ -355,10 +355,9 @@ Partial Public Class MainWindow
 
                 ' This slides the statistics window forward and never back. For example, 120
                 ' points with g_time_period = 100 and g_update_speed = 1 gives a start of 120 - 99
-                ' = 21. The same g_stat_began is shared by every instrument and measurement in
-                ' this loop.
-                If measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed * 1) >= g_stat_began Then
-                    g_stat_began = measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed * 1)
+                ' = 21. Each device has its own g_stat_began, shared by its measurements.
+                If measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed * 1) >= g_stat_began(cur) Then
+                    g_stat_began(cur) = measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed * 1)
                 End If
 
             End If

@@ -283,7 +283,7 @@ FoundError:
                             If MainWindow.DataGridView1.Item(j + 1, k).Value Is Nothing Then
                                 prt.Print(SPC(6), "= " + g_measure_disp_units.Item(k))
                             Else
-                                Dim total As Single = MainWindow.DataGridView1.Item(j + 1, k).Value
+                                Dim total As Single = Split(MainWindow.DataGridView1.Item(j + 1, k).Value, " / ")(0)
                                 Dim str As String = total.ToString(alist.Item(j).measurement(g_measure_list.Item(k)).Format)
                                 prt.Print(SPC(6), "= " & str & " " & g_measure_disp_units.Item(k))   'J + 1 as skipping col 0
                             End If

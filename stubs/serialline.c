@@ -5,18 +5,26 @@
  *   links each device stand-in's pseudo-terminal.
  * - A pseudo-terminal has no modem lines; Mono asks for them when it opens a port. Those
  *   requests are answered as if the lines were there.
+ * - Windows returns at once from a read of no bytes; Mono first waits for a byte to arrive. The
+ *   program reads only the bytes already waiting, so a port's wait for input returns at once:
+ *   a read of none gives 0, and a read of some finds them there.
  * Build: gcc -shared -fPIC -o serialline.so serialline.c -ldl
  */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
 #include <fcntl.h>
+#include <poll.h>
 #include <stdarg.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
 #include <sys/ioctl.h>
 #include <termios.h>
+#include <unistd.h>
+
+/* The descriptors of the open ports. */
+static char is_port[4096];
 
 /* "COM" followed by digits only: the path of the device in the stand-ins' folder. */
 static const char *device_path(const char *path, char *buffer, size_t size)
@@ -31,10 +39,13 @@ static const char *device_path(const char *path, char *buffer, size_t size)
     return buffer;
 }
 
-static int real_open(const char *name, const char *path, int flags, mode_t mode)
+static int real_open(const char *name, const char *given, const char *path, int flags, mode_t mode)
 {
     int (*next)(const char *, int, ...) = (int (*)(const char *, int, ...))dlsym(RTLD_NEXT, name);
-    return next(path, flags, mode);
+    int fd = next(path, flags, mode);
+    if (fd >= 0 && fd < (int)sizeof is_port)
+        is_port[fd] = path != given;
+    return fd;
 }
 
 #define OPEN_WRAPPER(name)                                          \
@@ -48,7 +59,7 @@ static int real_open(const char *name, const char *path, int flags, mode_t mode)
             mode = va_arg(args, mode_t);                            \
             va_end(args);                                           \
         }                                                           \
-        return real_open(#name, device_path(path, buffer, sizeof buffer), flags, mode); \
+        return real_open(#name, path, device_path(path, buffer, sizeof buffer), flags, mode); \
     }
 
 OPEN_WRAPPER(open)
@@ -57,7 +68,7 @@ OPEN_WRAPPER(open64)
 int __open_2(const char *path, int flags)
 {
     char buffer[4096];
-    return real_open("open", device_path(path, buffer, sizeof buffer), flags, 0);
+    return real_open("open", path, device_path(path, buffer, sizeof buffer), flags, 0);
 }
 
 int ioctl(int fd, unsigned long request, ...)
@@ -77,4 +88,27 @@ int ioctl(int fd, unsigned long request, ...)
         return 0;
     }
     return result;
+}
+
+int poll(struct pollfd *fds, nfds_t count, int timeout)
+{
+    static int (*next)(struct pollfd *, nfds_t, int);
+    if (next == NULL)
+        next = (int (*)(struct pollfd *, nfds_t, int))dlsym(RTLD_NEXT, "poll");
+    if (count == 1 && fds[0].fd >= 0 && fds[0].fd < (int)sizeof is_port && is_port[fds[0].fd] &&
+        (fds[0].events & POLLIN)) {
+        fds[0].revents = POLLIN;
+        return 1;
+    }
+    return next(fds, count, timeout);
+}
+
+int close(int fd)
+{
+    static int (*next)(int);
+    if (next == NULL)
+        next = (int (*)(int))dlsym(RTLD_NEXT, "close");
+    if (fd >= 0 && fd < (int)sizeof is_port)
+        is_port[fd] = 0;
+    return next(fd);
 }

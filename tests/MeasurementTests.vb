@@ -43,10 +43,44 @@ Public Class MeasurementTests
                        Activate(w, 1, "Measurement Mode")
                        Assert.True(WaitUntil(Function() CStr(w.data_grids(1)(1, 0).Value) = "755.50", 10), "no pressure in the device grid")
                        Assert.Equal("755.50", w.DataGridView1(2, w.summary_dict("Pressure")).Value)
+                       ' The program polls: each "P" it sends brings one record, one point on the graph.
+                       Dim points = w.measurement_tabs_graphs(1)(0).GraphPane.CurveList(0).Points
+                       Assert.True(WaitUntil(Function() points.Count >= 4, 15))
                        Activate(w, 1, "Measurement Mode")
                        Assert.Equal("Start Measurement Mode", w.list_views(1).Items("Measurement Mode").Text)
+                       Dim polls = File.ReadAllLines(devices.LogOf(4)).Count(Function(l) l.EndsWith(" P"))
+                       Assert.InRange(points.Count, polls - 1, polls)
                    End Sub)
             Assert.True(WaitUntil(Function() File.ReadAllText(devices.LogOf(4)).Trim().EndsWith("-"), 5), "no stop sent")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BothDevicesMeasuringKeepTheirOwnStatistics()
+        Using devices As New Devices("500 4 14.2 1.1 800 755.5")
+            devices.Start(3, "analyzer")
+            devices.Start(4, "barometer")
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow(Sub(ini)
+                                                   ini.WriteString("Statistics", "enabled", "yes")
+                                                   ini.WriteString("Statistics", "time_period", "3")
+                                               End Sub)
+                       ' The barometer starts first, so its statistics window is ahead of the analyzer's.
+                       Activate(w, 1, "Measurement Mode")
+                       Dim pressure = w.measurement_tabs_graphs(1)(0).GraphPane.CurveList(0).Points
+                       Assert.True(WaitUntil(Function() pressure.Count >= 5, 15))
+                       Activate(w, 0, "Measurement Mode")
+                       Dim hc = w.measurement_tabs_graphs(0)(0).GraphPane.CurveList(0).Points
+                       Assert.True(WaitUntil(Function() hc.Count >= 3, 15))
+                       Assert.Equal("500", w.data_grids(0)("Avg", 0).Value)
+                       Assert.Equal("500", w.data_grids(0)("Statistical Max", 0).Value)
+                       Assert.Equal("500", w.data_grids(0)("Statistical Min", 0).Value)
+                       Assert.Equal("4.00", w.data_grids(0)("Avg", 1).Value)
+                       Assert.Equal("500 / 500", w.DataGridView1(1, 0).Value)
+                       Assert.Equal("755.50", w.data_grids(1)("Avg", 0).Value)
+                       Activate(w, 0, "Measurement Mode")
+                       Activate(w, 1, "Measurement Mode")
+                   End Sub)
         End Using
     End Sub
 

@@ -29,7 +29,8 @@ Public Class PrintTests
         SaveSetting(Global.InfraView.My.MyProject.Application.Info.Title, "owner_info", "owner_name", "Ridge Garage")
         Using dialogs As New Dialogs()
             Ui.Run(Sub()
-                       Dim w = FreshMainWindow()
+                       ' With statistics on, the summary cells the report reads hold "value / mean".
+                       Dim w = FreshMainWindow(Sub(ini) ini.WriteString("Statistics", "enabled", "yes"))
                        GraphTests.Feed(w, 0, {120, 0.5, 14, 1, 800, 0})
                        dialogs.Handlers("frmCustomer") = Sub(f)
                                                              Dim c = CType(f, frmCustomer)

@@ -7,8 +7,9 @@
 ' The readings file holds numbers in the settings' measurement order (HC CO CO2 O2 RPM Pressure
 ' as shipped), separated by spaces, commas or new lines; it is read again before each reading is
 ' sent, so it can be edited while the stand-in runs. The analyzer sends every value; the
-' barometer sends the last one, the pressure. --version sets the analyzer's version text, --log
-' names a file where the stand-in notes each command it receives, with the span values.
+' barometer answers each "P" with one record of the last one, the pressure. --version sets the
+' analyzer's version text, --log names a file where the stand-in notes each command it receives,
+' with the span values.
 Imports System.Globalization
 Imports System.Text
 
@@ -29,7 +30,7 @@ Module Program
     Private link_open As Boolean
     Private send_number As Integer
     Private receive_number As Integer
-    ' Continuous data (analyzer) or periodic records (barometer): when the next one is due.
+    ' Continuous data (analyzer) or the record a "P" asked for (barometer): when it is due.
     Private data_period As Double
     Private next_data As Date = Date.MaxValue
 
@@ -258,7 +259,7 @@ Module Program
 
 #Region "Barometer"
 
-    ''' <summary>"P" starts a record every half second, "-" stops them.</summary>
+    ''' <summary>Each "P" asks for one record, which a "-" sent before it goes out cancels.</summary>
     Private Sub read_barometer(ByVal input As Stream)
         Do
             Dim value As Integer = input.ReadByte()
@@ -266,7 +267,7 @@ Module Program
             If value = AscW("P"c) Then
                 note("P")
                 SyncLock write_lock
-                    If next_data = Date.MaxValue Then next_data = Date.Now
+                    next_data = Date.Now
                 End SyncLock
             ElseIf value = AscW("-"c) Then
                 note("-")
@@ -284,7 +285,7 @@ Module Program
             Dim due As Boolean
             SyncLock write_lock
                 due = Date.Now >= next_data
-                If due Then next_data = Date.Now.AddSeconds(0.5)
+                If due Then next_data = Date.MaxValue
             End SyncLock
             If due Then
                 Dim values As List(Of Single) = read_readings()
