@@ -364,11 +364,11 @@ Partial Public Class MainWindow
                     ' listed here leaves the value unchanged.
                     Select Case g_measure_disp_units(i)
                         Case "PPM"
-                            ' For example, 0.0005 becomes 500, and under "%" 500 becomes 0.0005.
-                            tmp_val = tmp_val * 1000000.0
+                            ' For example, 0.05 becomes 500, and under "%" 500 becomes 0.05.
+                            tmp_val = tmp_val * 10000.0
 
                         Case "%"
-                            tmp_val = tmp_val / 1000000.0
+                            tmp_val = tmp_val / 10000.0
 
                         Case "C"
                             ' For example, 212 becomes 100, and under "F" 100 becomes 212.

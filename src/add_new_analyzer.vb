@@ -72,7 +72,7 @@ Public Class add_new_analyzer
 
             ComboBox1.Items.Clear()
             TextBox1.Clear()
-            ComboBox1.Items.AddRange(System.IO.Ports.SerialPort.GetPortNames)
+            ComboBox1.Items.AddRange(Stubs.PolledSerialPort.GetPortNames)
             For i = 0 To g_device_ports.Count - 1
                 If ComboBox1.Items.Contains("COM" & g_device_ports(i).ToString) Then
                     ComboBox1.Items.Remove("COM" & g_device_ports(i).ToString)

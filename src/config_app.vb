@@ -498,8 +498,8 @@ Partial Public Class config_app
             g_default_fullscale_min(0)(measure_index) = changed_fullscale_min.Item(measure_index)
             MainWindow.my_ini.WriteString("Measurements", "fullscale_max_" & (measure_index + 1).ToString, changed_fullscale_max.Item(measure_index).ToString)
             MainWindow.my_ini.WriteString("Measurements", "fullscale_min_" & (measure_index + 1).ToString, changed_fullscale_min.Item(measure_index).ToString)
-            MainWindow.my_ini.WriteString("Measurements", "alarm_min_" & (measure_index + 1).ToString, changed_alarm_min.Item(measure_index).ToString)
-            MainWindow.my_ini.WriteString("Measurements", "alarm_max_" & (measure_index + 1).ToString, changed_alarm_max.Item(measure_index).ToString)
+            MainWindow.my_ini.WriteString("Measurements", "alarm_min_" & (measure_index + 1).ToString, g_alarm_min.Item(measure_index))
+            MainWindow.my_ini.WriteString("Measurements", "alarm_max_" & (measure_index + 1).ToString, g_alarm_max.Item(measure_index))
             g_measure_colors.Item(measure_index) = changed_colors.Item(measure_index)
 
             ' Colours are stored as signed ARGB integers; opaque red is written as -65536.

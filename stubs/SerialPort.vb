@@ -1,7 +1,7 @@
 ' Stand-in for the serial port's receive event under Mono, whose SerialPort never raises
 ' DataReceived and throws on ReceivedBytesThreshold. This port keeps the threshold itself and
 ' raises DataReceived, on the thread that made it (a Windows Forms timer), while at least that
-' many bytes wait.
+' many bytes wait. It lists the ports as the program names them, COMn.
 Imports System.IO.Ports
 Imports System.Reflection
 
@@ -22,6 +22,17 @@ Namespace Stubs
             container.Add(Me)
             poll.Start()
         End Sub
+
+        ''' <summary>
+        ''' The machine's ports as the program names them: COMn for each COMn link in the
+        ''' stand-ins' folder, INFRAVIEW_SERIAL_DIR, where the serial line opens them; Mono's own
+        ''' list when that folder is not set.
+        ''' </summary>
+        Public Shared Shadows Function GetPortNames() As String()
+            Dim folder = Environment.GetEnvironmentVariable("INFRAVIEW_SERIAL_DIR")
+            If String.IsNullOrEmpty(folder) Then Return SerialPort.GetPortNames()
+            Return IO.Directory.GetFiles(folder, "COM*").Select(Function(f) IO.Path.GetFileName(f)).Where(Function(n) n.Length > 3 AndAlso n.Substring(3).All(AddressOf Char.IsDigit)).ToArray()
+        End Function
 
         Public Shadows Property ReceivedBytesThreshold As Integer
             Get

@@ -24,18 +24,22 @@ Public Class ConfigTests
                                     End Sub
                        choose("PPM")
                        Assert.Equal("PPM", g_measure_disp_units(1))
-                       Assert.Equal("5000000.00", g_alarm_max(1))
+                       ' One percent is 10,000 PPM.
+                       Assert.Equal("50000.00", g_alarm_max(1))
                        ' Every analyzer's limit, not only the first one's.
-                       Assert.Equal(5000000.0F, w.analyzer_list(0).measurement("CO").alarm_max)
-                       Assert.Equal(5000000.0F, w.analyzer_list(1).measurement("CO").alarm_max)
-                       Assert.Equal(500000.0, w.measurement_tabs_panes(0)(1).CurveList(0).Points(0).Y, 1)
-                       Assert.Equal("500000.00", w.data_grids(0)(5, 1).Value)
+                       Assert.Equal(50000.0F, w.analyzer_list(0).measurement("CO").alarm_max)
+                       Assert.Equal(50000.0F, w.analyzer_list(1).measurement("CO").alarm_max)
+                       Assert.Equal(5000.0, w.measurement_tabs_panes(0)(1).CurveList(0).Points(0).Y, 1)
+                       Assert.Equal("5000.00", w.data_grids(0)(5, 1).Value)
                        Assert.Equal("CO (PPM)", w.DataGridView1(0, 1).Value)
                        ' Only CO's graph is relabelled.
                        Assert.Equal("PPM", w.measurement_tabs_panes(0)(1).YAxis.Title.Text)
                        Assert.Equal("PPM", w.measurement_tabs_panes(0)(0).YAxis.Title.Text)
                        Assert.Equal("%", w.measurement_tabs_panes(0)(2).YAxis.Title.Text)
                        Assert.Equal("PPM", w.my_ini.GetString("Measurements", "disp_units_2", ""))
+                       ' The settings keep the limits in the new unit, so a restart has them too.
+                       Assert.Equal("50000.00", w.my_ini.GetString("Measurements", "alarm_max_2", ""))
+                       Assert.Equal("0.00", w.my_ini.GetString("Measurements", "alarm_min_2", ""))
                        ' Back to the data unit.
                        choose("%")
                        Assert.Equal("5.00", g_alarm_max(1))
@@ -81,15 +85,17 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
-    Public Sub AddedAnalyzerGetsItsTabColumnAndSettings()
-        Using dialogs As New Dialogs()
+    Public Sub AddedAnalyzerGetsItsTabColumnSettingsAndReadings()
+        Using dialogs As New Dialogs(), devices As New Devices("130 0.6 14.2 1.1 800 760")
+            devices.Start(3, "analyzer")
+            devices.Start(5, "analyzer")
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
                        dialogs.Handlers("add_new_analyzer") = Sub(f)
                                                                   Dim a = CType(f, add_new_analyzer)
-                                                                  ' This machine names no port COMn; the dialog offers one.
-                                                                  a.ComboBox1.Items.Add("COM5")
-                                                                  a.ComboBox1.SelectedIndex = a.ComboBox1.Items.Count - 1
+                                                                  ' The stand-in's port is offered, the one in use is not.
+                                                                  Assert.Equal({"COM5"}, a.ComboBox1.Items.Cast(Of String)())
+                                                                  a.ComboBox1.SelectedIndex = 0
                                                                   a.TextBox1.Text = "Analyzer"
                                                                   a.editButton.PerformClick()
                                                                   a.TextBox1.Text = "Bench 2"
@@ -105,6 +111,9 @@ Public Class ConfigTests
                        Assert.Equal("Bench 2", w.my_ini.GetString("Devices", "name_3", ""))
                        Assert.Equal("5", w.my_ini.GetString("Devices", "port_3", ""))
                        Assert.Equal("no", w.my_ini.GetString("Devices", "barometer_3", ""))
+                       MeasurementTests.Activate(w, 2, "Measurement Mode")
+                       Assert.True(WaitUntil(Function() CStr(w.DataGridView1(3, 0).Value) = "130", 10), "no reading from the added analyzer")
+                       MeasurementTests.Activate(w, 2, "Measurement Mode")
                    End Sub)
         End Using
     End Sub
