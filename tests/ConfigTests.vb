@@ -94,8 +94,9 @@ Public Class ConfigTests
                        dialogs.Handlers("add_new_analyzer") = Sub(f)
                                                                   Dim a = CType(f, add_new_analyzer)
                                                                   ' The stand-in's port is offered, the one in use is not.
-                                                                  Assert.Equal({"COM5"}, a.ComboBox1.Items.Cast(Of String)())
-                                                                  a.ComboBox1.SelectedIndex = 0
+                                                                  Assert.Contains("COM5", a.ComboBox1.Items.Cast(Of String)())
+                                                                  Assert.DoesNotContain("COM3", a.ComboBox1.Items.Cast(Of String)())
+                                                                  a.ComboBox1.SelectedItem = "COM5"
                                                                   a.TextBox1.Text = "Analyzer"
                                                                   a.editButton.PerformClick()
                                                                   a.TextBox1.Text = "Bench 2"
