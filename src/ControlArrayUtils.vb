@@ -16,11 +16,11 @@ Public Class ControlArrayUtils
         Dim numCtlMax As Short = -1
         For Each ctl As Control In ctlGroup
 
-            ' Case-insensitive prefix match. The number is whatever follows controlName, so
-            ' "txtValue12" gives 12 and "txtValueMax" is ignored.
+            ' Case-insensitive prefix match. The number is whatever follows controlName and the
+            ' separator, so "txtValue12" gives 12 and "txtValueMax" is ignored.
             Dim i As Short = ctl.Name.ToLower.IndexOf(controlName.ToLower & separator)
             If i = 0 Then
-                Dim curnum As String = ctl.Name.Substring(controlName.Length)
+                Dim curnum As String = ctl.Name.Substring(controlName.Length + separator.Length)
                 If IsInteger(curnum) Then
                     If Val(curnum) > numCtlMax Then
                         numCtlMax = Val(curnum)
@@ -29,7 +29,8 @@ Public Class ControlArrayUtils
             End If
         Next ctl
 
-        Dim ctlType As Type
+        ' With no numbered control the array is an empty Control array.
+        Dim ctlType As Type = GetType(Control)
 
         If numCtlMax > -1 Then
             Dim tmp As Control
@@ -55,7 +56,7 @@ Public Class ControlArrayUtils
 
             Dim i As Short = ctl.Name.ToLower.IndexOf(controlName.ToLower & separator)
             If i = 0 Then
-                Dim curnum As String = ctl.Name.Substring(controlName.Length)
+                Dim curnum As String = ctl.Name.Substring(controlName.Length + separator.Length)
                 If IsInteger(curnum) Then
                     If Val(curnum) > numCtlMax Then
                         numCtlMax = Val(curnum)

@@ -77,6 +77,16 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub ControlArraysTakeTheSeparatorAndMayBeEmpty()
+        Dim panel As New Panel
+        panel.Controls.AddRange({New Label With {.Name = "lbl_0"}, New Label With {.Name = "lbl_2"}})
+        Dim found = CType(ControlArrayUtils.getControlArray(panel.Controls, "lbl", "_"), Label())
+        Assert.Equal({"lbl_0", Nothing, "lbl_2"}, found.Select(Function(l) l?.Name))
+        Assert.Equal(3, ControlArrayUtils.getMixedControlArray(panel.Controls, "lbl", "_").Length)
+        Assert.Empty(ControlArrayUtils.getControlArray(panel.Controls, "txt"))
+    End Sub
+
+    <Fact>
     Public Sub AnalyzerDataFormShowsTheReadingsAndPrintsThem()
         Using dialogs As New Dialogs()
             Ui.Run(Sub()
