@@ -33,6 +33,8 @@ Public Class INILoader
         Dim g_fullscale_temp_min As New List(Of String)
         Dim base_file As New List(Of String)
         Dim device_names As New List(Of String)
+        ' The index in the file (device number - 1) of each entry of device_names.
+        Dim device_indexes As New List(Of Integer)
         Dim device_subset As New List(Of List(Of String))
         Dim enabled_list As New List(Of List(Of Integer))
         Dim device_bools As New List(Of List(Of Boolean))
@@ -98,9 +100,9 @@ Public Class INILoader
 
                 GlobalConfig.g_formatings.Add(prec_str)
 
-                ' The colour is parsed with Val and used as a packed ARGB number. Non-numeric
-                ' text, including the default, parses as 0.
-                GlobalConfig.g_measure_colors.Add(Color.FromArgb(Val(cur_color)))
+                ' A number is a packed ARGB value; other text, including the default, is a colour
+                ' name.
+                GlobalConfig.g_measure_colors.Add(If(IsNumeric(cur_color), Color.FromArgb(Val(cur_color)), Color.FromName(cur_color)))
             End If
         Next i
 
@@ -124,8 +126,8 @@ Public Class INILoader
         Dim num_devices As Integer = m_ini.GetInteger("Devices", "device_count", 0)
         For i = 0 To num_devices - 1
             ' device_subset, device_bools and base_file get an entry for every device index, even
-            ' an unnamed one. device_names and g_device_ports get one only when the name is not
-            ' empty.
+            ' an unnamed one. device_names, device_indexes and g_device_ports get one only when
+            ' the name is not empty.
             device_subset.Add(New List(Of String))
             device_bools.Add(New List(Of Boolean))
 
@@ -135,6 +137,7 @@ Public Class INILoader
             base_file.Add(cur_dev_baro)
             If (Not (cur_dev_name = "")) Then
                 device_names.Add(cur_dev_name)
+                device_indexes.Add(i)
                 GlobalConfig.g_device_ports.Add(cur_dev_port)
             End If
 
@@ -204,14 +207,14 @@ Public Class INILoader
         For k = 0 To device_names.Count - 1
             If (create_analyzers) Then
                 ' Only "yes" and "Yes" mark a barometer device. "YES" does not.
-                If ((base_file(k) = "yes") Or (base_file(k) = "Yes")) Then
+                If ((base_file(device_indexes(k)) = "yes") Or (base_file(device_indexes(k)) = "Yes")) Then
                     alist.Add(New Analyzer(GlobalConfig.g_measure_types, GlobalConfig.g_measure_list, GlobalConfig.g_formatings, device_names(k), _
-                                                            1, GlobalConfig.g_user_window, GlobalConfig.g_measure_disp_units, enabled_list(k), _
-                                                            device_bools(k), True))
+                                                            1, GlobalConfig.g_user_window, GlobalConfig.g_measure_disp_units, enabled_list(device_indexes(k)), _
+                                                            device_bools(device_indexes(k)), True))
                 Else
                     alist.Add(New Analyzer(GlobalConfig.g_measure_types, GlobalConfig.g_measure_list, GlobalConfig.g_formatings, device_names(k), _
-                                                            1, GlobalConfig.g_user_window, GlobalConfig.g_measure_disp_units, enabled_list(k), _
-                                                            device_bools(k), False))
+                                                            1, GlobalConfig.g_user_window, GlobalConfig.g_measure_disp_units, enabled_list(device_indexes(k)), _
+                                                            device_bools(device_indexes(k)), False))
 
                 End If
             End If
@@ -263,13 +266,14 @@ Public Class INILoader
 
         Dim alarm As String
         ' Per-device alarm keys take the form alarm_max_<device number from 1>_<measurement name>,
-        ' for example alarm_max_1_CO2. The comparison turns the string into a number, so a
-        ' non-numeric value throws. A stored value of exactly -1 falls back to the measurement's
-        ' limit from the Measurements section.
-        For i = 0 To alist.Count - 1
+        ' for example alarm_max_1_CO2. The analyzers of this load are the last device_names.Count
+        ' in alist. A stored value of exactly -1, or a non-numeric one, falls back to the
+        ' measurement's limit from the Measurements section.
+        Dim first As Integer = alist.Count - device_names.Count
+        For i = Math.Max(first, 0) To alist.Count - 1
             For j As Integer = 0 To GlobalConfig.g_measure_list.Count - 1
-                alarm = m_ini.GetString("Devices", "alarm_max_" + (i + 1).ToString() + "_" + GlobalConfig.g_measure_list(j), "-1")
-                If (Not (alarm = -1)) Then
+                alarm = m_ini.GetString("Devices", "alarm_max_" + (device_indexes(i - first) + 1).ToString() + "_" + GlobalConfig.g_measure_list(j), "-1")
+                If (IsNumeric(alarm) AndAlso Not (alarm = -1)) Then
                     alist(i).measurement(GlobalConfig.g_measure_list(j)).alarm_max = Val(alarm)
                 Else
                     alist(i).measurement(GlobalConfig.g_measure_list(j)).alarm_max = Val(GlobalConfig.g_alarm_max(j))
@@ -277,8 +281,8 @@ Public Class INILoader
 
                 ' The -1 default is converted to the string "-1", giving the same fallback as the
                 ' maximum.
-                alarm = m_ini.GetString("Devices", "alarm_min_" + (i + 1).ToString() + "_" + GlobalConfig.g_measure_list(j), -1)
-                If (Not (alarm = -1)) Then
+                alarm = m_ini.GetString("Devices", "alarm_min_" + (device_indexes(i - first) + 1).ToString() + "_" + GlobalConfig.g_measure_list(j), -1)
+                If (IsNumeric(alarm) AndAlso Not (alarm = -1)) Then
                     alist(i).measurement(GlobalConfig.g_measure_list(j)).alarm_min = Val(alarm)
                 Else
                     alist(i).measurement(GlobalConfig.g_measure_list(j)).alarm_min = Val(GlobalConfig.g_alarm_min(j))

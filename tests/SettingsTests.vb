@@ -19,13 +19,15 @@ Public Class SettingsTests
         Ui.Run(Sub()
                    FreshMainWindow(Sub(ini)
                                        Dim text = File.ReadAllText(ini.FileName)
-                                       text = text.Replace("user_window=18400" & vbLf, "").Replace("enabled=no", "enabled=No").Replace("time_period=60" & vbLf, "")
+                                       text = text.Replace("user_window=18400" & vbLf, "").Replace("enabled=no", "enabled=No").Replace("time_period=60" & vbLf, "").Replace("color_1=-65536" & vbLf, "").Replace("color_2=-16776961", "color_2=Blue")
                                        File.WriteAllText(ini.FileName, text)
                                    End Sub)
                    Assert.Equal(18400, g_user_window)
                    ' Only the exact text "no" turns statistics off.
                    Assert.True(g_stats_enabled)
                    Assert.Equal(60.0, g_time_period)
+                   ' The default colour name and a named colour are opaque.
+                   Assert.Equal({Color.Black.ToArgb(), Color.Blue.ToArgb()}, {g_measure_colors(0).ToArgb(), g_measure_colors(1).ToArgb()})
                End Sub)
     End Sub
 
@@ -51,6 +53,20 @@ Public Class SettingsTests
                    Assert.Equal(900.0F, w.analyzer_list(0).measurement("HC").alarm_max)
                    Assert.Equal(0.0F, w.analyzer_list(0).measurement("HC").alarm_min)
                    Assert.Equal(5.0F, w.analyzer_list(0).measurement("CO").alarm_max)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnUnnamedDeviceLeavesTheNextItsOwnSettingsAndAlarms()
+        Ui.Run(Sub()
+                   Dim w = FreshMainWindow(Sub(ini)
+                                               ini.WriteString("Devices", "name_1", "")
+                                               ini.WriteString("Devices", "alarm_max_2_Pressure", "900")
+                                           End Sub)
+                   Dim barometer = CType(w.analyzer_list.Single(), Analyzer)
+                   Assert.True(barometer.is_barometer)
+                   Assert.Equal({False, False, False, False, False, True}, CType(barometer.the_enabled_measurements, List(Of Boolean)).ToArray())
+                   Assert.Equal(900.0F, barometer.measurement("Pressure").alarm_max)
                End Sub)
     End Sub
 
