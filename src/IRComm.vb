@@ -7,12 +7,12 @@ Partial Friend Class IRComm
         Dim w_format As Byte
         Dim w_command As Byte
         ''' <summary>
-        ''' 251 parameter bytes, indices 0 to 250.
+        ''' 252 parameter bytes, indices 0 to 251, room for the largest Length (255) less the header.
         ''' </summary>
-        <VBFixedArray(250)> Dim w_param() As Byte
+        <VBFixedArray(251)> Dim w_param() As Byte
 
         Public Sub Initialize()
-            ReDim w_param(250)
+            ReDim w_param(251)
         End Sub
     End Structure
 
@@ -163,12 +163,7 @@ Partial Friend Class IRComm
     End Sub
 
     Private Sub wait(ByRef tm As Single)
-        Dim last As Single
-        Dim now As Single
-        last = Microsoft.VisualBasic.Timer
-        Do
-            now = Microsoft.VisualBasic.Timer - last
-        Loop Until Microsoft.VisualBasic.Timer - last > tm
+        Threading.Thread.Sleep(CInt(tm * 1000))
     End Sub
 
     Public Event OnReceive(ByVal Sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
@@ -371,7 +366,7 @@ Partial Friend Class IRComm
 
     Public Property InBufferCount() As Short
         Get
-            InBufferCount = MSComm.ReadBufferSize
+            InBufferCount = MSComm.BytesToRead
         End Get
 
         Set(ByVal Number As Short)
@@ -1216,6 +1211,7 @@ Partial Friend Class IRComm
 
     '*********************************
     Public Function OpenComm(ByRef comctrl As System.IO.Ports.SerialPort, ByVal portname As Byte, ByVal baudrate As Integer, ByVal rxQueueSize As Integer, ByVal txQueueSize As Integer) As Integer
+        On Error GoTo openerr
         comctrl.PortName = "COM" & portname
         comctrl.BaudRate = baudrate
         comctrl.Parity = IO.Ports.Parity.None
@@ -1297,16 +1293,15 @@ ReadErr:
         End If
     End Function
     Private Sub Comm_Delay(ByRef dly As Single)
-        Dim last As Single, now As Single
-        last = Microsoft.VisualBasic.Timer
-        ' Busy-waits on Timer, blocking the calling thread.
-        Do : now = Microsoft.VisualBasic.Timer = last : Loop Until Microsoft.VisualBasic.Timer - last > dly
+        ' Sleeps, blocking the calling thread without using the processor.
+        Threading.Thread.Sleep(CInt(dly * 1000))
     End Sub
     '*********************************
     '* Write Data Buffer From Port    *
     '*********************************
-    Public Function WriteComm(ByRef comctrl As System.IO.Ports.SerialPort, ByRef buffer() As Byte, ByVal nBytes As Short) As Integer
-        ' buffer is ByRef, so the caller's array is cut down to nBytes elements.
+    Public Function WriteComm(ByRef comctrl As System.IO.Ports.SerialPort, ByVal buffer() As Byte, ByVal nBytes As Short) As Integer
+        ' buffer is ByVal, so the ReDim gives only this parameter a new array of nBytes elements and
+        ' the caller's array keeps its size.
         ReDim Preserve buffer(nBytes - 1)
         On Error GoTo WriteErr
         comctrl.Write(buffer, 0, nBytes)

@@ -53,6 +53,45 @@ Public Class FrameTests
     End Sub
 
     <Fact>
+    Public Sub AFrameOfManySyncBytesGoesOutWholeInSeveralWrites()
+        Using peer As New PtyPeer(7)
+            Dim com = Opened(peer)
+            Try
+                com.ConnectionNumber = 1
+                com.format_Renamed = &H7E
+                com.command_Renamed = 2
+                com.data = New String(ChrW(&H7E), 246).ToCharArray()
+                com.Length = 249
+                Assert.Equal(0, com.WriteData())
+                Assert.Equal(Frame(New Byte() {0, 1, &H7E, 2}.Concat(Enumerable.Repeat(CByte(&H7E), 246)).ToArray()), peer.Take())
+            Finally
+                com.PortOpen = False
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpeningSleepsAndReportsAMissingPortAndInBufferCountIsTheBytesWaiting()
+        Dim missing As New IRComm With {.PortNumber = 9, .PortBaud = 19200, .OpenMode = 242}
+        missing.PortOpen = True
+        Assert.Equal(-1, missing.Error_Renamed)
+        missing.PortOpen = False
+        Using peer As New PtyPeer(7)
+            Dim com = Opened(peer)
+            Try
+                Assert.InRange(com.InBufferCount, 1, 1000)
+                com.PortOpen = False
+                Dim cpu = Diagnostics.Process.GetCurrentProcess().TotalProcessorTime
+                com.PortOpen = True
+                ' The second of waiting after the open is slept, not spun.
+                Assert.InRange((Diagnostics.Process.GetCurrentProcess().TotalProcessorTime - cpu).TotalSeconds, 0, 0.5)
+            Finally
+                com.PortOpen = False
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReceivedFramesWithABadChecksumAreDropped()
         Using peer As New PtyPeer(7)
             Dim com = Opened(peer)
