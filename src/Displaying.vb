@@ -528,8 +528,10 @@ Module Displaying
 
     Function clear_a_device_grid(ByVal grid As DataGridView)
 
-        ' Clearing starts at column index 3. Columns 0 to 2 keep their values.
-        For I As Integer = 3 To grid.ColumnCount - 1
+        ' Clearing starts at column index 1. Column 0 and the full-scale limits in columns 2 and 3
+        ' keep their values.
+        For I As Integer = 1 To grid.ColumnCount - 1
+            If I = 2 Or I = 3 Then Continue For
             For YY As Integer = 0 To grid.RowCount - 1
                 grid.Item(I, YY).Value = ""
             Next

@@ -19,8 +19,9 @@ Partial Public Class MainWindow
         Dim t_diff As Single
         Do
             t_diff = Microsoft.VisualBasic.Timer - t_now
-
-        Loop Until Microsoft.VisualBasic.Timer - t_now > tm
+            ' The timer starts again from zero at midnight.
+            If t_diff < 0 Then t_diff += 86400
+        Loop Until t_diff > tm
     End Sub
 
     ''' <summary>
