@@ -325,6 +325,7 @@ Partial Public Class MainWindow
                 ' Measurement panes are paired with their graph controls by position, so
                 ' measurement_tabs_graphs(jj) and measurement_tabs_panes(jj) must list them in the
                 ' same order.
+                pt1 = measurement_tabs_panes(jj)(dev_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
                 gg.ZoomPane(measurement_tabs_panes(jj)(dev_index), 0.5, pt1, True)
                 dev_index = dev_index + 1
             Next

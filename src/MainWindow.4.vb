@@ -96,8 +96,8 @@ Partial Public Class MainWindow
             txt_normalized_graph_max(i).MinimumSize = New Size(80, 20)
             txt_normalized_graph_max(i).TextAlign = HorizontalAlignment.Center
             txt_normalized_graph_min(i).TextAlign = HorizontalAlignment.Center
-            txt_normalized_graph_max(i).Font = New Font("System", 12)
-            txt_normalized_graph_min(i).Font = New Font("System", 12)
+            If txt_normalized_graph_max(i).Font.Size <> 12 Then txt_normalized_graph_max(i).Font = New Font("System", 12)
+            If txt_normalized_graph_min(i).Font.Size <> 12 Then txt_normalized_graph_min(i).Font = New Font("System", 12)
 
             Dim j As Integer = 0
             For Each item In g_measure_list
@@ -185,9 +185,10 @@ Partial Public Class MainWindow
                         If measurement_dicts(i).ContainsKey(item) Then
                             j = measurement_dicts(i)(item)
                             measurement_tabs_panes(i)(j).Title.Text = "Native Value : Static"
-                            ' Here the visible graph is a measure tab, so that measure's pane
-                            ' (dictionary value = inner tab index - 1) is left as it is.
-                            If j <> measurement_tabcontrols(i).SelectedIndex - 1 Then
+                            ' Here the visible graph is a measure tab, so the scrolled device's
+                            ' pane of that measure (dictionary value = inner tab index - 1) is left
+                            ' as it is.
+                            If i <> selected_tab Or j <> measurement_tabcontrols(i).SelectedIndex - 1 Then
                                 yMin = measurement_tabs_panes(i)(j).YAxis.Scale.Min
                                 yMax = measurement_tabs_panes(i)(j).YAxis.Scale.Max
                                 newState.ApplyState(measurement_tabs_panes(i)(j))

@@ -54,7 +54,7 @@ Partial Public Class MainWindow
                 If lastHit >= 0 And lastHit < measurement_tabs_panes(tab_index)(nCurve).CurveList(0).Points.Count Then
                     Dim np0 As PointPair = measurement_tabs_panes(tab_index)(nCurve).CurveList(0).Points(lastHit)
                     ' Point X holds an OLE Automation date.
-                    Dim ore_date As String = "(" & Format(DateTime.FromOADate(np0.X), "MM/dd/yyyy hh:mm:ss") & ")"
+                    Dim ore_date As String = "(" & Format(DateTime.FromOADate(np0.X), "MM/dd/yyyy HH:mm:ss") & ")"
 
                     found_pane.Title.Text = "Normalized Values: Static " & ore_date
                     measurement_tabs_panes(tab_index)(nCurve).Title.Text = "Native Values: Static " & ore_date
@@ -112,7 +112,7 @@ Partial Public Class MainWindow
                             End If
                         Next
 
-                        If lastHit >= 0 Then
+                        If lastHit >= 0 And lastHit < avg_curve.Points.Count Then
                             Dim np1 As PointPair = avg_curve.Points(lastHit)
 
                             Dim jcc As Integer = 0
@@ -127,9 +127,9 @@ Partial Public Class MainWindow
                             Me.data_grids(tab_index).Item(6, index).Value = Format(np1.Y, analyzer_list(tab_index).measurement(g_measure_list(jcc)).format)
                             Me.data_grids(tab_index).Item(6, index).ReadOnly = True
 
-                            ' Appends the average to the reading written into this cell above, so
-                            ' the overview shows "value / average".
-                            Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(jcc))).Value = Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(jcc))).Value + _
+                            ' Appends the average to the reading in this cell, in place of an
+                            ' earlier average, so the overview shows "value / average".
+                            Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(jcc))).Value = Split(CStr(Me.DataGridView1.Item(tab_index + 1, summary_dict(g_measure_list(jcc))).Value), " / ")(0) + _
                                     " / " + Format(np1.Y, analyzer_list(tab_index).measurement(g_measure_list(jcc)).format)
 
                         End If
@@ -144,7 +144,7 @@ Partial Public Class MainWindow
                             End If
                         Next
 
-                        If lastHit >= 0 Then
+                        If lastHit >= 0 And lastHit < max_curve.Points.Count Then
                             Dim np2 As PointPair = max_curve.Points(lastHit)
                             Dim jcc As Integer = 0
                             For Each key As String In measurement_dicts(tab_index).Keys
@@ -168,7 +168,7 @@ Partial Public Class MainWindow
                             End If
                         Next
 
-                        If lastHit >= 0 Then
+                        If lastHit >= 0 And lastHit < min_curve.Points.Count Then
                             Dim np3 As PointPair = min_curve.Points(lastHit)
                             Dim jcc As Integer = 0
                             For Each key As String In measurement_dicts(tab_index).Keys

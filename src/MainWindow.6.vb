@@ -79,7 +79,7 @@ Partial Public Class MainWindow
                 Dim iNearest As PointPair = curve.Points(index)
 
                 'check values for alarm LEDs
-                txt = "(" & Format(DateTime.FromOADate(iNearest.X), "MM/dd/yyyy hh:mm:ss") & ")"
+                txt = "(" & Format(DateTime.FromOADate(iNearest.X), "MM/dd/yyyy HH:mm:ss") & ")"
                 myPane.Title.Text = "Native Values: Static " & txt
                 'enable cursor reading (readings changing with cursor pos) in data grid
                 Dim measure_index As Integer = 0
@@ -126,7 +126,7 @@ Partial Public Class MainWindow
                         distance = Math.Abs(xScale - CType(i, Double))
                     End If
                 Next
-                If index >= 0 Then
+                If index >= 0 And index < points.Count Then
                     Dim iNearest As PointPair = curve.Points(index)
                     'check values for alarm LEDs
                     'enable cursor reading (readings changing with cursor pos) in data grid
@@ -153,7 +153,7 @@ Partial Public Class MainWindow
                         distance = Math.Abs(xScale - CType(i, Double))
                     End If
                 Next
-                If index >= 0 Then
+                If index >= 0 And index < points.Count Then
                     Dim iNearest As PointPair = curve.Points(index)
                     'enable cursor reading (readings changing with cursor pos) in data grid
                     Dim measure_index As Integer = 0
@@ -178,7 +178,7 @@ Partial Public Class MainWindow
                         distance = Math.Abs(xScale - CType(i, Double))
                     End If
                 Next
-                If index >= 0 Then
+                If index >= 0 And index < points.Count Then
                     Dim iNearest As PointPair = curve.Points(index)
                     'enable cursor reading (readings changing with cursor pos) in data grid
                     Dim measure_index As Integer = 0
@@ -234,9 +234,10 @@ Partial Public Class MainWindow
 
     'context menu for data grid
     Private Sub contextmenu_fullscale_reset_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextmenu_fullscale_reset.ItemClicked
-        ' The same tab offset as the graph handler applies. A cell must be selected, because its
-        ' row picks the measurement.
+        ' The same tab offset as the graph handler applies. With no cell selected nothing is
+        ' reset, because the cell's row picks the measurement.
         Dim mode_index As Integer = TabControl1.SelectedIndex - 1
+        If data_grids.Item(mode_index).SelectedCells.Count = 0 Then Return
         Dim measurement_index As Integer = data_grids.Item(mode_index).SelectedCells(0).RowIndex
         Dim measure_index As Integer
         For Each item As String In measurement_dicts(mode_index).Keys

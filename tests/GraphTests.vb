@@ -46,22 +46,42 @@ Public Class GraphTests
                    Dim graph = w.measurement_tabs_graphs(0)(0)
                    graph.AxisChange()
                    graph.Refresh()
-                   ' The second point sits at ordinal 2.
+                   ' The second point sits at ordinal 2; it was read in the afternoon.
+                   Dim afternoon = New Date(2024, 1, 1, 14, 30, 0).ToOADate()
+                   w.measurement_tabs_panes(0)(0).CurveList(0).Points(1).X = afternoon
                    Dim pixel = graph.GraphPane.GeneralTransform(New PointF(2, 150), CoordType.AxisXYScale)
                    Assert.True(w.ZedGraphControl1_MouseMoveEvent_Measurement_Graphs(graph, New MouseEventArgs(MouseButtons.None, 0, CInt(pixel.X), CInt(pixel.Y), 0)))
                    Assert.Equal("200", w.data_grids(0)(1, 0).Value)
                    Assert.StartsWith("Native Values: Static (", graph.GraphPane.Title.Text)
+                   Assert.EndsWith(" 14:30:00)", graph.GraphPane.Title.Text)
                    ' On the barometer's normalized graph the pressure goes to its summary row.
                    w.TabControl1.SelectedIndex = 2
                    Application.DoEvents()
                    Feed(w, 1, {0, 0, 0, 0, 0, 755}, {0, 0, 0, 0, 0, 765}, {0, 0, 0, 0, 0, 775})
+                   w.measurement_tabs_panes(1)(0).CurveList(0).Points(1).X = afternoon
                    graph = w.data_graphs(1)
                    graph.AxisChange()
                    graph.Refresh()
                    pixel = graph.GraphPane.GeneralTransform(New PointF(2, 50), CoordType.AxisXYScale)
                    GetType(MainWindow).GetMethod("ZedGraphControl1_MouseMoveEvent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(w, {graph, New MouseEventArgs(MouseButtons.None, 0, CInt(pixel.X), CInt(pixel.Y), 0)})
                    Assert.Equal("765.00", w.DataGridView1(2, w.summary_dict("Pressure")).Value)
+                   Assert.EndsWith(" 14:30:00)", graph.GraphPane.Title.Text)
                    Assert.Null(w.DataGridView1(2, 0).Value)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScrollingAMeasureGraphScrollsTheMeasureGraphsShownOnOtherTabs()
+        Ui.Run(Sub()
+                   Dim w = FreshMainWindow()
+                   w.TabControl1.SelectedIndex = 1
+                   w.measurement_tabcontrols(0).SelectedIndex = 1
+                   w.measurement_tabcontrols(1).SelectedIndex = 1
+                   Dim pane = w.measurement_tabs_panes(0)(0)
+                   pane.XAxis.Scale.Min += 5
+                   pane.XAxis.Scale.Max += 5
+                   w.update_scroll_bars(w.measurement_tabs_graphs(0)(0), Nothing, Nothing, New ZoomState(pane, ZoomState.StateType.Scroll))
+                   Assert.Equal(pane.XAxis.Scale.Max, w.measurement_tabs_panes(1)(0).XAxis.Scale.Max)
                End Sub)
     End Sub
 
@@ -122,6 +142,18 @@ Public Class GraphTests
                    Ui.Click(w.analyzerView, "Clear All Graphs")
                    Assert.Equal(0, w.data_panes(0).CurveList(0).Points.Count)
                    Assert.NotNull(w.measurement_tabs_panes(0)(0).GraphObjList("cursorLine"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClearingAGridEmptiesTheReadingsAndKeepsTheFullScaleLimits()
+        Ui.Run(Sub()
+                   Dim w = FreshMainWindow()
+                   Feed(w, 0, HC(100))
+                   Displaying.clear_a_device_grid(w.data_grids(0))
+                   Assert.Equal("", w.data_grids(0)(1, 0).Value)
+                   Assert.Equal("", w.data_grids(0)(5, 0).Value)
+                   Assert.Equal(CDbl(g_fullscale_max(0)(0)), CDbl(w.data_grids(0)(3, 0).Value))
                End Sub)
     End Sub
 
