@@ -1216,6 +1216,7 @@ Partial Friend Class IRComm
 
     '*********************************
     Public Function OpenComm(ByRef comctrl As System.IO.Ports.SerialPort, ByVal portname As Byte, ByVal baudrate As Integer, ByVal rxQueueSize As Integer, ByVal txQueueSize As Integer) As Integer
+        On Error GoTo openerr
         comctrl.PortName = "COM" & portname
         comctrl.BaudRate = baudrate
         comctrl.Parity = IO.Ports.Parity.None

@@ -59,6 +59,7 @@ Partial Public Class MainWindow
         'sets up the data file if there is data to be written
         Dim i As Integer
         Dim dataline As String
+        Dim header_failed As Boolean = False
 
         ' For now use the MyDocuments folder. For users that have limited access I'd suggest using IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly.Location)
         ' or VB's Application.StartupPath
@@ -94,14 +95,17 @@ Partial Public Class MainWindow
                      Else dataline = dataline + Chr(34) + g_measure_list(i) + Chr(34) + ","
                 Next i
                 dataline = dataline + Chr(34) + "Notes" + Chr(34) + vbCrLf
-                ' The file is opened for append and named after the analyzer. A failure is
-                ' swallowed, so the other analyzers still get their headers.
+                ' The file is opened for append and named after the analyzer. After a failure the
+                ' other analyzers still get their headers, but the session does not start.
                 My.Computer.FileSystem.WriteAllText(analyzer_list.Item(j).name + ".csv", New [String](dataline.ToCharArray()), True)
             Catch ex As Exception
+                StatusStrip1.Items(0).Text = "Status: " + ex.Message
+                header_failed = True
             End Try
 
 
         Next j
+        If header_failed Then Return False
 
         Status_Line = "Recording"
         StatusStrip1.Items(0).Text = "Status: " + Status_Line
@@ -485,7 +489,8 @@ Partial Public Class MainWindow
             Dim the_timer As System.Windows.Forms.Timer
 
             ' The receive handler is detached while Zero_Analyzer talks to the port, so the
-            ' analyzer's replies reach the zero routine and not IRComm_OnReceive.
+            ' analyzer's replies reach the zero routine and not IRComm_OnReceive. It is attached
+            ' again whether the zero begins or fails.
             RemoveHandler ircoms(the_tab_index).OnReceive, AddressOf IRComm_OnReceive
             success_flag = Zero_Analyzer(ircoms(the_tab_index), False)
             If success_flag Then
@@ -507,6 +512,7 @@ Partial Public Class MainWindow
                 ircoms(the_tab_index).DiscardInBuffer()
                 AddHandler ircoms(the_tab_index).OnReceive, AddressOf IRComm_OnReceive
             Else
+                AddHandler ircoms(the_tab_index).OnReceive, AddressOf IRComm_OnReceive
                 analyzer_name = analyzer_name + " zero has failed. Please stop measurement mode and try again."
             End If
         Else

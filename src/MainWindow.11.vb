@@ -29,7 +29,7 @@ Partial Public Class MainWindow
     Public Function zero_current_analyzer()
         Dim sensor_index As Integer = TabControl1.SelectedIndex - 1
         Dim conc_val As Single = 100.0
-        Dim perform_zero As Integer
+        Dim perform_zero As Boolean
 
         ' The first tab is not an analyzer, so tab n maps to port n-1. Any other selection returns
         ' False without sending.
@@ -152,7 +152,8 @@ Module mdlComm
 
     End Sub
     Function Zero_Analyzer(ByRef comctrl As IRComm, Optional wait As Boolean = True) As Boolean
-        Dim out_val As Integer
+        ' 9000, the port not open, stays when the connection cannot be opened.
+        Dim out_val As Integer = 9000
         Dim w_param As String = ""
 
         If Open_Connection(comctrl) Then
@@ -163,7 +164,7 @@ Module mdlComm
     End Function
     Function Zero_Bench(ByRef comctrl As IRComm) As Boolean
         Dim r_command As read_command_
-        Dim out_val As Integer
+        Dim out_val As Integer = 9000
         Dim w_param As String = ""
 
         If Open_Connection(comctrl) Then
@@ -208,7 +209,7 @@ Module mdlComm
 
 
     Function Span(ByRef comctrl As IRComm, ParamArray vals As String()) As Object
-        Dim out_val As Integer
+        Dim out_val As Integer = 9000
         Dim s_bytes(3) As Byte
         Dim w_param As String = ""
         For i As Integer = 0 To vals.Count - 1
@@ -296,7 +297,7 @@ Module mdlComm
                 i = 1
                 offset = InStr(i, param, " ")
                 If i < offset Then
-                    Get_Version.Model = Trim(Mid(param, i, offset - i - 1))
+                    Get_Version.Model = Trim(Mid(param, i, offset - i))
                     i = offset + 1
                 Else
                     Get_Version.Model = ""
@@ -315,7 +316,7 @@ Module mdlComm
         End If
     End Function
     Function Reset_Bench(ByRef comctrl As IRComm)
-        Dim out_val As Integer
+        Dim out_val As Integer = 9000
         Dim Dest As String = ""
         ' Closes the port first so the reset always goes out on a freshly opened connection.
         comctrl.PortOpen = False
@@ -393,9 +394,9 @@ Module mdlComm
             Exit Function
         End If
 
-        ' A zero timeout sends the command without reading. The caller then collects the reply
-        ' with Read_Command, as Get_Version does.
-        If timeout = 0 Then GoTo exit_write_cmd
+        ' A zero timeout sends the command without reading and returns the write status. The
+        ' caller then collects the reply with Read_Command, as Get_Version does.
+        If timeout = 0 Then Write_Command = out_val : GoTo exit_write_cmd
         If out_val = 0 Then
             end_time = Microsoft.VisualBasic.Timer
             Do

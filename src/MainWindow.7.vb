@@ -30,7 +30,6 @@ Partial Public Class MainWindow
                     barometer_timer.Interval = 5000
                 End If
                 ircoms(k1).RThreshold = 18
-                AddHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
                 cmdarr = {&H50, &H0}
                 ' If the port fails to open, measurement_mode stays False. Skip then resets the
                 ' status and closes file 1.
@@ -38,6 +37,7 @@ Partial Public Class MainWindow
                 ' Stale bytes are dropped once the port is open, so old data is not processed as
                 ' new.
                 ircoms(k1).DiscardInBuffer()
+                AddHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
                 ircoms(k1).WriteComm(ircoms(k1).MSComm, cmdarr, cmdarr.Count)
                 analyzer_list(k1).measurement_mode = True
                 barometer_timer.Enabled = True
@@ -53,6 +53,7 @@ Partial Public Class MainWindow
                 Status_Line = "Please Wait While Stopping Measure..."
                 StatusStrip1.Items(0).Text = analyzer_list(k1).name + " Status: " & Status_Line
                 StatusStrip1.Refresh()
+                RemoveHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
                 inarr = {&H2D} 'this ASC("-")
                 ircoms(k1).WriteComm(ircoms(k1).MSComm, inarr, inarr.Count)
                 ircoms(k1).CloseComm(ircoms(k1).MSComm)
@@ -102,17 +103,21 @@ Partial Public Class MainWindow
 
             If StatusStrip1.Items.Count > 0 Then StatusStrip1.Items(0).Text = analyzer_list(k1).name + " Status: " & Status_Line
             ' Only a reply of 0 counts as started. On any other reply the device stays out of
-            ' measurement mode, yet the status still shows OK.
+            ' measurement mode with its port closed, yet the status still shows OK.
             If reply = 0 Then
                 InMeasureMode = True
                 stillrunning = True
                 ircoms(k1).RThreshold = 59
                 ircoms(k1).DiscardInBuffer()
+                ' A zero leaves the handler attached; it is attached once.
+                RemoveHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
                 AddHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
                 analyzer_list(k1).measurement_mode = True
                 measure_mode_activated = True
                 list_views(k1).Items.Item("Measurement Mode").Text = "Stop Measurement Mode"
                 list_views(k1).Items.Item("Measurement Mode").ImageIndex = 12
+            Else
+                ircoms(k1).PortOpen = False
             End If
             Status_Line = "OK"
             StatusStrip1.Items(0).Text = analyzer_list(k1).name + " Status: " & Status_Line
@@ -193,7 +198,7 @@ Done:
 
     End Sub
     Sub GetSetraString(ByVal cur As Integer, ByRef data() As Char)
-        Dim n As Byte
+        Dim n As Integer
         Dim count As Integer = ircoms(cur).MSComm.BytesToRead
 
         ' The array is sized to the bytes buffered right now. A count of 0 gives an empty array.

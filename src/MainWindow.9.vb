@@ -28,8 +28,7 @@ Partial Public Class MainWindow
             Dim newval As Single = vals(mnum)
 
             ' When playback is on but no open-file flag exists for this instrument, the Else
-            ' branch shows the raw values in the summary grid only, without unit conversion or the
-            ' measurement tabs.
+            ' branch shows the values in the summary grid only, without the measurement tabs.
             If Not playback Or (playback And playback_files_open.Count > cur) Then
                 If playback Then
                     ' This returns from the whole method once the instrument's playback file is
@@ -166,16 +165,17 @@ Partial Public Class MainWindow
 
                 If summary_dict.ContainsKey(g_measure_list(mnum)) Then
                     summary_index = summary_dict(g_measure_list(mnum))
+                    newval = data_to_display_units(newval, mnum)
 
                     If analyzer_list(cur).the_enabled_measurements(mnum) Then
-                        ' These comparisons use the unconverted vals(mnum), and there is no gray
-                        ' full-scale colouring in this branch.
-                        If vals(mnum) >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
+                        ' These comparisons use the value in display units, as the limits are, and
+                        ' there is no gray full-scale colouring in this branch.
+                        If newval >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
                             DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
                             last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
                             flag = True
 
-                        ElseIf vals(mnum) <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And vals(mnum) > 0 Then
+                        ElseIf newval <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
                             DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
                             last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
                             flag = True
@@ -188,7 +188,7 @@ Partial Public Class MainWindow
 
                     End If
 
-                    val = vals(mnum).ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                    val = newval.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                     DataGridView1(fs_index, summary_index).Value = val
                     DataGridView1(0, summary_index).ReadOnly = True
                 End If
@@ -268,8 +268,8 @@ Partial Public Class MainWindow
                                 Dim cell As DataGridViewCell = DataGridView1(cur + 1, summary_index_stat)
                                 ' The summary cell becomes "value / avg", which relies on the cell
                                 ' having been rewritten with the plain value earlier in this same
-                                ' pass.
-                                cell.Value = cell.Value + " / " + the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                                ' pass, as it is only for an enabled measurement.
+                                If analyzer_list(cur).the_enabled_measurements(mnum) Then cell.Value = cell.Value + " / " + the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
 
                                 data_grids(cur)("Avg", playback_measure).Value = the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                             End If

@@ -40,6 +40,30 @@ Public Class ActionTests
     End Sub
 
     <Fact>
+    Public Sub ZeroSpanAndResetOfAnAnalyzerThatDoesNotOpenFail()
+        Using devices As New Devices()
+            File.Delete(Path.Combine(devices.Folder, "COM3"))
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       w.TabControl1.SelectedIndex = 1
+                       w.ZeroToolStripMenuItem.PerformClick()
+                       Assert.Equal("Analyzer zero has failed. Please stop measurement mode and try again.", w.StatusStrip1.Items(0).Text)
+                       ' The receive handler detached for the zero is attached again.
+                       Assert.Equal(1, MeasurementTests.Receivers(w, 0))
+                       Assert.NotEqual(0, w.span_current_analyzer({"0"}))
+                       w.ResetToolStripMenuItem.PerformClick()
+                       Assert.Equal("Analyzer not successfully reset.", w.StatusStrip1.Items(0).Text)
+                       ' Plugged in, it measures with that one handler.
+                       devices.Start(3, "analyzer")
+                       MeasurementTests.Activate(w, 0, "Measurement Mode")
+                       Assert.True(WaitUntil(Function() CStr(w.data_grids(0)(1, 0).Value) = "120", 10))
+                       Assert.Equal(1, MeasurementTests.Receivers(w, 0))
+                       MeasurementTests.Activate(w, 0, "Measurement Mode")
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResetAndVersionOfTheHM50Form()
         Using devices As New Devices(), boxes As New Dialogs()
             devices.Start(3, "analyzer")
@@ -73,12 +97,28 @@ Public Class ActionTests
     End Sub
 
     <Fact>
+    Public Sub VersionOfTheSpaceSeparatedFormKeepsTheWholeModel()
+        Using devices As New Devices(), boxes As New Dialogs()
+            ' The space is escaped for the argument string and for socat, which splits at spaces.
+            devices.Start(3, "analyzer", "--version IRB2000\\\\ v1.23")
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       w.TabControl1.SelectedIndex = 1
+                       w.VersionToolStripMenuItem.PerformClick()
+                       Assert.True(WaitUntil(Function() boxes.Texts.Count = 1, 5))
+                   End Sub)
+            Assert.Equal("Model: IRB2000" & vbCr & "Family:  0" & vbCr & "Build Date: NA" & vbCr & "Build Time: NA" & vbCr & "Build Revision: v1.23" & vbCr, boxes.Texts(0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CalibrationWizardZeroesShowsLiveValuesAndSpansWithTheTags()
         Using devices As New Devices("100 0.5 14 1 800 760")
             devices.Start(3, "analyzer")
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
                        w.TabControl1.SelectedIndex = 1
+                       Assert.Equal(Of Object)(True, w.zero_current_analyzer())
                        w.CalibrateToolStripMenuItem.PerformClick()
                        Dim wizard = Global.InfraView.My.MyProject.Forms.calibration_wizard
                        Assert.Equal("Welcome to the Calibration Wizard.", wizard.txt_title.Text)

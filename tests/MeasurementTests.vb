@@ -8,6 +8,14 @@ Public Class MeasurementTests
         Ui.Click(w.list_views(device), item)
     End Sub
 
+    ''' <summary>How many receive handlers a device's port has.</summary>
+    Friend Shared Function Receivers(ByVal w As MainWindow, ByVal device As Integer) As Integer
+        Const flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim port = CType(GetType(MainWindow).GetField("ircoms", flags).GetValue(w), List(Of IRComm))(device)
+        Dim handlers = CType(GetType(IRComm).GetField("OnReceiveEvent", flags).GetValue(port), [Delegate])
+        Return If(handlers Is Nothing, 0, handlers.GetInvocationList().Length)
+    End Function
+
     <Fact>
     Public Sub AnalyzerReadingsReachTheGridsUntilStopped()
         Using devices As New Devices("120 0.5 14.2 1.1 800 760")
@@ -56,6 +64,42 @@ Public Class MeasurementTests
     End Sub
 
     <Fact>
+    Public Sub BarometerThatFailsToOpenOrStartsAgainHasOneReceiveHandler()
+        Using devices As New Devices("0 0 0 0 0 755.5")
+            File.Delete(Path.Combine(devices.Folder, "COM4"))
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       Activate(w, 1, "Measurement Mode")
+                       Assert.Equal("Start Measurement Mode", w.list_views(1).Items("Measurement Mode").Text)
+                       Assert.Equal(0, Receivers(w, 1))
+                       devices.Start(4, "barometer")
+                       For Each expected In {1, 0, 1}
+                           Activate(w, 1, "Measurement Mode")
+                           Assert.Equal(expected, Receivers(w, 1))
+                       Next
+                       Activate(w, 1, "Measurement Mode")
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BarometerReadsMoreThan255WaitingCharacters()
+        Using peer As New PtyPeer(4)
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       Activate(w, 1, "Measurement Mode")
+                       peer.Send(Enumerable.Repeat(CByte(Asc("7")), 300).ToArray())
+                       ' No messages are pumped, so the receive handler leaves them waiting.
+                       Threading.Thread.Sleep(500)
+                       Dim data() As Char = Nothing
+                       w.GetSetraString(1, data)
+                       Assert.InRange(data.Length, 300, 400)
+                       Activate(w, 1, "Measurement Mode")
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BothDevicesMeasuringKeepTheirOwnStatistics()
         Using devices As New Devices("500 4 14.2 1.1 800 755.5")
             devices.Start(3, "analyzer")
@@ -78,6 +122,11 @@ Public Class MeasurementTests
                        Assert.Equal("4.00", w.data_grids(0)("Avg", 1).Value)
                        Assert.Equal("500 / 500", w.DataGridView1(1, 0).Value)
                        Assert.Equal("755.50", w.data_grids(1)("Avg", 0).Value)
+                       ' HC unchecked in Edit An Analyzer keeps its rows until a restart.
+                       w.analyzer_list(0).the_enabled_measurements(0) = False
+                       Dim count = hc.Count
+                       Assert.True(WaitUntil(Function() hc.Count >= count + 2, 15))
+                       Assert.Equal("500 / 500", w.DataGridView1(1, 0).Value)
                        Activate(w, 0, "Measurement Mode")
                        Activate(w, 1, "Measurement Mode")
                    End Sub)
