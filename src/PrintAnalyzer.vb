@@ -43,13 +43,14 @@ Module PrintAnalyzer
             blank_logo = New Bitmap(1, 1)   'need an image in case logo not set. If not, "end" program
             ' With no logo path stored, pbxLogo keeps whatever image and size it already has.
             If GetSetting(My.Application.Info.Title, "printing_info", "logo_path", "") <> "" Then
+                If .pbxLogo.Image IsNot Nothing Then .pbxLogo.Image.Dispose()
                 .pbxLogo.Image = Image.FromFile(GetSetting(My.Application.Info.Title, "printing_info", "logo_path", ""))
                 Sy = .pbxLogo.Image.Height
                 Sx = .pbxLogo.Image.Width
 
                 'Resize picture to fit
-                Ratio_Y = .pbxLogo.Height / Sx  'this is some weird way to get a ratio. OK, accept it.
-                Ratio_X = .pbxLogo.Width / Sy
+                Ratio_Y = .pbxLogo.Height / Sy  'box over picture, on each side
+                Ratio_X = .pbxLogo.Width / Sx
                 If Ratio_Y < Ratio_X Then
                     .pbxLogo.Width = Sx * Ratio_Y   'set logo width
                     .pbxLogo.Height = Sy * Ratio_Y   'set logo Height
@@ -58,7 +59,7 @@ Module PrintAnalyzer
                     .pbxLogo.Height = Sy * Ratio_X   'set logo Height
                 End If
             End If
-            .lblDate.Text = Format(Now, "MM/dd/yyyy  h:mm:ss")
+            .lblDate.Text = Format(Now, "MM/dd/yyyy  h:mm:ss tt")
 
 
             'there are 2 columns for each device physically
@@ -151,8 +152,8 @@ Module PrintAnalyzer
             blank_logo = New Bitmap(1, 1)  'in case no logo selected; if printing logo, this adjusts it (like Picture1 was used)
             If GetSetting(My.Application.Info.Title, "printing_info", "logo_path", "") <> "" Then
                 logo.Image = Image.FromFile(GetSetting(My.Application.Info.Title, "printing_info", "logo_path", ""))
-                Dim log_hgt As Single = Support.FromPixelsUserHeight(logo.Height, 8430, 562) 'FromPixelsUserHeight = ScaleY
-                Dim log_wid As Single = Support.FromPixelsUserWidth(logo.Width, 13980, 932)   'FromPixelsUserWidth = ScaleX
+                Dim log_hgt As Single = Support.FromPixelsUserHeight(logo.Image.Height, 8430, 562) 'FromPixelsUserHeight = ScaleY
+                Dim log_wid As Single = Support.FromPixelsUserWidth(logo.Image.Width, 13980, 932)   'FromPixelsUserWidth = ScaleX
                 Dim ratio1 As Single = 2895 / log_wid
                 Dim ratio2 As Single = 2895 / log_hgt
                 ' The longer side becomes 1.5 inches and the other keeps the aspect ratio. For
@@ -174,7 +175,7 @@ Module PrintAnalyzer
             End If
 
 FoundError:
-            ' An error during printing jumps to print_err, which ends the sub without a message.
+            ' An error during printing jumps to print_err, which tells it and ends the sub.
             On Error GoTo print_err
             ' EndDoc closes each pass, so every copy is sent as its own print job.
             For i As Integer = 1 To copies
@@ -299,9 +300,12 @@ FoundError:
                 prt.EndDoc()
             Next i
         End With
+        If logo.Image IsNot Nothing Then logo.Image.Dispose()
+        logo.Dispose()
         Exit Sub
 
 print_err:
+        MsgBox("The report could not be printed: " & Err.Description, MsgBoxStyle.Exclamation, "InfraView")
     End Sub
 
 End Module

@@ -29,9 +29,11 @@ Public Class PrintSummaryForm
             Next myPrinterCounter
 
 
+        Else
+            Exit Sub
         End If
 
-        ' Printing runs whatever the dialog returned; if no printer matched, PrintForm1 keeps its
+        ' Cancelling the dialog prints nothing; if no printer matched, PrintForm1 keeps its
         ' current printer.
         btnClose.Visible = False
         btnPrint.Visible = False

@@ -85,6 +85,18 @@ Public Class PrintTests
                        MeasurementTests.Activate(w, 0, "Print Data")
                        Dim summary = Global.InfraView.My.MyProject.Forms.PrintSummaryForm
                        Assert.True(summary.Visible)
+                       ' A logo three times as wide as high keeps its shape, shown once or again.
+                       Dim logo = Path.Combine(Path.GetTempPath(), "infraview-logo.png")
+                       Using image As New Bitmap(300, 100)
+                           image.Save(logo)
+                       End Using
+                       SaveSetting(Global.InfraView.My.MyProject.Application.Info.Title, "printing_info", "logo_path", logo)
+                       MeasurementTests.Activate(w, 0, "Print Data")
+                       Dim size = summary.pbxLogo.Size
+                       MeasurementTests.Activate(w, 0, "Print Data")
+                       SaveSetting(Global.InfraView.My.MyProject.Application.Info.Title, "printing_info", "logo_path", "")
+                       Assert.Equal(size, summary.pbxLogo.Size)
+                       Assert.Equal(3.0, size.Width / size.Height, 1)
                        Assert.Equal("Analyzer", summary.txtTitle.Text)
                        Dim shown = summary.grpPrintData.Controls.OfType(Of TextBox).Where(Function(t) t.Visible).Select(Function(t) t.Text).ToArray()
                        Assert.Equal({"0.00 mmHg", "1.00 %", "120 PPM", "14.00 %", "800 RPM", "0.50 %"}.OrderBy(Function(s) s), shown.OrderBy(Function(s) s))
@@ -95,6 +107,9 @@ Public Class PrintTests
                            Assert.True(NotBlank(image.Clone(New Rectangle(100, 100, 600, 400), image.PixelFormat)))
                        End Using
                        Assert.True(summary.btnPrint.Visible)
+                       ' Cancelled, the print dialog prints nothing.
+                       dialogs.Answer = DialogResult.Cancel
+                       Assert.Empty(Jobs(Sub() summary.btnPrint.PerformClick()))
                        summary.Close()
                    End Sub)
         End Using
