@@ -572,8 +572,8 @@ Partial Public Class config_app
     End Sub
 
     Private Sub pictureBox1_DragEnter(sender As Object, e As DragEventArgs) Handles PictureBox1.DragEnter
-        ' Without an effect other than None the drop is refused, and DragDrop never fires.
-        e.Effect = DragDropEffects.Copy
+        ' Only files are taken: with the effect None the drop is refused, and DragDrop never fires.
+        e.Effect = If(e.Data.GetDataPresent(DataFormats.FileDrop), DragDropEffects.Copy, DragDropEffects.None)
     End Sub
 
 

@@ -204,7 +204,7 @@ Public Class edit_analyzer
             ComboBox1.Text = "COM" + (changed_ports(lst_devices.SelectedIndex).ToString())
             ComboBox1.Items.AddRange(System.IO.Ports.SerialPort.GetPortNames())
             txt_name.Enabled = True
-            txt_name.Text = lst_devices.SelectedItem.ToString()
+            txt_name.Text = changed_names(lst_devices.SelectedIndex)
 
             lst_measurements.Items.Clear()
             For i = 0 To changed_checks(lst_devices.SelectedIndex).Count - 1

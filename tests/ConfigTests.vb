@@ -85,6 +85,28 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub LogoTakesADroppedFileAndRefusesText()
+        Using dialogs As New Dialogs()
+            Ui.Run(Sub()
+                       Dim w = FreshMainWindow()
+                       dialogs.Handlers("config_app") = Sub(f)
+                                                            Dim box = CType(f, config_app).PictureBox1
+                                                            ' As a drop runs: DragEnter, then DragDrop unless the effect is None.
+                                                            For Each dropped In {New DataObject("plain text"), New DataObject(DataFormats.FileDrop, New String() {"/tmp/logo.png"})}
+                                                                Dim drag As New DragEventArgs(dropped, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+                                                                Dim raise = Sub(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {drag})
+                                                                raise("OnDragEnter")
+                                                                If drag.Effect <> DragDropEffects.None Then raise("OnDragDrop")
+                                                            Next
+                                                            Assert.Equal("/tmp/logo.png", box.ImageLocation)
+                                                            CType(f, config_app).mycancelButton.PerformClick()
+                                                        End Sub
+                       w.ConfigurationToolStripMenuItem.PerformClick()
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AddedAnalyzerGetsItsTabColumnSettingsAndReadings()
         Using dialogs As New Dialogs(), devices As New Devices("130 0.6 14.2 1.1 800 760")
             devices.Start(3, "analyzer")
@@ -130,6 +152,10 @@ Public Class ConfigTests
                                                                d.txt_name.Text = "Analyzer"
                                                                d.editButton.PerformClick()
                                                                d.txt_name.Text = "Room"
+                                                               ' Another device chosen and this one again, the pending name shows.
+                                                               d.lst_devices.SelectedIndex = 0
+                                                               d.lst_devices.SelectedIndex = 1
+                                                               Assert.Equal("Room", d.txt_name.Text)
                                                                d.lst_measurements.SelectedIndex = 5
                                                                d.txt_alarm_max.Text = "780"
                                                                d.editButton.PerformClick()
