@@ -469,8 +469,8 @@ Public Class frmApplication
                     txtIdleO2re.ReadOnly = True
                 End If
 
-                ' This second call leaves tstResult reflecting only the idle phase, and that value
-                ' is saved as FinalResult and Result. Only lblMessage combines both phases.
+                ' This second call leaves tstResult reflecting only the idle phase; a failed 2500
+                ' phase sets it to "F" below, so FinalResult and Result are saved for both phases.
                 testResult = PassFail(txtModelYear.Text, tmpCO, tmpHC)
                 If testResult Then
                     lblIdleResult.Text = "PASS"
@@ -487,6 +487,7 @@ Public Class frmApplication
                     lblMessage.Text = "Test PASSED"
                 Else : lblMessage.Text = "Test FAILED"
                     message_button = "Test Failed"
+                    tstResult = "F"
                 End If
 
                 MsgBox(message_button)
@@ -842,6 +843,7 @@ Public Class frmApplication
             query.Dispose()
             mySQLdb.Close()
         End If
+        mySQLdb.Close()
 
     End Sub
 
@@ -906,7 +908,10 @@ Public Class frmApplication
                 cmbFuel.Text = reader.GetString(11)
 
             End While
-        Else : Exit Sub
+        Else
+            reader.Close()
+            mySQLdb.Close()
+            Exit Sub
         End If
 
         reader.Close()

@@ -166,16 +166,19 @@ Public Class InspectionTests
 
     <Fact>
     Public Sub StartTestJudges2500RpmThenIdleAndStopTestAbortsTheNext()
-        Using devices As New Devices("120 0.5 14.2 1.1 2500 760")
+        Using devices As New Devices("400 0.5 14.2 1.1 2500 760")
             devices.Start(3, "analyzer")
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
                        Dim f = Customer()
                        ' Model year 2000 is judged by the 2500 row: HC 350, CO 2.5.
-                       Dim said = Answering(Sub() Run(f, "btnStartMeasure_Click"), each_tick:=Sub() If f.lblMessage.Text.Contains("Idle") Then File.WriteAllText(devices.Readings, "400 0.5 14.2 1.1 900 760"))
+                       Dim said = Answering(Sub() Run(f, "btnStartMeasure_Click"), each_tick:=Sub() If f.lblMessage.Text.Contains("Idle") Then File.WriteAllText(devices.Readings, "120 0.5 14.2 1.1 900 760"))
                        Assert.Equal({"Please set the transmission to PARK.", "Test Failed"}, said)
-                       Assert.Equal({"120", "400", "PASS", "FAIL", "Test FAILED"}, {f.txtHC.Text, f.txtIdleHC.Text, f.lbl2500Result.Text, f.lblIdleResult.Text, f.lblMessage.Text})
+                       Assert.Equal({"400", "120", "FAIL", "PASS", "Test FAILED"}, {f.txtHC.Text, f.txtIdleHC.Text, f.lbl2500Result.Text, f.lblIdleResult.Text, f.lblMessage.Text})
                        Assert.Equal({"2500", "900"}, {f.txtRPM.Text, f.txtIdleRPM.Text})
+                       ' A failed phase fails the saved test, whichever phase it was.
+                       Run(f, "btnAddRecord_Click")
+                       Assert.Equal({"F F"}, Rows("SELECT FinalResult, Result FROM customer JOIN results USING (InspCnt)"))
                        ' The next test gets readings; Stop Test ends it once they show, or after 10 s.
                        File.WriteAllText(devices.Readings, "130 0.5 14.2 1.1 900 760")
                        Dim deadline = Date.Now.AddSeconds(10)
