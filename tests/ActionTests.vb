@@ -82,32 +82,21 @@ Public Class ActionTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub VersionOfTheFGA4FormHasATime()
+    <Theory>
+    <InlineData("--version FGA4000-m4-r210-Jan_01_2015-1030", "Model: FGA4000" & vbCr & "Family:  4" & vbCr & "Build Date: Jan_01_2015" & vbCr & "Build Time: 1030" & vbCr & "Build Revision: 210" & vbCr)>
+    <InlineData("--version IRB2000\\\\ v1.23", "Model: IRB2000" & vbCr & "Family:  0" & vbCr & "Build Date: NA" & vbCr & "Build Time: NA" & vbCr & "Build Revision: v1.23" & vbCr)>
+    Public Sub VersionOfTheFGA4FormHasATimeAndTheSpaceSeparatedFormKeepsTheWholeModel(ByVal version As String, ByVal expected As String)
         Using devices As New Devices(), boxes As New Dialogs()
-            devices.Start(3, "analyzer", "--version FGA4000-m4-r210-Jan_01_2015-1030")
+            ' A space in the version is escaped for the argument string and for socat, which
+            ' splits at spaces.
+            devices.Start(3, "analyzer", version)
             Ui.Run(Sub()
                        Dim w = FreshMainWindow()
                        w.TabControl1.SelectedIndex = 1
                        w.VersionToolStripMenuItem.PerformClick()
                        Assert.True(WaitUntil(Function() boxes.Texts.Count = 1, 5))
                    End Sub)
-            Assert.Equal("Model: FGA4000" & vbCr & "Family:  4" & vbCr & "Build Date: Jan_01_2015" & vbCr & "Build Time: 1030" & vbCr & "Build Revision: 210" & vbCr, boxes.Texts(0))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub VersionOfTheSpaceSeparatedFormKeepsTheWholeModel()
-        Using devices As New Devices(), boxes As New Dialogs()
-            ' The space is escaped for the argument string and for socat, which splits at spaces.
-            devices.Start(3, "analyzer", "--version IRB2000\\\\ v1.23")
-            Ui.Run(Sub()
-                       Dim w = FreshMainWindow()
-                       w.TabControl1.SelectedIndex = 1
-                       w.VersionToolStripMenuItem.PerformClick()
-                       Assert.True(WaitUntil(Function() boxes.Texts.Count = 1, 5))
-                   End Sub)
-            Assert.Equal("Model: IRB2000" & vbCr & "Family:  0" & vbCr & "Build Date: NA" & vbCr & "Build Time: NA" & vbCr & "Build Revision: v1.23" & vbCr, boxes.Texts(0))
+            Assert.Equal(expected, boxes.Texts(0))
         End Using
     End Sub
 

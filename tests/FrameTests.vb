@@ -46,24 +46,13 @@ Public Class FrameTests
                 ' 134 payload bytes (control, CN, FMT, CMD, 130 params) go out as length 135.
                 Assert.Equal(135, sent(1))
                 Assert.Equal(Frame(New Byte() {&H10, 1, 0, 2}.Concat(Enumerable.Repeat(CByte(65), 130)).ToArray()), sent)
-            Finally
-                com.PortOpen = False
-            End Try
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub AFrameOfManySyncBytesGoesOutWholeInSeveralWrites()
-        Using peer As New PtyPeer(7)
-            Dim com = Opened(peer)
-            Try
-                com.ConnectionNumber = 1
+                ' A payload of sync bytes, the third frame sent, goes out in several writes, and whole.
                 com.format_Renamed = &H7E
-                com.command_Renamed = 2
                 com.data = New String(ChrW(&H7E), 246).ToCharArray()
                 com.Length = 249
                 Assert.Equal(0, com.WriteData())
-                Assert.Equal(Frame(New Byte() {0, 1, &H7E, 2}.Concat(Enumerable.Repeat(CByte(&H7E), 246)).ToArray()), peer.Take())
+                Assert.Equal(Frame(New Byte() {&H20, 1, &H7E, 2}.Concat(Enumerable.Repeat(CByte(&H7E), 246)).ToArray()), peer.Take())
             Finally
                 com.PortOpen = False
             End Try
