@@ -8,7 +8,7 @@ Module Globals
     Public startRecord As Date
     ''' <summary>When each device's last recorded row was written, by device index.</summary>
     Public startRecordInterval As New List(Of Date)
-    Public fileopen_Renamed As Boolean
+    Public record_session_open As Boolean
     Public InMeasureMode As Boolean
     Public stillrunning As Boolean
     ''' <summary>The last reading of each measurement, in g_measure_list order.</summary>
@@ -35,7 +35,7 @@ Module Globals
         DataPackets = 0
         Num_raw_data = 0
         playbackindex = 0
-        fileopen_Renamed = False
+        record_session_open = False
         InMeasureMode = False
         stillrunning = False
         playback = False

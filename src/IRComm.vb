@@ -168,11 +168,9 @@ Partial Friend Class IRComm
 
     Public Event OnReceive(ByVal Sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
     Public Event OpenModeChange()
-    Public Event Error_RenamedChange()
     Public Event PortNumberChange()
     Public Event CommandChange()
     Public Event errorChange()
-    Public Event format_RenamedChange()
     Public Event DataChange()
     Public Event InBufferSizeChange()
     Public Event PortBaudChange()
@@ -264,9 +262,9 @@ Partial Friend Class IRComm
         End Set
     End Property
 
-    Public Property command_Renamed() As Byte
+    Public Property Command() As Byte
         Get
-            command_Renamed = m_Command
+            Command = m_Command
         End Get
         Set(ByVal New_Command As Byte)
             m_Command = New_Command
@@ -284,9 +282,9 @@ Partial Friend Class IRComm
         End Set
     End Property
 
-    Public Property format_Renamed() As Byte
+    Public Property Format() As Byte
         Get
-            format_Renamed = m_Format
+            Format = m_Format
         End Get
         Set(ByVal New_Format As Byte)
             m_Format = New_Format
@@ -304,12 +302,12 @@ Partial Friend Class IRComm
         End Set
     End Property
 
-    Public Property Error_Renamed() As Integer
+    Public Property [Error]() As Integer
         Get
-            Error_Renamed = m_Error
+            [Error] = m_Error
         End Get
         Set(ByVal New_errorm As Integer)
-            ' The setter raises an error at design time and at run time alike, so Error_Renamed,
+            ' The setter raises an error at design time and at run time alike, so Error,
             ' status and Busy are read-only outside. The class writes the m_ fields directly.
             If Me.DesignMode = True Then
                 Err.Raise(387)
@@ -417,7 +415,7 @@ Partial Friend Class IRComm
         Next i
         Length = m_Length
         m_Error = writea(MSComm, wbuffer, Length)
-        RaiseEvent Error_RenamedChange()
+        RaiseEvent errorChange()
         WriteData = m_Error
         ' Blocks for COM_DELAY_TIME seconds after each write.
         Comm_Delay(COM_DELAY_TIME)
@@ -442,7 +440,7 @@ Partial Friend Class IRComm
         m_Length = I1
         RaiseEvent LengthChange()
         m_Format = rbuffer.r_format
-        RaiseEvent format_RenamedChange()
+        RaiseEvent FormatChange()
         If Not IsNothing(m_Data) Then Array.Clear(m_Data, 0, m_Data.Length)
         If I1 > 249 Then I1 = 249
         ' Valid parameter bytes number Length - 4, since Length includes connection, format and
@@ -450,7 +448,7 @@ Partial Friend Class IRComm
         m_bytes = rbuffer.r_param
         RaiseEvent DataChange()
         m_Error = rbuffer.r_status
-        RaiseEvent Error_RenamedChange()
+        RaiseEvent errorChange()
         ReadData = i
         m_Busy = False
         RaiseEvent BusyChange()
@@ -1277,11 +1275,11 @@ ReadErr:
     Private Function ClockTick() As Single
         ClockTick = Microsoft.VisualBasic.Timer
     End Function
-    Private Sub memcpy(ByRef tobuf() As Byte, ByRef frombuf() As Byte, ByVal ToStart As Short, ByVal FromStart As Short, ByVal size_Renamed As Short)
-        Dim loop_Renamed As Short
-        For loop_Renamed = 0 To size_Renamed - 1
-            tobuf(loop_Renamed + ToStart) = frombuf(loop_Renamed + FromStart)
-        Next loop_Renamed
+    Private Sub memcpy(ByRef tobuf() As Byte, ByRef frombuf() As Byte, ByVal ToStart As Short, ByVal FromStart As Short, ByVal size As Short)
+        Dim i As Short
+        For i = 0 To size - 1
+            tobuf(i + ToStart) = frombuf(i + FromStart)
+        Next i
     End Sub
     ''' <summary>
     ''' Returns b on a tie, and the comparison is late-bound on Object.

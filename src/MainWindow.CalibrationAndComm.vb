@@ -374,8 +374,8 @@ Module mdlComm
         ' The command number is split into two bytes: the high byte goes in format and the low
         ' byte in command. For example, 5701 gives format 22 and command 69, and 3586 gives format
         ' 14 and command 2.
-        comctrl.format_Renamed = CByte(cmd \ 256)
-        comctrl.command_Renamed = CByte(cmd Mod 256)
+        comctrl.Format = CByte(cmd \ 256)
+        comctrl.Command = CByte(cmd Mod 256)
         ' Length counts 3 header bytes plus one per data character. Data longer than 252
         ' characters makes CByte throw an OverflowException.
         comctrl.Length = CByte(3 + mdlComm.LenB(data))
@@ -404,7 +404,7 @@ Module mdlComm
                 ' is reset to 250 before every read.
                 comctrl.Length = 250
                 r_status = comctrl.ReadData()
-                If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.format_Renamed), "cmd:" & Hex(comctrl.command_Renamed), "data:" & New String(comctrl.data), "err:" & comctrl.Error_Renamed, r_status))
+                If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.Format), "cmd:" & Hex(comctrl.Command), "data:" & New String(comctrl.data), "err:" & comctrl.Error, r_status))
 
                 ' Every 55 seconds the loop pumps window messages so the form keeps responding
                 ' during long waits.
@@ -416,8 +416,8 @@ Module mdlComm
                 Thread.Sleep(100)
             Loop Until (comctrl.ConnectionNumber = CN) Or ((current_time - start_time) > timeout) Or r_status = 9000
             With r_command
-                .r_format = comctrl.format_Renamed
-                .r_status = comctrl.Error_Renamed
+                .r_format = comctrl.Format
+                .r_status = comctrl.Error
                 s_data = New String(comctrl.data)
             End With
 
@@ -451,13 +451,13 @@ exit_write_cmd:
         Do
             comctrl.Length = 250
             r_status = comctrl.ReadData()
-            If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.format_Renamed), "cmd:" & Hex(comctrl.command_Renamed), "data:" & New String(comctrl.data), "err:" & comctrl.Error_Renamed, r_status))
+            If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.Format), "cmd:" & Hex(comctrl.Command), "data:" & New String(comctrl.data), "err:" & comctrl.Error, r_status))
 
         Loop Until (r_status = 0 And comctrl.ConnectionNumber = CN) Or ((Microsoft.VisualBasic.Timer - start_time > timeout)) Or r_status = 9000
         r_param_count = comctrl.Length
         With r_command
-            .r_format = comctrl.format_Renamed
-            .r_status = comctrl.Error_Renamed
+            .r_format = comctrl.Format
+            .r_status = comctrl.Error
             s_data = New String(comctrl.data)
             r_data_array = comctrl.get_bytes
             ' Copies Length-4 payload bytes into r_param from index 0. For example, a Length of 20
@@ -482,13 +482,13 @@ exit_write_cmd:
         Do
             comctrl.Length = 250
             r_status = comctrl.ReadData()
-            If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.format_Renamed), "cmd:" & Hex(comctrl.command_Renamed), "data:" & New String(comctrl.data), "err:" & comctrl.Error_Renamed, r_status))
+            If r_status <> 9001 Then Debug.Print(VB6.TabLayout("CN:" & comctrl.ConnectionNumber, "fmt:" & Hex(comctrl.Format), "cmd:" & Hex(comctrl.Command), "data:" & New String(comctrl.data), "err:" & comctrl.Error, r_status))
 
         Loop Until (r_status = 0 And comctrl.ConnectionNumber = CN) Or ((Microsoft.VisualBasic.Timer - start_time > timeout)) Or r_status = 9000
         rlength = comctrl.Length
         With r_command
-            .r_format = comctrl.format_Renamed
-            .r_status = comctrl.Error_Renamed
+            .r_format = comctrl.Format
+            .r_status = comctrl.Error
             s_data = New String(comctrl.data)
             r_data_array = comctrl.get_bytes
             For i = 1 To rlength - 4
@@ -516,7 +516,7 @@ exit_write_cmd:
         Status_Line = "Opening Comm Port..."
         start_time = Microsoft.VisualBasic.Timer
         comctrl.PortOpen = True
-        out_val = comctrl.Error_Renamed
+        out_val = comctrl.Error
 
         If out_val = 0 Then
             Dim auth_scheme As Boolean = False

@@ -203,7 +203,7 @@ Partial Public Class MainWindow
                         Concentration(i) = bar_list(i)
                     Next
 
-                    If fileopen_Renamed Then
+                    If record_session_open Then
                         ' A row is written once at least g_device_record_speed seconds have passed
                         ' since the last one. For example, with 5 and the last row at 10:00:00,
                         ' 10:00:04 is skipped and 10:00:05 is written.
@@ -275,7 +275,7 @@ Partial Public Class MainWindow
 
                     Dim recordtime As TimeSpan
 
-                    If fileopen_Renamed Then
+                    If record_session_open Then
                         currenttime = listf.Subtract(startRecordInterval(cur))
                         recordtime = listf.Subtract(startRecord)
                         If currenttime.TotalSeconds >= g_device_record_speed Then

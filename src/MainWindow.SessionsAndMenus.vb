@@ -111,7 +111,7 @@ Partial Public Class MainWindow
         StatusStrip1.Items(0).Text = "Status: " + Status_Line
         startRecord = DateTime.Now()
         Num_raw_data = 0
-        fileopen_Renamed = True
+        record_session_open = True
         Return True
     End Function
     Private Function stop_record_session() As Boolean
@@ -122,7 +122,7 @@ Partial Public Class MainWindow
             ' opens these files must use the same numbering.
             FileClose(j + 2)
         Next j
-        fileopen_Renamed = False
+        record_session_open = False
         Status_Line = ""
         StatusStrip1.Items(0).Text = "Status: " + Status_Line
 

@@ -1,4 +1,4 @@
-Module Constants_Renamed
+Module SciConstants
 
     Public Const NV_str_Head_ID As String = "// NV_Head_ID"
     Public Const NV_str_HC_Coeff As String = "// NV_HC_Coeff"

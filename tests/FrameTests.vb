@@ -30,15 +30,15 @@ Public Class FrameTests
             Dim com = Opened(peer)
             Try
                 com.ConnectionNumber = 1
-                com.format_Renamed = &H7E
-                com.command_Renamed = 2
+                com.Format = &H7E
+                com.Command = 2
                 com.data = {ChrW(1)}
                 com.Length = 4
                 Assert.Equal(0, com.WriteData())
                 ' The 7E format byte goes out twice; the checksum is (5 + 0 + 1 + 7E + 2 + 1) xor FF.
                 Assert.Equal(New Byte() {&H7E, 5, 0, 1, &H7E, &H7E, 2, 1, &H78}, peer.Take())
 
-                com.format_Renamed = 0
+                com.Format = 0
                 com.data = New String("A"c, 130).ToCharArray()
                 com.Length = 133
                 Assert.Equal(0, com.WriteData())
@@ -48,7 +48,7 @@ Public Class FrameTests
                 Assert.Equal(Frame(New Byte() {&H10, 1, 0, 2}.Concat(Enumerable.Repeat(CByte(65), 130)).ToArray()), sent)
 
                 ' A payload of sync bytes, the third frame sent, goes out in several writes, and whole.
-                com.format_Renamed = &H7E
+                com.Format = &H7E
                 com.data = New String(ChrW(&H7E), 246).ToCharArray()
                 com.Length = 249
                 Assert.Equal(0, com.WriteData())
@@ -63,7 +63,7 @@ Public Class FrameTests
     Public Sub OpeningSleepsAndReportsAMissingPortAndInBufferCountIsTheBytesWaiting()
         Dim missing As New IRComm With {.PortNumber = 9, .PortBaud = 19200, .OpenMode = 242}
         missing.PortOpen = True
-        Assert.Equal(-1, missing.Error_Renamed)
+        Assert.Equal(-1, missing.Error)
         missing.PortOpen = False
         Using peer As New PtyPeer(7)
             Dim com = Opened(peer)
