@@ -63,7 +63,7 @@ Public Class calibration_wizard
             stabilize_gas_readings()
         ElseIf state = 8 Then
             span_device()
-        ElseIf state = 9 Then
+        ElseIf state = final_state Then
             span_complete()
         End If
     End Sub

@@ -151,13 +151,13 @@ Public MustInherit Class Device
         Set(value)
 
             my_vals.Item(measure).my_measurement = value
-            ' Both limits are inclusive. A value equal to alarm_max or alarm_min sets state 2, and
+            ' Both limits are inclusive. A value equal to alarm_max or alarm_min sets ALARM, and
             ' anything strictly between them sets CONNECTED. The state reflects only the measure
             ' set last.
             If my_vals.Item(measure).my_measurement >= my_vals.Item(measure).alarm_max Then
-                my_image_state = 2
+                my_image_state = Device.ALARM
             ElseIf my_vals.Item(measure).my_measurement <= my_vals.Item(measure).alarm_min Then
-                my_image_state = 2
+                my_image_state = Device.ALARM
             Else
                 my_image_state = Device.CONNECTED
             End If

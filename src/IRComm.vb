@@ -815,7 +815,7 @@ Partial Friend Class IRComm
         End If
         ' In SAUM mode, every frame, good or bad, empties the whole send window through
         ' process_ack.
-        If portm_mode = &HF2 Then process_ack(ackno)
+        If portm_mode = SAUM Then process_ack(ackno)
     End Function
 
     'start seq number not supported

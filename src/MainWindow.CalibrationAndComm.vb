@@ -157,7 +157,7 @@ Module mdlComm
         Dim w_param As String = ""
 
         If Open_Connection(comctrl) Then
-            out_val = Write_Command(comctrl, 8, 5701, w_param, 300, wait)
+            out_val = Write_Command(comctrl, CN_Values_.CN_ZERO, sci_commands_.Sequencer_Autozero_Cmd, w_param, 300, wait)
         End If
         g_zerobench = True
         Return out_val = 0
@@ -170,7 +170,7 @@ Module mdlComm
         If Open_Connection(comctrl) Then
             Status_Line = "Zeroing Bench"
 
-            out_val = Write_Command(comctrl, 8, 2052, w_param, 300)
+            out_val = Write_Command(comctrl, CN_Values_.CN_ZERO, sci_commands_.Sequencer_Benchzero_Cmd, w_param, 300)
         End If
 
         Return out_val = 0
@@ -187,7 +187,7 @@ Module mdlComm
             w_param = w_param & Chr(0)
             ' The pump command carries one byte: 0 turns the pump off and 1 turns it on. The port
             ' is closed afterwards.
-            out_val = Write_Command(comctrl, 4, 3586, w_param, SCI_TIMEOUT)
+            out_val = Write_Command(comctrl, 4, sci_commands_.Pneum_Control_Cmd, w_param, SCI_TIMEOUT)
 
             comctrl.PortOpen = False
         End If
@@ -200,7 +200,7 @@ Module mdlComm
 
         w_param = w_param & Chr(1)
         If Open_Connection(comctrl) Then
-            out_val = Write_Command(comctrl, 4, 3586, w_param, SCI_TIMEOUT)
+            out_val = Write_Command(comctrl, 4, sci_commands_.Pneum_Control_Cmd, w_param, SCI_TIMEOUT)
 
             comctrl.PortOpen = False
         End If
@@ -224,7 +224,7 @@ Module mdlComm
         Next
 
         If Open_Connection(comctrl) Then
-            out_val = Write_Command(comctrl, 9, 5702, w_param, 2000)
+            out_val = Write_Command(comctrl, CN_Values_.CN_SPAN, sci_commands_.Sequencer_CustomerSpan_Cmd, w_param, 2000)
         End If
         Return out_val
     End Function
@@ -239,9 +239,9 @@ Module mdlComm
         Get_Version = New Version_
         If Open_Connection(comctrl) Then
             Dest = ""
-            out_val = Write_Command(comctrl, 4, 5100, Dest, 0)
+            out_val = Write_Command(comctrl, 4, sci_commands_.Sciexec_Version_Cmd, Dest, 0)
             If out_val = 0 Then
-                out_val = Read_Command(comctrl, 4, 5100, r_command, SCI_TIMEOUT)
+                out_val = Read_Command(comctrl, 4, sci_commands_.Sciexec_Version_Cmd, r_command, SCI_TIMEOUT)
             End If
             comctrl.PortOpen = False
 
@@ -324,7 +324,7 @@ Module mdlComm
 
 
             ' No reply is awaited because the reset ends the connection.
-            out_val = Write_Command(comctrl, 8, 521, Dest, 1, False)
+            out_val = Write_Command(comctrl, 8, sci_commands_.Sciexec_SystemReset_Cmd, Dest, 1, False)
 
             comctrl.PortOpen = False  ' closed by analyzer
         End If
@@ -580,7 +580,7 @@ get_x:
 
 
         If Open_Connection(IR) Then
-            result = Write_Command(IR, 12, 5801, w_param, SCI_TIMEOUT)
+            result = Write_Command(IR, 12, sci_commands_.NVRAM_ReadWrite_Cmd, w_param, SCI_TIMEOUT)
 
             If result <> 0 Then Beep()
         Else

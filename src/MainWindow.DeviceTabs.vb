@@ -20,7 +20,7 @@ Partial Public Class MainWindow
         Do
             t_diff = Microsoft.VisualBasic.Timer - t_now
             ' The timer starts again from zero at midnight.
-            If t_diff < 0 Then t_diff += 86400
+            If t_diff < 0 Then t_diff += SEC_PER_DAY
         Loop Until t_diff > tm
     End Sub
 

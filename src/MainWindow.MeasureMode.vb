@@ -79,7 +79,7 @@ Partial Public Class MainWindow
             CMD = ""
             If (False) Then   'hard coded
             Else
-                reply = Write_Command(ircoms(k1), 1, &H1580, CMD, 20, True)
+                reply = Write_Command(ircoms(k1), 1, sci_commands_.Console_StartMeasure_Cmd, CMD, SCI_TIMEOUT, True)
             End If
             ' A reply of 9000 means the bench is disconnected. The sub exits here, so the status
             ' line keeps its wait text.
@@ -98,7 +98,7 @@ Partial Public Class MainWindow
             Status_Line = "Issuing start continuous data command ..."
             StatusStrip1.Items(0).Text = analyzer_list(k1).name + " Status: " & Status_Line
 
-            reply = Write_Command(ircoms(k1), 2, &H203, CMD, 20, True)
+            reply = Write_Command(ircoms(k1), 2, sci_commands_.Sciexec_StartContData_Cmd, CMD, SCI_TIMEOUT, True)
             Status_Line = "Continuous data command complete..."
 
             If StatusStrip1.Items.Count > 0 Then StatusStrip1.Items(0).Text = analyzer_list(k1).name + " Status: " & Status_Line
@@ -132,18 +132,18 @@ Partial Public Class MainWindow
             RemoveHandler ircoms(k1).OnReceive, AddressOf IRComm_OnReceive
 
             CMD = ""
-            reply = Write_Command(ircoms(k1), 3, &H204, CMD, 20, True)
+            reply = Write_Command(ircoms(k1), 3, sci_commands_.Sciexec_StopContData_Cmd, CMD, SCI_TIMEOUT, True)
             If reply = 9000 Then
                 MsgBox("DISCONNECTED BENCH!")
                 ircoms(k1).PortOpen = False
             End If
             ' Flush_IRComm ignores CN and timeout and only discards the input buffer.
-            Flush_IRComm(4, 20, k1) 'allow comm to settle down / clear all
+            Flush_IRComm(4, SCI_TIMEOUT, k1) 'allow comm to settle down / clear all
             CMD = ""
             If (False) Then   'hard coded
-                reply = Write_Command(ircoms(k1), 4, &H1581, CMD, 20, True)
+                reply = Write_Command(ircoms(k1), 4, sci_commands_.Console_StopMeasure_Cmd, CMD, SCI_TIMEOUT, True)
             Else
-                reply = Write_Command(ircoms(k1), 1, &H1581, CMD, 20, True)
+                reply = Write_Command(ircoms(k1), 1, sci_commands_.Console_StopMeasure_Cmd, CMD, SCI_TIMEOUT, True)
             End If
             ircoms(k1).PortOpen = False
 

@@ -243,12 +243,12 @@ Partial Public Class MainWindow
 
                 ' Connection numbers 8 and 9 are checked before ret, so on a zero or span
                 ' completion the read result is not processed.
-                If ircoms(cur).ConnectionNumber = 8 Then
+                If ircoms(cur).ConnectionNumber = CN_Values_.CN_ZERO Then
                     MsgBox(analyzer_list(cur).name & " Zeroed Bench Successfully", MsgBoxStyle.OkOnly, "InfraView")
                     analyzer_list(cur).zerospan_mode = False
                     Status_Line = "OK"
                     StatusStrip1.Items(0).Text = analyzer_list(cur).name + " Status: " & Status_Line
-                ElseIf ircoms(cur).ConnectionNumber = 9 Then
+                ElseIf ircoms(cur).ConnectionNumber = CN_Values_.CN_SPAN Then
                     g_spanbench = False
                     MsgBox("SPAN Completed Successfully", 0, "InfraView")
                     Status_Line = "OK"
@@ -309,7 +309,7 @@ Partial Public Class MainWindow
                     ' while the device is in measurement mode.
                     connected = Open_Connection(ircoms(cur))
                     If analyzer_list(cur).measurement_mode Then
-                        wret = Write_Command(ircoms(cur), &H2, &H203I, tempch, 20)
+                        wret = Write_Command(ircoms(cur), &H2, sci_commands_.Sciexec_StartContData_Cmd, tempch, SCI_TIMEOUT)
                     End If
 
                 ElseIf ret = 9001 Then
