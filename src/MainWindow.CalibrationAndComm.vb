@@ -163,7 +163,6 @@ Module mdlComm
         Return out_val = 0
     End Function
     Function Zero_Bench(ByRef comctrl As IRComm) As Boolean
-        Dim r_command As read_command_
         Dim out_val As Integer = 9000
         Dim w_param As String = ""
 
@@ -177,7 +176,6 @@ Module mdlComm
     End Function
 
     Sub Pump_Off(ByRef comctrl As IRComm)
-        Dim w_command As write_command_
         Dim out_val As Integer
         Dim w_param As String = ""
 
@@ -194,7 +192,6 @@ Module mdlComm
 
     End Sub
     Sub Pump_On(ByRef comctrl As IRComm)
-        Dim w_command As write_command_
         Dim out_val As Integer
         Dim w_param As String = ""
 
@@ -441,7 +438,6 @@ exit_write_cmd:
         Dim start_time As Single
         Dim r_status As Integer
         Dim s_data As String
-        Dim current_time As Integer
         Dim r_data_array() As Byte
         Dim i As Short
         Dim r_param_count As Integer
@@ -501,7 +497,6 @@ exit_write_cmd:
         Debug.Print("return status " & r_status)
     End Function
     Public Function Open_Connection(ByRef comctrl As IRComm) As Boolean
-        Dim r_command As read_command_
         Dim r_data(50) As Byte
         Dim serial_num As Integer
         Dim start_time As Single

@@ -48,7 +48,7 @@ Partial Public Class MainWindow
         AddHandler Me.Load, AddressOf MainWindow_Load
         AddHandler Me.Activated, AddressOf MainWindow_Activated
         AddHandler Me.Resize, AddressOf MainWindow_Resize
-        AddHandler barometer_timer.Tick, AddressOf TimerEventProcessor
+        AddHandler barometer_timer.Tick, AddressOf barometer_timer_Tick
     End Sub
 
 End Class

@@ -9,15 +9,14 @@ Partial Public Class MainWindow
         'cur is the analyzer_list index of the instrument currently being updated
         'vals() is an array of the values to display, in order of appearance in the global measure list
 
-        Dim flag As Boolean = False
+        Dim alarm_raised As Boolean = False
 
         ' Column 0 of the summary grid is not an instrument column, so instrument cur is shown in
         ' column cur + 1.
-        Dim fs_index As Integer = cur + 1
-        Dim val As String = ""
-        Dim playback_measure As Integer = 0
+        Dim summary_column As Integer = cur + 1
+        Dim value_text As String = ""
+        Dim pane_index As Integer = 0
         Dim summary_index As Integer = 0
-        Dim last_alarm_value As Single
 
         'goes through each measurement value and displays it
 
@@ -60,28 +59,26 @@ Partial Public Class MainWindow
                             ' low alarm only fires for readings above zero, so a zero reading
                             ' never counts as a low alarm.
                             If newval >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
-                                DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
-                                flag = True
-                                last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
+                                DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Red
+                                alarm_raised = True
 
                             ElseIf newval <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
-                                DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
-                                flag = True
-                                last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
+                                DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Red
+                                alarm_raised = True
                             ElseIf newval < g_fullscale_min(cur)(mnum) Or newval > g_fullscale_max(cur)(mnum) Then
-                                DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Gray
+                                DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Gray
                             Else
-                                DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Black
+                                DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Black
                             End If
                         End If
 
                     End If
 
-                    val = newval.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                    value_text = newval.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
 
                     If analyzer_list(cur).the_enabled_measurements(mnum) And g_is_realtime Then
                         summary_index = summary_dict(g_measure_list(mnum))
-                        DataGridView1(fs_index, summary_index).Value = val
+                        DataGridView1(summary_column, summary_index).Value = value_text
                         DataGridView1(0, summary_index).ReadOnly = True
                     End If
 
@@ -92,7 +89,7 @@ Partial Public Class MainWindow
                             ' Calibration rows are matched by their header tooltip text, which
                             ' must equal the measurement name.
                             If calibration_wizard.con_grid.Rows.Item(t).HeaderCell.ToolTipText = g_measure_list(mnum) Then
-                                calibration_wizard.con_grid.Item(1, t).Value = val
+                                calibration_wizard.con_grid.Item(1, t).Value = value_text
                             End If
 
                         Next
@@ -104,29 +101,27 @@ Partial Public Class MainWindow
                 If analyzer_list(cur).the_enabled_measurements(mnum) And measurement_dicts(cur).ContainsKey(g_measure_list(mnum)) Then
 
 #Region "measurement tab datagrid"
-                    playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
+                    pane_index = measurement_dicts(cur)(g_measure_list(mnum))
 
                     If g_is_realtime Then
                         If newval >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
-                            data_grids(cur)(1, playback_measure).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
-                            flag = True
+                            data_grids(cur)(1, pane_index).Style.ForeColor = Color.Red
+                            alarm_raised = True
                         ElseIf newval <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
-                            data_grids(cur)(1, playback_measure).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
-                            flag = True
+                            data_grids(cur)(1, pane_index).Style.ForeColor = Color.Red
+                            alarm_raised = True
 
                         ElseIf newval < g_fullscale_min(cur)(mnum) Or newval > g_fullscale_max(cur)(mnum) Then
-                            data_grids(cur)(1, playback_measure).Style.ForeColor = Color.Gray
+                            data_grids(cur)(1, pane_index).Style.ForeColor = Color.Gray
                         Else
-                            data_grids(cur)(1, playback_measure).Style.ForeColor = Color.Black
+                            data_grids(cur)(1, pane_index).Style.ForeColor = Color.Black
                         End If
 
 
-                        data_grids(cur)(1, playback_measure).Style.BackColor = Color.Wheat
-                        data_grids(cur)(1, playback_measure).Value = val
+                        data_grids(cur)(1, pane_index).Style.BackColor = Color.Wheat
+                        data_grids(cur)(1, pane_index).Value = value_text
 
-                        data_grids(cur)(1, playback_measure).ReadOnly = True
+                        data_grids(cur)(1, pane_index).ReadOnly = True
 
                     End If
 
@@ -134,23 +129,22 @@ Partial Public Class MainWindow
                     ' leave the cell unchanged.
                     Dim min_max_val As Single = analyzer_list(cur)(g_measure_list(mnum))
                     If min_max_val > Integer.MinValue Then
-                        data_grids(cur)(5, playback_measure).Value = min_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                        data_grids(cur)(5, pane_index).Value = min_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                     End If
 
                     min_max_val = analyzer_list(cur).the_min_value(g_measure_list(mnum))
                     If min_max_val > Integer.MinValue Then
-                        data_grids(cur)(4, playback_measure).Value = min_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                        data_grids(cur)(4, pane_index).Value = min_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                     End If
 
-                    data_grids(cur)(4, playback_measure).ReadOnly = True
-                    data_grids(cur)(5, playback_measure).ReadOnly = True
+                    data_grids(cur)(4, pane_index).ReadOnly = True
+                    data_grids(cur)(5, pane_index).ReadOnly = True
 
-                    ' Once any measurement has alarmed, flag stays True for the rest of the loop,
+                    ' Once any measurement has alarmed, alarm_raised stays True for the rest of the loop,
                     ' so later measurements also reach this check. The Timer comparison limits
                     ' beeps to one per second.
-                    If flag Then
+                    If alarm_raised Then
 
-                        ' bugfix: repetitive beep
                         If Microsoft.VisualBasic.Timer - last_alarm > 1 Then
                             Beep()
                             last_alarm = Microsoft.VisualBasic.Timer
@@ -171,25 +165,23 @@ Partial Public Class MainWindow
                         ' These comparisons use the value in display units, as the limits are, and
                         ' there is no gray full-scale colouring in this branch.
                         If newval >= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max And analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max > 0 Then
-                            DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_max
-                            flag = True
+                            DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Red
+                            alarm_raised = True
 
                         ElseIf newval <= analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min And newval > 0 Then
-                            DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Red
-                            last_alarm_value = analyzer_list(cur).measurement(g_measure_list(mnum)).alarm_min
-                            flag = True
+                            DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Red
+                            alarm_raised = True
 
                         Else
 
-                            DataGridView1(fs_index, summary_index).Style.ForeColor = Color.Black
+                            DataGridView1(summary_column, summary_index).Style.ForeColor = Color.Black
 
                         End If
 
                     End If
 
-                    val = newval.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
-                    DataGridView1(fs_index, summary_index).Value = val
+                    value_text = newval.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                    DataGridView1(summary_column, summary_index).Value = value_text
                     DataGridView1(0, summary_index).ReadOnly = True
                 End If
 
@@ -212,16 +204,15 @@ Partial Public Class MainWindow
 
             If g_stats_enabled And measurement_dicts(cur).ContainsKey(g_measure_list(mnum)) Then
 
-                playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
+                pane_index = measurement_dicts(cur)(g_measure_list(mnum))
                 summary_index = summary_dict(g_measure_list(mnum))
 
                 'average points
-                Dim points = measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points
+                Dim points = measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList(0).Points
                 Dim stat_max_val As Double = Double.MinValue
                 Dim stat_min_val As Double = Double.MaxValue
-                Dim summary_index_stat As Integer = summary_dict(g_measure_list(mnum))
 
-                Dim line_item As LineItem = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("avg"), LineItem)
+                Dim line_item As LineItem = TryCast(measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("avg"), LineItem)
                 If line_item IsNot Nothing Then
                     'statistics
                     Dim lst As IPointListEdit = TryCast(line_item.Points, IPointListEdit)
@@ -229,7 +220,6 @@ Partial Public Class MainWindow
                     If lst IsNot Nothing Then
                         If analyzer_list(cur).measurement_mode = True Or playback Then
 
-                            Dim my_analyzer As Object = analyzer_list(cur).measurement_value(g_measure_list(mnum))
                             Dim running_total As Double = 0
                             Dim the_avg As Double
 
@@ -262,16 +252,16 @@ Partial Public Class MainWindow
                                 the_avg = running_total / Math.Min(points.Count - g_stat_began(cur), points.Count)
                             End If
 
-                            lst.Add(item_time, CType(the_avg, Double))
+                            lst.Add(item_time, the_avg)
 
                             If g_is_realtime Then
-                                Dim cell As DataGridViewCell = DataGridView1(cur + 1, summary_index_stat)
+                                Dim cell As DataGridViewCell = DataGridView1(cur + 1, summary_index)
                                 ' The summary cell becomes "value / avg", which relies on the cell
                                 ' having been rewritten with the plain value earlier in this same
                                 ' pass, as it is only for an enabled measurement.
                                 If analyzer_list(cur).the_enabled_measurements(mnum) Then cell.Value = cell.Value + " / " + the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
 
-                                data_grids(cur)("Avg", playback_measure).Value = the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                                data_grids(cur)("Avg", pane_index).Value = the_avg.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                             End If
 
                         Else
@@ -282,7 +272,7 @@ Partial Public Class MainWindow
                 End If
 
                 'max 
-                line_item = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("stat_max"), LineItem)
+                line_item = TryCast(measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("stat_max"), LineItem)
                 If line_item IsNot Nothing Then
                     'statistics
                     Dim lst As IPointListEdit = TryCast(line_item.Points, IPointListEdit)
@@ -298,7 +288,7 @@ Partial Public Class MainWindow
                                 lst.Add(item_time, stat_max_val)
 
                                 If g_is_realtime Then
-                                    data_grids(cur)("Statistical Max", playback_measure).Value = stat_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                                    data_grids(cur)("Statistical Max", pane_index).Value = stat_max_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                                 End If
 
                             End If
@@ -310,7 +300,7 @@ Partial Public Class MainWindow
                 End If
 
                 'min
-                line_item = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("stat_min"), LineItem)
+                line_item = TryCast(measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("stat_min"), LineItem)
                 If line_item IsNot Nothing Then
                     'statistics
                     Dim lst As IPointListEdit = TryCast(line_item.Points, IPointListEdit)
@@ -326,7 +316,7 @@ Partial Public Class MainWindow
                                 lst.Add(item_time, stat_min_val)
 
                                 If g_is_realtime Then
-                                    data_grids(cur)("Statistical Min", playback_measure).Value = stat_min_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
+                                    data_grids(cur)("Statistical Min", pane_index).Value = stat_min_val.ToString(analyzer_list(cur).measurement(g_measure_list(mnum)).format)
                                 End If
 
                             End If
@@ -338,34 +328,34 @@ Partial Public Class MainWindow
                 End If
 
             ElseIf measurement_dicts(cur).ContainsKey(g_measure_list(mnum)) Then
-                playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
+                pane_index = measurement_dicts(cur)(g_measure_list(mnum))
 
                 ' With statistics off, the avg, min and max curves still get one NaN point per
                 ' update, which ZedGraph draws as a gap.
-                measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("avg").AddPoint(item_time, Double.NaN)
-                measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("stat_min").AddPoint(item_time, Double.NaN)
-                measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("stat_max").AddPoint(item_time, Double.NaN)
+                measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("avg").AddPoint(item_time, Double.NaN)
+                measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("stat_min").AddPoint(item_time, Double.NaN)
+                measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("stat_max").AddPoint(item_time, Double.NaN)
 
 
             End If
 
             If measurement_dicts(cur).ContainsKey(g_measure_list(mnum)) Then
 
-                playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
+                pane_index = measurement_dicts(cur)(g_measure_list(mnum))
 
                 ' This slides the statistics window forward and never back. For example, 120
                 ' points with g_time_period = 100 and g_update_speed = 1 gives a start of 120 - 99
                 ' = 21. Each device has its own g_stat_began, shared by its measurements.
-                If measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed * 1) >= g_stat_began(cur) Then
-                    g_stat_began(cur) = measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed * 1)
+                If measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed) >= g_stat_began(cur) Then
+                    g_stat_began(cur) = measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList(0).Points.Count - (g_time_period - g_update_speed)
                 End If
 
             End If
 
             If measurement_dicts(cur).ContainsKey(g_measure_list(mnum)) Then
-                playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
+                pane_index = measurement_dicts(cur)(g_measure_list(mnum))
 
-                Dim lst As LineItem = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList(0), LineItem)
+                Dim lst As LineItem = TryCast(measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList(0), LineItem)
                 Dim the_list As IPointListEdit = TryCast(lst.Points, IPointListEdit)
                 If the_list IsNot Nothing Then
                     If analyzer_list(cur).measurement_mode = True Or playback Then
@@ -382,7 +372,7 @@ Partial Public Class MainWindow
 
                 End If
 
-                lst = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("alarm min"), LineItem)
+                lst = TryCast(measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("alarm min"), LineItem)
                 the_list = TryCast(lst.Points, IPointListEdit)
                 If the_list IsNot Nothing Then
                     If analyzer_list(cur).measurement_mode = True Or playback Then
@@ -396,7 +386,7 @@ Partial Public Class MainWindow
 
                 End If
 
-                lst = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.CurveList("alarm max"), LineItem)
+                lst = TryCast(measurement_tabs_graphs(cur)(pane_index).GraphPane.CurveList("alarm max"), LineItem)
                 the_list = TryCast(lst.Points, IPointListEdit)
                 If the_list IsNot Nothing Then
                     If analyzer_list(cur).measurement_mode = True Or playback Then
@@ -414,13 +404,13 @@ Partial Public Class MainWindow
                 'if the timer is running and updates happening
                 If g_is_realtime And (measure_mode_activated Or playback) Then
 
-                    playback_measure = measurement_dicts(cur)(g_measure_list(mnum))
+                    pane_index = measurement_dicts(cur)(g_measure_list(mnum))
 
-                    Dim line_obj As LineObj = TryCast(measurement_tabs_panes(cur)(playback_measure).GraphObjList("cursorLine"), LineObj)
-                    Dim scale As Scale = TryCast(measurement_tabs_graphs(cur)(playback_measure).GraphPane.XAxis.Scale, Scale)
+                    Dim line_obj As LineObj = TryCast(measurement_tabs_panes(cur)(pane_index).GraphObjList("cursorLine"), LineObj)
+                    Dim scale As Scale = measurement_tabs_graphs(cur)(pane_index).GraphPane.XAxis.Scale
 
                     'update graph scale
-                    If CInt(the_list.Count) > (scale.Max - 1) Then
+                    If the_list.Count > (scale.Max - 1) Then
                         scale.Min += the_list.Count - scale.Max + 1
                         scale.Max += the_list.Count - scale.Max + 1
                     End If
@@ -429,14 +419,14 @@ Partial Public Class MainWindow
                     line_obj.IsVisible = False
                     ' The cursor line height is reset to the current Y-axis maximum so it spans
                     ' the whole plot after rescaling.
-                    line_obj.Location.Height = measurement_tabs_graphs(cur)(playback_measure).GraphPane.YAxis.Scale.Max
+                    line_obj.Location.Height = measurement_tabs_graphs(cur)(pane_index).GraphPane.YAxis.Scale.Max
 
                     line_obj.IsVisible = True
 
-                    measurement_tabs_graphs(cur)(playback_measure).AxisChange()
+                    measurement_tabs_graphs(cur)(pane_index).AxisChange()
                 End If
 
-                measurement_tabs_graphs(cur)(playback_measure).Invalidate()
+                measurement_tabs_graphs(cur)(pane_index).Invalidate()
             End If
 
             'the data analyzer graphs
@@ -444,14 +434,14 @@ Partial Public Class MainWindow
             If cur < data_graphs.Count Then
 
 #Region "data analyzer graphs"
-                Dim myStuff = data_graphs(cur).GraphPane.CurveList(g_measure_list(mnum))
-                If myStuff Is Nothing Then
+                Dim curve = data_graphs(cur).GraphPane.CurveList(g_measure_list(mnum))
+                If curve Is Nothing Then
                     ' This skips only the data analyzer update for this measurement, since
                     ' everything else for it has already been done.
                     GoTo next_mnum
                 End If
 
-                Dim line_item As LineItem = CType(myStuff, LineItem)
+                Dim line_item As LineItem = CType(curve, LineItem)
                 Dim lst As IPointListEdit = Nothing
                 If line_item IsNot Nothing Then
                     'statistics
@@ -488,7 +478,7 @@ Partial Public Class MainWindow
                 End If
 
                 If g_is_realtime And (measure_mode_activated Or playback) Then
-                    Dim scale As Scale = TryCast(data_graphs(cur).GraphPane.XAxis.Scale, Scale)
+                    Dim scale As Scale = data_graphs(cur).GraphPane.XAxis.Scale
 
                     If lst.Count > (scale.Max - 1) Then
                         scale.Min += lst.Count - scale.Max + 1
@@ -498,7 +488,7 @@ Partial Public Class MainWindow
                     Dim line_obj As LineObj = TryCast(data_panes(cur).GraphObjList("cursorLine"), LineObj)
                     line_obj.IsVisible = False
                     ' The cursor line is placed at x equal to the current point count.
-                    line_obj.Location.X = lst.Count - 1 + 1
+                    line_obj.Location.X = lst.Count
                     line_obj.Location.Height = data_graphs(cur).GraphPane.YAxis.Scale.Max
                     line_obj.IsVisible = True
 
@@ -518,14 +508,13 @@ next_mnum:
         ' it is left unchanged. Index 2 is shown after any alarm in this call, and index 0
         ' otherwise.
         If Not TabControl1.InvokeRequired Then
-            If flag Then
+            If alarm_raised Then
                 TabControl1.TabPages.Item(analyzer_list(cur).name).imageIndex = 2
             Else
                 TabControl1.TabPages.Item(analyzer_list(cur).name).imageIndex = 0
             End If
         End If
 
-        flag = False
 
 
     End Sub

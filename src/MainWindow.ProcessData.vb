@@ -8,21 +8,17 @@ Partial Public Class MainWindow
     ''' otherwise it reads the barometer or the analyzer's serial link.
     ''' </summary>
     Private Sub process_Data(ByVal cur As Integer)
-        Dim variant_s As Integer
-        Dim float_s As Single
+        Dim record_kind As Integer
         Static ret As Integer
-        Dim wret As Integer
-        Dim listf As System.DateTime
+        Dim sample_time As System.DateTime
         Dim tempch As Char()
         Dim currenttime As TimeSpan
         Dim errmsg As String
         Dim dlgtext As String
         Dim dlgan As MsgBoxResult
         Dim dummy As Object
-        Dim connected As Boolean
         Dim internal_press As Single
         Dim temp_list As List(Of Object)
-        Dim isCancel As Boolean
         Dim read_cmd As Types.read_command_
         read_cmd.Initialize()
         dummy = New Object
@@ -31,16 +27,15 @@ Partial Public Class MainWindow
             temp_list.Add(New Object)
         Next
 
-        isCancel = False
-        listf = Date.Now
-        currenttime = listf.Subtract(startRecordInterval(cur))
+        sample_time = Date.Now
+        currenttime = sample_time.Subtract(startRecordInterval(cur))
 
         If playback = True And playback_files_open.Contains(True) Then
             If playback_files_open(cur) = True Then
                 If EOF(cur + 2) = False Then
-                    Input(cur + 2, variant_s)
+                    Input(cur + 2, record_kind)
 
-                    Input(cur + 2, listf)
+                    Input(cur + 2, sample_time)
 
                     For i = 0 To g_measure_list.Count - 1
                         Input(cur + 2, temp_list(i))
@@ -49,9 +44,9 @@ Partial Public Class MainWindow
                     Input(cur + 2, dummy)
                     ' Only when the first field is one of these two values is a second record read
                     ' and timed against this one.
-                    If variant_s = &HFFFE Or variant_s = &HFFFD Then
-                        previousTime = listf
-                        Dim currTime As New ZedGraph.XDate(listf.ToOADate())
+                    If record_kind = &HFFFE Or record_kind = &HFFFD Then
+                        previousTime = sample_time
+                        Dim currTime As New ZedGraph.XDate(sample_time.ToOADate())
                         ' A positive result means the stored time is later than this record, so
                         ' the earliest time across all playback files is kept.
                         Dim compTime As Integer = earliest_playback_time.CompareTo(currTime)
@@ -63,11 +58,11 @@ Partial Public Class MainWindow
 
                         If EOF(cur + 2) = False Then
                             Input(cur + 2, playbackindex)
-                            Input(cur + 2, listf)
+                            Input(cur + 2, sample_time)
                             ' Whole seconds between consecutive records, e.g. 10:00:00 then
                             ' 10:00:05 gives 5, and this is passed to display_data as the delay.
-                            delaytime = DateDiff(DateInterval.Second, previousTime, listf)
-                            previousTime = listf
+                            delaytime = DateDiff(DateInterval.Second, previousTime, sample_time)
+                            previousTime = sample_time
                             For i = 0 To g_measure_list.Count - 1
                                 Input(cur + 2, temp_list(i))
                             Next
@@ -75,13 +70,13 @@ Partial Public Class MainWindow
                             Input(cur + 2, dummy)
 
                             If firstfile = True Then
-                                previousTime = listf
+                                previousTime = sample_time
                             End If
 
                             playbackStarttime = Now()
                             If dlgan = MsgBoxResult.Cancel Then
                                 For i = 0 To analyzer_list.Count - 1
-                                    FileClose({i + 2})
+                                    FileClose(i + 2)
                                 Next
                                 playback = False
                                 InMeasureMode = False
@@ -100,7 +95,7 @@ Partial Public Class MainWindow
                             If playback_files_open.Contains(True) = False Then
 
                                 For i = 0 To analyzer_list.Count - 1
-                                    FileClose({i + 2})
+                                    FileClose(i + 2)
                                 Next
 
                                 Status_Line = "Playback is complete."
@@ -130,7 +125,7 @@ Partial Public Class MainWindow
 
 
                         For i = 0 To analyzer_list.Count - 1
-                            FileClose({i + 2})
+                            FileClose(i + 2)
                         Next
 
                         Status_Line = "Playback is complete."
@@ -163,8 +158,7 @@ Partial Public Class MainWindow
 
             For i = 0 To Concentration.Count - 1
                 ' The value is converted to text and back to get a Single for the display.
-                Dim mal_val As Single = Val(Str(Concentration(i)))
-                bar_data.Add(mal_val)
+                bar_data.Add(Val(Str(Concentration(i))))
             Next
 
             If playback_files_open(cur) Then
@@ -181,7 +175,7 @@ Partial Public Class MainWindow
 
                     Dim bar_data(8) As Char
 
-                    Array.ConstrainedCopy(tempch.ToArray, 0, bar_data, 0, 8)
+                    Array.ConstrainedCopy(tempch, 0, bar_data, 0, 8)
                     Dim bar_list As New List(Of Single)
                     For i = 0 To g_measure_list.Count - 1
                         ' Only channels named "Pressure" get the barometer reading; every other
@@ -208,13 +202,13 @@ Partial Public Class MainWindow
                         ' since the last one. For example, with 5 and the last row at 10:00:00,
                         ' 10:00:04 is skipped and 10:00:05 is written.
                         If currenttime.TotalSeconds >= g_device_record_speed Then
-                            startRecordInterval(cur) = listf
+                            startRecordInterval(cur) = sample_time
                             Dim data_to_Write As String
                             ' Barometer rows hold, as analyzer rows do, the unquoted seconds since
                             ' startRecord, a quoted timestamp and quoted values, each followed by a
                             ' comma, then the quoted note. Both branches add the comma, so the note
                             ' is always its own column.
-                            data_to_Write = listf.Subtract(startRecord).TotalSeconds.ToString & "," & Chr(34) & listf.ToString & Chr(34) & ","
+                            data_to_Write = sample_time.Subtract(startRecord).TotalSeconds.ToString & "," & Chr(34) & sample_time.ToString & Chr(34) & ","
                             For i = 0 To g_measure_list.Count - 1
                                 If i <> (g_measure_list.Count - 1) Then
                                     data_to_Write = data_to_Write & Chr(34) & Concentration(i).ToString & Chr(34) & ","
@@ -276,16 +270,14 @@ Partial Public Class MainWindow
                     Dim recordtime As TimeSpan
 
                     If record_session_open Then
-                        currenttime = listf.Subtract(startRecordInterval(cur))
-                        recordtime = listf.Subtract(startRecord)
+                        currenttime = sample_time.Subtract(startRecordInterval(cur))
+                        recordtime = sample_time.Subtract(startRecord)
                         If currenttime.TotalSeconds >= g_device_record_speed Then
-                            startRecordInterval(cur) = listf
+                            startRecordInterval(cur) = sample_time
                             Dim data_to_Write As String
-                            Dim intertime As Double
-                            intertime = recordtime.TotalSeconds
                             ' Analyzer rows start with unquoted seconds since startRecord. For
                             ' example, a start of 10:00:00 and a reading at 10:01:30.5 gives 90.5.
-                            data_to_Write = intertime.ToString & "," & Chr(34) & listf.ToString & Chr(34) & ","
+                            data_to_Write = recordtime.TotalSeconds.ToString & "," & Chr(34) & sample_time.ToString & Chr(34) & ","
                             For i = 0 To g_measure_list.Count - 1
                                 If i <> (g_measure_list.Count - 1) Then
                                     data_to_Write = data_to_Write & Chr(34) & Concentration(i).ToString & Chr(34) & ","
@@ -307,9 +299,9 @@ Partial Public Class MainWindow
                     ircoms(cur).PortOpen = False
                     ' Result 9000 closes and reopens the port, then re-sends the command only
                     ' while the device is in measurement mode.
-                    connected = Open_Connection(ircoms(cur))
+                    Open_Connection(ircoms(cur))
                     If analyzer_list(cur).measurement_mode Then
-                        wret = Write_Command(ircoms(cur), &H2, sci_commands_.Sciexec_StartContData_Cmd, tempch, SCI_TIMEOUT)
+                        Write_Command(ircoms(cur), &H2, sci_commands_.Sciexec_StartContData_Cmd, tempch, SCI_TIMEOUT)
                     End If
 
                 ElseIf ret = 9001 Then

@@ -23,7 +23,6 @@ Partial Public Class MainWindow
         Dim jj As Integer
         Dim key As String
         Dim key2 As String
-        Dim kk As Integer
         Dim key1 As String
 
         For ii = 1 To (DataGridView1.ColumnCount - 1)
@@ -98,7 +97,6 @@ Partial Public Class MainWindow
 
     Public Sub create_summary_tab()
 
-        Dim ii As Integer
         Dim jj As Integer = 0
         Dim kk As Integer = 0
         Dim found_flag As Boolean
@@ -158,7 +156,7 @@ Partial Public Class MainWindow
 
     End Sub
 
-	Private Sub TimerEventProcessor(ByVal myObject As Object, ByVal myEventArgs As EventArgs)
+	Private Sub barometer_timer_Tick(ByVal myObject As Object, ByVal myEventArgs As EventArgs)
 
 		Dim for_barometer(0) As Byte
 		for_barometer(0) = &H50
@@ -172,10 +170,7 @@ Partial Public Class MainWindow
 
 	Private Sub analyzerView_ItemActivate(ByVal sender As Object, ByVal e As EventArgs) Handles analyzerView.ItemActivate
 
-        Dim selectionIndex As ListView.SelectedIndexCollection = analyzerView.SelectedIndices
         Dim ii As Integer
-		Dim kk As Integer
-		Dim jj As Integer
 
 		' Items are matched by Name, which stays fixed, while Text flips between start and stop
 		' labels. The Playback and Record branches use Text to tell which action is pending. A
@@ -305,16 +300,15 @@ Partial Public Class MainWindow
     End Sub
 
     ''' <summary>
-    ''' An analyzer tab must be selected. On the summary tab tag_index is -1 and data_panes(-1)
+    ''' An analyzer tab must be selected. On the summary tab analyzer_index is -1 and data_panes(-1)
     ''' throws. Every graph on every tab is zoomed, not only the visible one.
     ''' </summary>
     Public Sub Zoom_In(ByVal sender As Object, ByVal e As EventArgs)
 
-        Dim tag_index As Integer = TabControl1.SelectedIndex - 1
-        Dim dev_index As Integer = 0
-        Dim cursorPos As Single = data_panes(tag_index).GraphObjList("cursorLine").Location.X
+        Dim analyzer_index As Integer = TabControl1.SelectedIndex - 1
+        Dim pane_index As Integer = 0
+        Dim cursorPos As Single = data_panes(analyzer_index).GraphObjList("cursorLine").Location.X
         Dim pt1 As System.Drawing.PointF
-		Dim scaleFactor As Double
 
         For jj = 0 To (data_graphs.Count - 1)
 			'' Convert pixel position to scale value:
@@ -325,20 +319,20 @@ Partial Public Class MainWindow
                 ' Measurement panes are paired with their graph controls by position, so
                 ' measurement_tabs_graphs(jj) and measurement_tabs_panes(jj) must list them in the
                 ' same order.
-                pt1 = measurement_tabs_panes(jj)(dev_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
-                gg.ZoomPane(measurement_tabs_panes(jj)(dev_index), 0.5, pt1, True)
-                dev_index = dev_index + 1
+                pt1 = measurement_tabs_panes(jj)(pane_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
+                gg.ZoomPane(measurement_tabs_panes(jj)(pane_index), 0.5, pt1, True)
+                pane_index = pane_index + 1
             Next
-            dev_index = 0
+            pane_index = 0
 
         Next
 
     End Sub
 
     Public Sub Zoom_Out(ByVal sender As Object, ByVal e As EventArgs)
-        Dim tag_index As Integer = TabControl1.SelectedIndex - 1
-        Dim dev_index As Integer = 0
-        Dim cursorPos As Single = data_panes(tag_index).GraphObjList("cursorLine").Location.X
+        Dim analyzer_index As Integer = TabControl1.SelectedIndex - 1
+        Dim pane_index As Integer = 0
+        Dim cursorPos As Single = data_panes(analyzer_index).GraphObjList("cursorLine").Location.X
         Dim pt1 As System.Drawing.PointF
 
         For jj = 0 To (data_graphs.Count - 1)
@@ -346,11 +340,11 @@ Partial Public Class MainWindow
             pt1 = data_panes(jj).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
             data_graphs(jj).ZoomPane(data_panes(jj), 2, pt1, False)
             For Each gg In measurement_tabs_graphs(jj)
-                pt1 = measurement_tabs_panes(jj)(dev_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
-                gg.ZoomPane(measurement_tabs_panes(jj)(dev_index), 2, pt1, False)
-                dev_index = dev_index + 1
+                pt1 = measurement_tabs_panes(jj)(pane_index).GeneralTransform(New PointF(cursorPos, 0), CoordType.AxisXYScale)
+                gg.ZoomPane(measurement_tabs_panes(jj)(pane_index), 2, pt1, False)
+                pane_index = pane_index + 1
             Next
-            dev_index = 0
+            pane_index = 0
 
         Next
     End Sub
@@ -362,7 +356,6 @@ Partial Public Class MainWindow
     ''' </summary>
     Private Sub Mode_Change(ByVal sender As Object, ByVal e As EventArgs)
 
-        Dim tag_index As Integer = TabControl1.SelectedIndex - 1
         Dim measure_index As Integer
         Dim jj As Integer
         Dim meas As String
@@ -409,13 +402,11 @@ Partial Public Class MainWindow
 
     Private Sub fullscale_max_min_changed(ByVal sender As Object, ByVal e As EventArgs)
 
-        Dim kk As Integer
         Dim jj As Integer
         Dim new_point As Double
-        Dim tag_index As Integer
+        Dim analyzer_index As Integer
         Dim found_flag As Boolean = False
         Dim ii As Integer
-        Dim matched_key As String
         Dim index As Integer
 
         ' Calls arriving off the UI thread are dropped, not marshalled, so a change raised from
@@ -423,24 +414,23 @@ Partial Public Class MainWindow
         If (Me.TabControl1.InvokeRequired) Then
             '' Do Nothing
         Else
-            tag_index = TabControl1.SelectedIndex - 1
+            analyzer_index = TabControl1.SelectedIndex - 1
             ' The summary tab gives -1 and fails this range check, so nothing happens there.
-            If (tag_index < data_grids.Count And tag_index >= 0) Then
-                For jj = 0 To data_grids(tag_index).RowCount - 1
-                    For Each meas In measurement_dicts(tag_index).Keys
+            If (analyzer_index < data_grids.Count And analyzer_index >= 0) Then
+                For jj = 0 To data_grids(analyzer_index).RowCount - 1
+                    For Each meas In measurement_dicts(analyzer_index).Keys
                         ' This finds the measurement whose grid row is jj. A row with no entry in
                         ' the dictionary is left untouched.
-                        If (measurement_dicts(tag_index)(meas) = jj) Then
-                            matched_key = meas
-                            index = GlobalConfig.g_measure_list.IndexOf(matched_key)
+                        If (measurement_dicts(analyzer_index)(meas) = jj) Then
+                            index = GlobalConfig.g_measure_list.IndexOf(meas)
                             ' Column 2 holds the full-scale min and column 3 the max. Only one
                             ' change is taken per row per call: when both differ, min is stored
                             ' and max waits for a later call. Val turns non-numeric text into 0.
-                            If (GlobalConfig.g_fullscale_min(tag_index)(index) <> data_grids(tag_index)(2, jj).Value) Then
-                                GlobalConfig.g_fullscale_min(tag_index)(index) = Val(data_grids(tag_index)(2, jj).Value)
+                            If (GlobalConfig.g_fullscale_min(analyzer_index)(index) <> data_grids(analyzer_index)(2, jj).Value) Then
+                                GlobalConfig.g_fullscale_min(analyzer_index)(index) = Val(data_grids(analyzer_index)(2, jj).Value)
                                 found_flag = True
-                            ElseIf (GlobalConfig.g_fullscale_max(tag_index)(index) <> data_grids(tag_index)(3, jj).Value) Then
-                                GlobalConfig.g_fullscale_max(tag_index)(index) = Val(data_grids(tag_index)(3, jj).Value)
+                            ElseIf (GlobalConfig.g_fullscale_max(analyzer_index)(index) <> data_grids(analyzer_index)(3, jj).Value) Then
+                                GlobalConfig.g_fullscale_max(analyzer_index)(index) = Val(data_grids(analyzer_index)(3, jj).Value)
                                 found_flag = True
                             End If
                         End If
@@ -450,17 +440,17 @@ Partial Public Class MainWindow
                         ' Realtime is paused while points are rewritten and then set True, so
                         ' after any accepted change realtime is on, whatever it was before.
                         GlobalConfig.g_is_realtime = False
-                        For ii = 0 To (measurement_tabs_panes(tag_index)(jj).CurveList(0).Points.Count) - 1
+                        For ii = 0 To (measurement_tabs_panes(analyzer_index)(jj).CurveList(0).Points.Count) - 1
                             ' Each raw point is rescaled to a percent of the full-scale span. For
                             ' example, min 100, max 600 and raw 350 give 50. Abs folds points
                             ' below min upward, so raw 50 gives 10, not -10. When max equals min,
                             ' the Double division yields Infinity or NaN rather than throwing.
-                            new_point = Abs(measurement_tabs_panes(tag_index)(jj).CurveList(0).Points(ii).Y - GlobalConfig.g_fullscale_min(tag_index)(index)) / (GlobalConfig.g_fullscale_max(tag_index)(index) - GlobalConfig.g_fullscale_min(tag_index)(index)) * 100
+                            new_point = Abs(measurement_tabs_panes(analyzer_index)(jj).CurveList(0).Points(ii).Y - GlobalConfig.g_fullscale_min(analyzer_index)(index)) / (GlobalConfig.g_fullscale_max(analyzer_index)(index) - GlobalConfig.g_fullscale_min(analyzer_index)(index)) * 100
                             ' Normalized curve jj on the data pane is paired by position with raw
                             ' curve 0 of measurement pane jj, so both must keep grid-row order.
-                            data_panes(tag_index).CurveList(jj).Points(ii).Y = new_point
+                            data_panes(analyzer_index).CurveList(jj).Points(ii).Y = new_point
                         Next
-                        data_graphs(tag_index).Invalidate()
+                        data_graphs(analyzer_index).Invalidate()
                         GlobalConfig.g_is_realtime = True
                         found_flag = False
                     End If

@@ -340,7 +340,6 @@ Partial Public Class config_app
         Dim data_grid_row_index As Integer
         Dim temp_val1 As Double
         Dim temp_val2 As Double
-        Dim temp_val3 As Double
         Dim barInterval As Integer
         Dim series_index As Integer
 
