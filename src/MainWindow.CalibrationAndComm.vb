@@ -28,7 +28,6 @@ Partial Public Class MainWindow
     End Sub
     Public Function zero_current_analyzer()
         Dim sensor_index As Integer = TabControl1.SelectedIndex - 1
-        Dim conc_val As Single = 100.0
         Dim perform_zero As Boolean
 
         ' The first tab is not an analyzer, so tab n maps to port n-1. Any other selection returns
@@ -44,7 +43,6 @@ Partial Public Class MainWindow
     End Function
     Public Function span_current_analyzer(span_vals As String())
         Dim sensor_index As Integer = TabControl1.SelectedIndex - 1
-        Dim conc_val As Single = 100.0
         Dim perform_span As Integer
 
         If sensor_index >= 0 And sensor_index <= ircoms.Count - 1 Then
@@ -333,13 +331,11 @@ Module mdlComm
 
     Sub delay(ByRef tm As Single)
         ' Converts seconds to milliseconds. For example, 0.5 gives 500.
-        Dim nplseco As Integer = CInt(tm * 1000)
-        Thread.Sleep(nplseco)
+        Thread.Sleep(CInt(tm * 1000))
     End Sub
 
     Function BytesToFloat(ByRef bytes() As Byte, ByRef offset As Byte) As Single
         Dim myBytes(3) As Byte
-        Dim dval As Single
 
         ' Reverses four big-endian bytes starting at offset into the little-endian order
         ' BitConverter expects on Windows.
@@ -354,11 +350,9 @@ Module mdlComm
 
 
     Function Write_Command(ByRef comctrl As IRComm, CN As Byte, cmd As Short, ByRef data As String, timeout As Single, Optional readflag As Boolean = True) As Integer
-        Dim r_command As read_command_
         Dim start_time As Single
         Dim r_status As Integer
-        Dim s_data As String
-        Dim current_time, end_time As Single
+        Dim current_time, last_doevents_time As Single
         Dim out_val As Integer
 
         '*********************************************************************************
@@ -375,7 +369,7 @@ Module mdlComm
         comctrl.Command = CByte(cmd Mod 256)
         ' Length counts 3 header bytes plus one per data character. Data longer than 252
         ' characters makes CByte throw an OverflowException.
-        comctrl.Length = CByte(3 + mdlComm.LenB(data))
+        comctrl.Length = CByte(3 + LenB(data))
         comctrl.data = CType(data, Char())
         out_val = comctrl.WriteData
         If out_val <> 0 Then
@@ -395,7 +389,7 @@ Module mdlComm
         ' caller then collects the reply with Read_Command, as Get_Version does.
         If timeout = 0 Then Write_Command = out_val : GoTo exit_write_cmd
         If out_val = 0 Then
-            end_time = Microsoft.VisualBasic.Timer
+            last_doevents_time = Microsoft.VisualBasic.Timer
             Do
                 ' Each read overwrites Length, and the reply length is later taken from it, so it
                 ' is reset to 250 before every read.
@@ -405,18 +399,13 @@ Module mdlComm
 
                 ' Every 55 seconds the loop pumps window messages so the form keeps responding
                 ' during long waits.
-                If (Microsoft.VisualBasic.Timer - end_time > 55.0#) Then
+                If (Microsoft.VisualBasic.Timer - last_doevents_time > 55.0#) Then
                     System.Windows.Forms.Application.DoEvents()
-                    end_time = Microsoft.VisualBasic.Timer
+                    last_doevents_time = Microsoft.VisualBasic.Timer
                 End If
                 current_time = Microsoft.VisualBasic.Timer
                 Thread.Sleep(100)
             Loop Until (comctrl.ConnectionNumber = CN) Or ((current_time - start_time) > timeout) Or r_status = 9000
-            With r_command
-                .r_format = comctrl.Format
-                .r_status = comctrl.Error
-                s_data = New String(comctrl.data)
-            End With
 
         End If
 
@@ -437,11 +426,9 @@ exit_write_cmd:
     Function Read_Command(ByRef comctrl As IRComm, CN As Byte, cmd As Short, ByRef r_command As read_command_, timeout As Single) As Integer
         Dim start_time As Single
         Dim r_status As Integer
-        Dim s_data As String
         Dim r_data_array() As Byte
         Dim i As Short
         Dim r_param_count As Integer
-        Dim out_val As Integer
 
         start_time = Microsoft.VisualBasic.Timer
         Do
@@ -454,7 +441,6 @@ exit_write_cmd:
         With r_command
             .r_format = comctrl.Format
             .r_status = comctrl.Error
-            s_data = New String(comctrl.data)
             r_data_array = comctrl.get_bytes
             ' Copies Length-4 payload bytes into r_param from index 0. For example, a Length of 20
             ' copies 16 bytes.
@@ -463,17 +449,14 @@ exit_write_cmd:
             Next
         End With
         Read_Command = r_status
-        out_val = r_status
         Debug.Print("return status " & r_status)
     End Function
     Function Read_Command(ByRef comctrl As IRComm, CN As Byte, cmd As Short, ByRef r_command As read_command_, ByRef rlength As Byte, timeout As Single) As Integer
         Dim start_time As Single
         Dim r_status As Integer
-        Dim s_data As String
         Dim r_data_array() As Byte
         Dim i As Short
 
-        Dim out_val As Integer
         start_time = Microsoft.VisualBasic.Timer
         Do
             comctrl.Length = 250
@@ -485,22 +468,19 @@ exit_write_cmd:
         With r_command
             .r_format = comctrl.Format
             .r_status = comctrl.Error
-            s_data = New String(comctrl.data)
             r_data_array = comctrl.get_bytes
             For i = 1 To rlength - 4
                 .r_param(i - 1) = r_data_array(i - 1)
             Next
         End With
         Read_Command = r_status
-        out_val = r_status
 
         Debug.Print("return status " & r_status)
     End Function
     Public Function Open_Connection(ByRef comctrl As IRComm) As Boolean
         Dim r_data(50) As Byte
         Dim serial_num As Integer
-        Dim start_time As Single
-        Dim in_data As Byte
+        Dim serial_offset As Byte
         Dim out_val As Integer
         ' An already open port is reported as connected without any further check.
         If comctrl.PortOpen Then
@@ -509,7 +489,6 @@ exit_write_cmd:
         End If
 
         Status_Line = "Opening Comm Port..."
-        start_time = Microsoft.VisualBasic.Timer
         comctrl.PortOpen = True
         out_val = comctrl.Error
 
@@ -521,8 +500,8 @@ exit_write_cmd:
                 out_val = Read_NVRAM_Field_Comm(comctrl, 1, 1, 4, r_data)
 
                 If out_val = 0 Then
-                    in_data = 0
-                    serial_num = bytes2Long(r_data, in_data)
+                    serial_offset = 0
+                    serial_num = bytes2Long(r_data, serial_offset)
                 Else
                     serial_num = -1
                 End If
@@ -530,7 +509,7 @@ exit_write_cmd:
                     Status_Line = "OK"
                 Else
                     out_val = -1
-                    GoTo get_x
+                    GoTo open_failed
                 End If
 
             Else
@@ -538,7 +517,7 @@ exit_write_cmd:
             End If
 
         Else
-get_x:
+open_failed:
             comctrl.PortOpen = False
 
             Status_Line = "Error Opening Comm Port"
@@ -553,7 +532,7 @@ get_x:
         End If
 
     End Function
-    Function Read_NVRAM_Field_Comm(ByRef IR As IRComm, FieldType As Byte, Fieldsubtype As Byte, size As Short, ByRef bytes() As Byte) As Short
+    Function Read_NVRAM_Field_Comm(ByRef comctrl As IRComm, FieldType As Byte, Fieldsubtype As Byte, size As Short, ByRef bytes() As Byte) As Short
 
         Dim w_param As String = ""
         Dim i As Integer
@@ -574,20 +553,20 @@ get_x:
         Next
 
 
-        If Open_Connection(IR) Then
-            result = Write_Command(IR, 12, sci_commands_.NVRAM_ReadWrite_Cmd, w_param, SCI_TIMEOUT)
+        If Open_Connection(comctrl) Then
+            result = Write_Command(comctrl, 12, sci_commands_.NVRAM_ReadWrite_Cmd, w_param, SCI_TIMEOUT)
 
             If result <> 0 Then Beep()
         Else
-            ' &H2328 is 9000, the same code Write_Command treats as "Not Open".
-            result = &H2328
+            ' 9000 is the code Write_Command treats as "Not Open".
+            result = 9000
         End If
         If result = 0 Then
-            ret_string = New String(IR.data)
+            ret_string = New String(comctrl.data)
             ' The field bytes start at character 12 of the reply, and Length-15 of them are
             ' copied. For example, a Length of 19 gives 4 bytes, so the target array must be at
             ' least that large.
-            For i = 0 To IR.Length - 16
+            For i = 0 To comctrl.Length - 16
 
                 bytes(i) = Asc(ret_string.Chars(i + 12))
 
@@ -626,11 +605,8 @@ get_x:
     End Function
 
     Public Function bytes2double(ByRef bytes() As Byte, ByRef offset As Byte) As Double
-        Dim b As Double
         Dim i_val As Integer = bytes2Long(bytes, offset)
-        b = 0.0
         On Error Resume Next
-        bytes2double = L2F(i_val)
         Return L2F(i_val)
 
     End Function

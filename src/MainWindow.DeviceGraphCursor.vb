@@ -13,7 +13,7 @@ Partial Public Class MainWindow
         tab_index = Me.TabControl1.SelectedIndex - 1
 
         If Not GlobalConfig.g_is_realtime Then
-            Dim mPt As New PointF(CType(e.X, Single), CType(e.Y, Single))
+            Dim mPt As New PointF(e.X, e.Y)
             Dim lastHit As Integer = -1
             Dim minDist As Double = 1.0E+300
 
@@ -25,16 +25,12 @@ Partial Public Class MainWindow
             Dim cursor_line As LineObj = CType(found_pane.GraphObjList("cursorLine"), LineObj)
             cursor_line.IsVisible = False
 
-            Dim thecurve As CurveItem = Nothing
-            lastHit = -1
-            minDist = 1.0E+300
 
-            Dim hitPt As Single
             Dim TargetValueX, TargetValueY, TargetValueX2, TargetValueY2 As Double
             ' The converted X is compared with point indices, so the X axis counts points rather
             ' than time.
             found_pane.ReverseTransform(mPt, TargetValueX, TargetValueY, TargetValueX2, TargetValueY2)
-            Dim have_data As Boolean = False
+            Dim alarm_hit As Boolean = False
 
             ' Curve nCurve of the hovered pane pairs with pane nCurve of this analyzer's native
             ' panes. The last curve of the hovered pane is not searched.
@@ -54,10 +50,10 @@ Partial Public Class MainWindow
                 If lastHit >= 0 And lastHit < measurement_tabs_panes(tab_index)(nCurve).CurveList(0).Points.Count Then
                     Dim np0 As PointPair = measurement_tabs_panes(tab_index)(nCurve).CurveList(0).Points(lastHit)
                     ' Point X holds an OLE Automation date.
-                    Dim ore_date As String = "(" & Format(DateTime.FromOADate(np0.X), "MM/dd/yyyy HH:mm:ss") & ")"
+                    Dim point_time_text As String = "(" & Format(DateTime.FromOADate(np0.X), "MM/dd/yyyy HH:mm:ss") & ")"
 
-                    found_pane.Title.Text = "Normalized Values: Static " & ore_date
-                    measurement_tabs_panes(tab_index)(nCurve).Title.Text = "Native Values: Static " & ore_date
+                    found_pane.Title.Text = "Normalized Values: Static " & point_time_text
+                    measurement_tabs_panes(tab_index)(nCurve).Title.Text = "Native Values: Static " & point_time_text
                     If nCurve <= data_grids(tab_index).RowCount - 1 Then
 
                         ' Reverse lookup from curve index to measurement name. If no name maps to
@@ -77,11 +73,10 @@ Partial Public Class MainWindow
                         ' only fires for readings above zero.
                         If np0.Y >= analyzer_list(tab_index).measurement(g_measure_list(i)).alarm_max And analyzer_list(tab_index).measurement(g_measure_list(i)).alarm_max > 0 Then
                             data_grids(tab_index).Item(1, nCurve).Style.ForeColor = Color.Red
-                            hitPt = analyzer_list(tab_index).measurement(g_measure_list(i)).alarm_max
-                            have_data = True
+                            alarm_hit = True
                         ElseIf np0.Y <= analyzer_list(tab_index).measurement(g_measure_list(i)).alarm_min And np0.Y > 0 Then
                             data_grids(tab_index).Item(1, nCurve).Style.ForeColor = Color.Red
-                            have_data = True
+                            alarm_hit = True
                         Else
                             data_grids(tab_index).Item(1, nCurve).Style.ForeColor = Color.Black
                         End If
@@ -101,8 +96,8 @@ Partial Public Class MainWindow
                         ' A missing statistics curve ends the statistics for every remaining
                         ' measurement, not just this one.
                         If avg_curve Is Nothing Then GoTo stats_done
-                        Dim avg_pList As IPointList = avg_curve.Points
-                        For nn As Integer = 0 To avg_pList.Count() - 1
+                        Dim stat_pList As IPointList = avg_curve.Points
+                        For nn As Integer = 0 To stat_pList.Count() - 1
                             ' minDist is not reset after the curve search, so lastHit changes only
                             ' for a strictly closer index. The statistics are normally read at the
                             ' same index as the readings.
@@ -136,8 +131,8 @@ Partial Public Class MainWindow
 
                         Dim max_curve As CurveItem = measurement_tabs_panes(tab_index)(index).CurveList("stat_max")
                         If max_curve Is Nothing Then GoTo stats_done
-                        avg_pList = max_curve.Points
-                        For nn As Integer = 0 To avg_pList.Count() - 1
+                        stat_pList = max_curve.Points
+                        For nn As Integer = 0 To stat_pList.Count() - 1
                             If (System.Math.Abs(TargetValueX - nn)) < minDist Then
                                 lastHit = nn - 1
                                 minDist = System.Math.Abs(TargetValueX - nn)
@@ -160,8 +155,8 @@ Partial Public Class MainWindow
 
                         Dim min_curve As CurveItem = measurement_tabs_panes(tab_index)(index).CurveList("stat_min")
                         If min_curve Is Nothing Then GoTo stats_done
-                        avg_pList = min_curve.Points
-                        For nn As Integer = 0 To avg_pList.Count() - 1
+                        stat_pList = min_curve.Points
+                        For nn As Integer = 0 To stat_pList.Count() - 1
                             If (System.Math.Abs(TargetValueX - nn)) < minDist Then
                                 lastHit = nn - 1
                                 minDist = System.Math.Abs(TargetValueX - nn)
@@ -187,7 +182,7 @@ Partial Public Class MainWindow
 stats_done:
 
             ' Icon 2 flags the analyzer's tab when any reading is beyond a limit.
-            If have_data Then
+            If alarm_hit Then
                 Me.TabControl1.TabPages.Item(analyzer_list(tab_index).name).imageIndex = 2
             Else
                 Me.TabControl1.TabPages.Item(analyzer_list(tab_index).name).imageIndex = 0

@@ -92,9 +92,8 @@ Partial Public Class MainWindow
 
     Public Sub refresh_properties_data_grids()
 
-        Dim index1 As Integer = 0
-        Dim index3 As Integer = 0
-        Dim summary_index As Integer = 0
+        Dim device_index As Integer = 0
+        Dim row_index As Integer = 0
         Dim i As Integer = 0
 
         ' Summary Panel
@@ -115,21 +114,21 @@ Partial Public Class MainWindow
 
                 For Each my_meas In g_measure_list
                     ' j counts positions in g_measure_list, so it has to be reset for each device,
-                    ' while index3 is the row number taken from that device's measurement_dicts
+                    ' while row_index is the row number taken from that device's measurement_dicts
                     ' entry.
-                    If measurement_dicts(index1).ContainsKey(my_meas) Then
-                        index3 = measurement_dicts(index1)(my_meas)
-                        data_grids(index1).Item(0, index3).Value = g_measure_list(j) + " " & "(" + g_measure_disp_units(j) + ")"
-                        data_grids(index1).Item(0, index3).Style.ForeColor = g_measure_colors(j)
-                        data_grids(index1).Item(0, index3).ReadOnly = True
+                    If measurement_dicts(device_index).ContainsKey(my_meas) Then
+                        row_index = measurement_dicts(device_index)(my_meas)
+                        data_grids(device_index).Item(0, row_index).Value = g_measure_list(j) + " " & "(" + g_measure_disp_units(j) + ")"
+                        data_grids(device_index).Item(0, row_index).Style.ForeColor = g_measure_colors(j)
+                        data_grids(device_index).Item(0, row_index).ReadOnly = True
                     End If
                     j += 1
                 Next
-                index3 = 0
-                index1 += 1
+                row_index = 0
+                device_index += 1
                 j = 0
             Next
-            index1 = 0
+            device_index = 0
         Next
     End Sub
 

@@ -137,7 +137,6 @@ Partial Public Class MainWindow
                     mode_buttons(i).Text = "Turn Realtime ON"
                     mode_buttons(i).BackColor = Color.White
                     data_panes(i).Title.Text = "Normalized Values : Static"
-                    Dim axis As YAxis = data_panes(i).YAxis
                     Dim yMin As Double
                     Dim yMax As Double
                     ' The visible device's normalized pane is left as it is on this branch, since

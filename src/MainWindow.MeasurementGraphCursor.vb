@@ -13,7 +13,7 @@ Partial Public Class MainWindow
 
     'mouse moving on graph
     Public Function ZedGraphControl1_MouseMoveEvent_Measurement_Graphs(ByVal sender As ZedGraph.ZedGraphControl, ByVal e As System.Windows.Forms.MouseEventArgs) As Boolean
-        Dim h_line As LineObj
+        Dim cursor_line As LineObj
         Dim curve As CurveItem
         Dim txt As String
 
@@ -24,13 +24,13 @@ Partial Public Class MainWindow
         analyzer_index = TabControl1.SelectedIndex - 1 'current analyzer
         ' The first measurement tab is likewise skipped. The resulting index is both the data grid
         ' row and the value stored in measurement_dicts.
-        measurement_index = measurement_tabcontrols(analyzer_index).SelectedIndex - 1 '3 ib tabs
+        measurement_index = measurement_tabcontrols(analyzer_index).SelectedIndex - 1
 
         ' In realtime mode nothing is read and the function falls through, returning the Boolean
         ' default False.
         If (g_is_realtime = False) Then
             'create point on current mouse location
-            Dim pt As New PointF(CSng(e.X), CSng(e.Y))
+            Dim pt As New PointF(e.X, e.Y)
             Dim index As Integer = -1
             ' Start far above any real distance so the first point always wins.
             Dim distance As Double = 1.0E+300
@@ -44,22 +44,17 @@ Partial Public Class MainWindow
             End If
 
             'change the label handle
-            h_line = CType(myPane.GraphObjList("cursorLine"), LineObj)
-            h_line.IsVisible = False
-            curve = Nothing
+            cursor_line = CType(myPane.GraphObjList("cursorLine"), LineObj)
+            cursor_line.IsVisible = False
 
-            index = -1
-            distance = 1.0E+300
 
 
             'find distance
             Dim xScale, yScale, x2Scale, y2Scale As Double
             myPane.ReverseTransform(pt, xScale, yScale, x2Scale, y2Scale)
 
-            ' index of nearest point), and distance (in screen pixels) to that point.
-            Dim popUp As Boolean = False
-            Dim iCurve As Integer = 0
-            curve = myPane.CurveList(iCurve)
+            Dim in_alarm As Boolean = False
+            curve = myPane.CurveList(0)
 
             ' Get the PointPairList
             Dim points As IPointList = curve.Points
@@ -69,17 +64,16 @@ Partial Public Class MainWindow
                 ' The cursor x is compared with each point's position in the list, not its stored
                 ' X. A strict < keeps the earlier point on a tie. For xScale 5.3 the closest
                 ' position is 5 and index becomes 4.
-                If Math.Abs(xScale - (CType(i, Double))) < distance Then
+                If Math.Abs(xScale - i) < distance Then
                     index = (i - 1)
-                    distance = Math.Abs(xScale - CType(i, Double))
+                    distance = Math.Abs(xScale - i)
                 End If
             Next
             ' Index stays -1 when the curve is empty or the closest position is 0.
             If index >= 0 Then
-                Dim iNearest As PointPair = curve.Points(index)
+                Dim nearest_point As PointPair = curve.Points(index)
 
-                'check values for alarm LEDs
-                txt = "(" & Format(DateTime.FromOADate(iNearest.X), "MM/dd/yyyy HH:mm:ss") & ")"
+                txt = "(" & Format(DateTime.FromOADate(nearest_point.X), "MM/dd/yyyy HH:mm:ss") & ")"
                 myPane.Title.Text = "Native Values: Static " & txt
                 'enable cursor reading (readings changing with cursor pos) in data grid
                 Dim measure_index As Integer = 0
@@ -91,14 +85,14 @@ Partial Public Class MainWindow
                         Exit For
                     End If
                 Next
-                data_grids(analyzer_index).Item(1, measurement_index).Value = Format(iNearest.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
+                data_grids(analyzer_index).Item(1, measurement_index).Value = Format(nearest_point.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
                 ' A high alarm needs alarm_max above zero, so a zero max never raises it.
-                If ((iNearest.Y >= analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).alarm_max) And (analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).alarm_max > 0)) Then
+                If ((nearest_point.Y >= analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).alarm_max) And (analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).alarm_max > 0)) Then
                     data_grids(analyzer_index).Item(1, measurement_index).Style.ForeColor = Color.Red
-                    popUp = True
-                ElseIf ((iNearest.Y <= analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).alarm_min) And (iNearest.Y > 0)) Then
+                    in_alarm = True
+                ElseIf ((nearest_point.Y <= analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).alarm_min) And (nearest_point.Y > 0)) Then
                     data_grids(analyzer_index).Item(1, measurement_index).Style.ForeColor = Color.Red
-                    popUp = True
+                    in_alarm = True
                 Else
                     data_grids(analyzer_index).Item(1, measurement_index).Style.ForeColor = Color.Black
                 End If
@@ -108,7 +102,7 @@ Partial Public Class MainWindow
             End If
             ' The tab icon reflects only the point under the cursor: image 2 when in alarm,
             ' otherwise 0.
-            If popUp Then
+            If in_alarm Then
                 TabControl1.TabPages.Item(analyzer_list(analyzer_index).name).imageIndex = 2
             Else
                 TabControl1.TabPages.Item(analyzer_list(analyzer_index).name).imageIndex = 0
@@ -121,14 +115,13 @@ Partial Public Class MainWindow
                 ' Get the PointPairList
                 points = curve.Points
                 For i As Integer = 0 To points.Count - 1
-                    If Math.Abs(xScale - (CType(i, Double))) < distance Then
+                    If Math.Abs(xScale - i) < distance Then
                         index = (i - 1)
-                        distance = Math.Abs(xScale - CType(i, Double))
+                        distance = Math.Abs(xScale - i)
                     End If
                 Next
                 If index >= 0 And index < points.Count Then
-                    Dim iNearest As PointPair = curve.Points(index)
-                    'check values for alarm LEDs
+                    Dim nearest_point As PointPair = curve.Points(index)
                     'enable cursor reading (readings changing with cursor pos) in data grid
                     Dim measure_index As Integer = 0
                     For Each item As String In measurement_dicts(analyzer_index).Keys
@@ -139,7 +132,7 @@ Partial Public Class MainWindow
                     Next
                     ' Column 6 holds the average, 7 the stat max and 8 the stat min. Column 1
                     ' holds the plain reading.
-                    data_grids(analyzer_index).Item(6, measurement_index).Value = Format(iNearest.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
+                    data_grids(analyzer_index).Item(6, measurement_index).Value = Format(nearest_point.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
                     data_grids(analyzer_index).Item(6, measurement_index).ReadOnly = True
                 End If
 
@@ -148,13 +141,13 @@ Partial Public Class MainWindow
                 ' Get the PointPairList
                 points = curve.Points
                 For i As Integer = 0 To points.Count - 1
-                    If Math.Abs(xScale - (CType(i, Double))) < distance Then
+                    If Math.Abs(xScale - i) < distance Then
                         index = (i - 1)
-                        distance = Math.Abs(xScale - CType(i, Double))
+                        distance = Math.Abs(xScale - i)
                     End If
                 Next
                 If index >= 0 And index < points.Count Then
-                    Dim iNearest As PointPair = curve.Points(index)
+                    Dim nearest_point As PointPair = curve.Points(index)
                     'enable cursor reading (readings changing with cursor pos) in data grid
                     Dim measure_index As Integer = 0
                     For Each item As String In measurement_dicts(analyzer_index).Keys
@@ -163,7 +156,7 @@ Partial Public Class MainWindow
                             Exit For
                         End If
                     Next
-                    data_grids(analyzer_index).Item(7, measurement_index).Value = Format(iNearest.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
+                    data_grids(analyzer_index).Item(7, measurement_index).Value = Format(nearest_point.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
                     data_grids(analyzer_index).Item(7, measurement_index).ReadOnly = True
                 End If
 
@@ -173,13 +166,13 @@ Partial Public Class MainWindow
                 ' Get the PointPairList
                 points = curve.Points
                 For i As Integer = 0 To points.Count - 1
-                    If Math.Abs(xScale - (CType(i, Double))) < distance Then
+                    If Math.Abs(xScale - i) < distance Then
                         index = (i - 1)
-                        distance = Math.Abs(xScale - CType(i, Double))
+                        distance = Math.Abs(xScale - i)
                     End If
                 Next
                 If index >= 0 And index < points.Count Then
-                    Dim iNearest As PointPair = curve.Points(index)
+                    Dim nearest_point As PointPair = curve.Points(index)
                     'enable cursor reading (readings changing with cursor pos) in data grid
                     Dim measure_index As Integer = 0
                     For Each item As String In measurement_dicts(analyzer_index).Keys
@@ -188,7 +181,7 @@ Partial Public Class MainWindow
                             Exit For
                         End If
                     Next
-                    data_grids(analyzer_index).Item(8, measurement_index).Value = Format(iNearest.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
+                    data_grids(analyzer_index).Item(8, measurement_index).Value = Format(nearest_point.Y, analyzer_list.Item(analyzer_index).measurement(g_measure_list(measure_index)).format)
                     data_grids(analyzer_index).Item(8, measurement_index).ReadOnly = True
                 End If
             End If
@@ -196,24 +189,24 @@ Partial Public Class MainWindow
             'drawing line
             If index >= 0 Then
                 ' The cursor line sits at the raw mouse x, not snapped to the chosen point.
-                h_line.Location.X = xScale
+                cursor_line.Location.X = xScale
                 ' Line height follows the Y scale max of the pane for the selected measurement.
-                h_line.Location.Height = measurement_tabs_panes(analyzer_index)(measurement_index).YAxis.Scale.Max
-                h_line.IsVisible = True
+                cursor_line.Location.Height = measurement_tabs_panes(analyzer_index)(measurement_index).YAxis.Scale.Max
+                cursor_line.IsVisible = True
 
                 'turn on all cursor readings
-                For graphs As Integer = 0 To data_panes.Count - 1
-                    h_line = CType(data_panes(graphs).GraphObjList("cursorLine"), LineObj)
-                    data_panes(graphs).Title.Text = "Native Values: Static " & txt
-                    h_line.Location.X = xScale
-                    h_line.Location.Height = data_panes(graphs).YAxis.Scale.Max
-                    h_line.IsVisible = True
+                For graph_index As Integer = 0 To data_panes.Count - 1
+                    cursor_line = CType(data_panes(graph_index).GraphObjList("cursorLine"), LineObj)
+                    data_panes(graph_index).Title.Text = "Native Values: Static " & txt
+                    cursor_line.Location.X = xScale
+                    cursor_line.Location.Height = data_panes(graph_index).YAxis.Scale.Max
+                    cursor_line.IsVisible = True
 
-                    For panes As Integer = 0 To measurement_tabs_panes(graphs).Count - 1
-                        h_line = CType(measurement_tabs_panes(graphs)(panes).GraphObjList("cursorLine"), LineObj)
-                        h_line.Location.X = xScale
-                        h_line.Location.Height = measurement_tabs_panes(graphs)(panes).YAxis.Scale.Max
-                        h_line.IsVisible = True
+                    For pane_index As Integer = 0 To measurement_tabs_panes(graph_index).Count - 1
+                        cursor_line = CType(measurement_tabs_panes(graph_index)(pane_index).GraphObjList("cursorLine"), LineObj)
+                        cursor_line.Location.X = xScale
+                        cursor_line.Location.Height = measurement_tabs_panes(graph_index)(pane_index).YAxis.Scale.Max
+                        cursor_line.IsVisible = True
                     Next
                 Next
 
@@ -236,20 +229,20 @@ Partial Public Class MainWindow
     Private Sub contextmenu_fullscale_reset_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextmenu_fullscale_reset.ItemClicked
         ' The same tab offset as the graph handler applies. With no cell selected nothing is
         ' reset, because the cell's row picks the measurement.
-        Dim mode_index As Integer = TabControl1.SelectedIndex - 1
-        If data_grids.Item(mode_index).SelectedCells.Count = 0 Then Return
-        Dim measurement_index As Integer = data_grids.Item(mode_index).SelectedCells(0).RowIndex
+        Dim analyzer_index As Integer = TabControl1.SelectedIndex - 1
+        If data_grids.Item(analyzer_index).SelectedCells.Count = 0 Then Return
+        Dim measurement_index As Integer = data_grids.Item(analyzer_index).SelectedCells(0).RowIndex
         Dim measure_index As Integer
-        For Each item As String In measurement_dicts(mode_index).Keys
-            If measurement_dicts(mode_index).Item(item) = measurement_index Then
+        For Each item As String In measurement_dicts(analyzer_index).Keys
+            If measurement_dicts(analyzer_index).Item(item) = measurement_index Then
                 measure_index = g_measure_list.IndexOf(item)
                 Exit For
             End If
         Next
         ' Defaults are indexed by analyzer, then by position in g_measure_list. They go into grid
         ' columns 2 (min) and 3 (max).
-        data_grids(mode_index).Item(2, measurement_index).Value = g_default_fullscale_min(mode_index)(measure_index)
-        data_grids(mode_index).Item(3, measurement_index).Value = g_default_fullscale_max(mode_index)(measure_index)
+        data_grids(analyzer_index).Item(2, measurement_index).Value = g_default_fullscale_min(analyzer_index)(measure_index)
+        data_grids(analyzer_index).Item(3, measurement_index).Value = g_default_fullscale_max(analyzer_index)(measure_index)
     End Sub
 
 #End Region

@@ -97,7 +97,7 @@ Partial Public Class MainWindow
                 dataline = dataline + Chr(34) + "Notes" + Chr(34) + vbCrLf
                 ' The file is opened for append and named after the analyzer. After a failure the
                 ' other analyzers still get their headers, but the session does not start.
-                My.Computer.FileSystem.WriteAllText(analyzer_list.Item(j).name + ".csv", New [String](dataline.ToCharArray()), True)
+                My.Computer.FileSystem.WriteAllText(analyzer_list.Item(j).name + ".csv", dataline, True)
             Catch ex As Exception
                 StatusStrip1.Items(0).Text = "Status: " + ex.Message
                 header_failed = True
@@ -180,21 +180,16 @@ Partial Public Class MainWindow
         PrintAnalyzer.mnuPrint_Click(eventSender, eventsargs, analyzer_list)
     End Sub
     Public Sub mnuPrintImage_Click(ByVal the_form As Form)
-        Dim PageSetup1 As New PageSetupDialog
-        Dim the_printer_name As String
         Dim dialog_result As DialogResult = frmCustomer.PrintDialog1.ShowDialog()
         If (dialog_result = Windows.Forms.DialogResult.OK) _
         Or (dialog_result = Windows.Forms.DialogResult.Yes) Then
 
-            Dim found_printer = False
             For i = 0 To Printers.Count - 1
                 If Printers(i).DeviceName = frmCustomer.PrintDialog1.PrinterSettings.PrinterName Then
-                    found_printer = True
-                    the_printer_name = Printers(i).DeviceName
                     ' Setting i to the count ends the search after the first match. If no name
                     ' matches, PrintForm1 keeps its previous printer.
                     i = Printers.Count
-                    PrintForm1.PrinterSettings.PrinterName = the_printer_name
+                    PrintForm1.PrinterSettings.PrinterName = Printers(i).DeviceName
                 End If
             Next i
 
@@ -255,37 +250,33 @@ Partial Public Class MainWindow
 
 
     Public Sub add_device(ByVal name As String, ByVal port As Integer, ByVal barometer As Boolean)
-        Dim the_zed_graph As New ZedGraphControl
-        Dim tab_control_ As New TabControl
-        Dim new_tab As New TabPage
 
         Dim the_device_index As Integer
         Dim fullscale_maxes As List(Of String)
         Dim fullscale_mins As List(Of String)
-        Dim device_tab As New TabPage
 
         ' udpate the val pointers
         the_device_index = analyzer_list.Count
 
         fullscale_maxes = New List(Of String)()
         fullscale_mins = New List(Of String)()
-        Dim bool_enables_ As New List(Of Boolean)
+        Dim measure_enabled As New List(Of Boolean)
 
         ' add a port for the new device
         g_device_ports.Add(port)
         startRecordInterval.Add(Date.MinValue)
         g_stat_began.Add(0)
 
-        Dim enables_ As New List(Of Integer)
+        Dim measure_indices As New List(Of Integer)
         For j As Integer = 0 To g_measure_list.Count - 1
-            enables_.Add(j)
-            bool_enables_.Add(True)
+            measure_indices.Add(j)
+            measure_enabled.Add(True)
         Next j
 
         ' The key is 1-based and uses the count before the add; with two analyzers already present
         ' this clears disabled_3_gases.
         my_ini.WriteString("Devices", "disabled_" + (analyzer_list.Count + 1).ToString + "_gases", "")
-        analyzer_list.Add(New Analyzer(g_measure_types, g_measure_list, g_formatings, name, 1, g_user_window, g_measure_disp_units, enables_, bool_enables_, barometer))
+        analyzer_list.Add(New Analyzer(g_measure_types, g_measure_list, g_formatings, name, 1, g_user_window, g_measure_disp_units, measure_indices, measure_enabled, barometer))
 
         ' add a new af array of userconfig full-scale max and min values... 
         data_grids.Add(New DataGridView) ' Updates our data_grids
@@ -304,11 +295,9 @@ Partial Public Class MainWindow
         ' add  a reasonable "full_scale reading for the graphs."
         For j As Integer = 0 To my_ini.GetInteger("Measurements", "measurement_count", 0) - 1
             ' Full-scale keys are 1-based and default to "0". Val turns non-numeric text into 0.
-            Dim the_max As String = my_ini.GetString("Measurements", "fullscale_max_" + (j + 1).ToString(), "0")
-            Dim the_min As String = my_ini.GetString("Measurements", "fullscale_min_" + (j + 1).ToString(), "0")
 
-            fullscale_maxes.Add(the_max)
-            fullscale_mins.Add(the_min)
+            fullscale_maxes.Add(my_ini.GetString("Measurements", "fullscale_max_" + (j + 1).ToString(), "0"))
+            fullscale_mins.Add(my_ini.GetString("Measurements", "fullscale_min_" + (j + 1).ToString(), "0"))
         Next j
         ' adds an empty list for fullscale_max values
         ' g_fullscale_max: dim it the right way.
@@ -404,11 +393,11 @@ Partial Public Class MainWindow
     End Sub
     Public Sub validate_normalized_min_text(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Tab 0 of TabControl1 is not a device tab, so device index = selected tab - 1.
-        Dim the_tab_index = TabControl1.SelectedIndex - 1
+        Dim analyzer_index = TabControl1.SelectedIndex - 1
 
-        If Val(txt_normalized_graph_min(the_tab_index).Text) < 0 Then
-            txt_normalized_graph_min(the_tab_index).Text = "0"
-        ElseIf Val(txt_normalized_graph_min(the_tab_index).Text) >= Val(txt_normalized_graph_max(the_tab_index).Text) Then
+        If Val(txt_normalized_graph_min(analyzer_index).Text) < 0 Then
+            txt_normalized_graph_min(analyzer_index).Text = "0"
+        ElseIf Val(txt_normalized_graph_min(analyzer_index).Text) >= Val(txt_normalized_graph_max(analyzer_index).Text) Then
             StatusStrip1.Items(0).ForeColor = Color.Red
             StatusStrip1.Items(0).Text = "The maximum value must be greater than the minimum."
         Else
@@ -419,26 +408,26 @@ Partial Public Class MainWindow
         For i = 0 To txt_normalized_graph_max.Count - 1
             ' Every device gets the selected tab's min and max, so all normalized graphs share one
             ' scale.
-            txt_normalized_graph_min(i).Text = txt_normalized_graph_min(the_tab_index).Text
-            txt_normalized_graph_max(i).Text = txt_normalized_graph_max(the_tab_index).Text
+            txt_normalized_graph_min(i).Text = txt_normalized_graph_min(analyzer_index).Text
+            txt_normalized_graph_max(i).Text = txt_normalized_graph_max(analyzer_index).Text
         Next
 
 
         'update the actual graph dataisplay.
         For j As Integer = 0 To data_panes.Count - 1
-            data_panes(j).YAxis.Scale.Min = Val(txt_normalized_graph_min(the_tab_index).Text)
-            data_panes(j).YAxis.Scale.Max = Val(txt_normalized_graph_max(the_tab_index).Text)
+            data_panes(j).YAxis.Scale.Min = Val(txt_normalized_graph_min(analyzer_index).Text)
+            data_panes(j).YAxis.Scale.Max = Val(txt_normalized_graph_max(analyzer_index).Text)
             data_graphs(j).Invalidate()
         Next j
 
     End Sub
     Public Sub validate_normalized_max_text(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Tab 0 is not a device tab, so the device index is one less than the selected tab.
-        Dim the_tab_index = TabControl1.SelectedIndex - 1
+        Dim analyzer_index = TabControl1.SelectedIndex - 1
 
-        If Val(txt_normalized_graph_max(the_tab_index).Text) < 0 Then
-            txt_normalized_graph_max(the_tab_index).Text = "0"
-        ElseIf Val(txt_normalized_graph_max(the_tab_index).Text) <= Val(txt_normalized_graph_min(the_tab_index).Text) Then
+        If Val(txt_normalized_graph_max(analyzer_index).Text) < 0 Then
+            txt_normalized_graph_max(analyzer_index).Text = "0"
+        ElseIf Val(txt_normalized_graph_max(analyzer_index).Text) <= Val(txt_normalized_graph_min(analyzer_index).Text) Then
             StatusStrip1.Items(0).ForeColor = Color.Red
             StatusStrip1.Items(0).Text = "The maximum value must be greater than the minimum."
         Else
@@ -447,15 +436,15 @@ Partial Public Class MainWindow
         End If
         ' now all three are updated
         For i = 0 To txt_normalized_graph_max.Count - 1
-            txt_normalized_graph_min(i).Text = txt_normalized_graph_min(the_tab_index).Text
-            txt_normalized_graph_max(i).Text = txt_normalized_graph_max(the_tab_index).Text
+            txt_normalized_graph_min(i).Text = txt_normalized_graph_min(analyzer_index).Text
+            txt_normalized_graph_max(i).Text = txt_normalized_graph_max(analyzer_index).Text
         Next
 
 
         'update the actual graph dataisplay.
         For j As Integer = 0 To data_panes.Count - 1
-            data_panes(j).YAxis.Scale.Min = Val(txt_normalized_graph_min(the_tab_index).Text)
-            data_panes(j).YAxis.Scale.Max = Val(txt_normalized_graph_max(the_tab_index).Text)
+            data_panes(j).YAxis.Scale.Min = Val(txt_normalized_graph_min(analyzer_index).Text)
+            data_panes(j).YAxis.Scale.Max = Val(txt_normalized_graph_max(analyzer_index).Text)
             data_graphs(j).Invalidate()
         Next j
 
@@ -477,74 +466,72 @@ Partial Public Class MainWindow
     End Sub
     Private Sub ZeroToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ZeroToolStripMenuItem.Click
         'Zero the analyzer
-        Dim the_tab_index = TabControl1.SelectedIndex - 1
-        Dim analyzer_name As String = analyzer_list(the_tab_index).name
+        Dim analyzer_index = TabControl1.SelectedIndex - 1
+        Dim status_text As String = analyzer_list(analyzer_index).name
 
         StatusStrip1.Items(0).Text = "Warning this may take some time..."
         ' The status text is repainted before the blocking zero call.
         Me.Refresh()
         'check if in measurement mode
-        If Not analyzer_list(the_tab_index).measurement_mode Then
+        If Not analyzer_list(analyzer_index).measurement_mode Then
             Dim success_flag As Boolean
             Dim the_timer As System.Windows.Forms.Timer
 
             ' The receive handler is detached while Zero_Analyzer talks to the port, so the
             ' analyzer's replies reach the zero routine and not IRComm_OnReceive. It is attached
             ' again whether the zero begins or fails.
-            RemoveHandler ircoms(the_tab_index).OnReceive, AddressOf IRComm_OnReceive
-            success_flag = Zero_Analyzer(ircoms(the_tab_index), False)
+            RemoveHandler ircoms(analyzer_index).OnReceive, AddressOf IRComm_OnReceive
+            success_flag = Zero_Analyzer(ircoms(analyzer_index), False)
             If success_flag Then
                 'It worked
                 'count down until we should be done
-                the_timer = analyzer_list(the_tab_index).mytimer
+                the_timer = analyzer_list(analyzer_index).mytimer
 
                 ' 300000 ms is 5 minutes, the wait before zeroing is expected to finish.
                 the_timer.Interval = 300000 ' 5 minutes zeroing region.
                 the_timer.Start()
 
-                analyzer_name = analyzer_name + " zero has successfully begun."
-                list_views(the_tab_index).Items("Measurement Mode").Text = "Wait for Zero/Span"
-                analyzer_list(the_tab_index).zerospan_mode = True
+                status_text = status_text + " zero has successfully begun."
+                list_views(analyzer_index).Items("Measurement Mode").Text = "Wait for Zero/Span"
+                analyzer_list(analyzer_index).zerospan_mode = True
                 ' OnReceive is raised only once 4 bytes are waiting in the input buffer.
-                ircoms(the_tab_index).RThreshold = 4
+                ircoms(analyzer_index).RThreshold = 4
                 ' Bytes left over from the zero exchange are discarded before the handler is
                 ' reattached, so they are not parsed as readings.
-                ircoms(the_tab_index).DiscardInBuffer()
-                AddHandler ircoms(the_tab_index).OnReceive, AddressOf IRComm_OnReceive
+                ircoms(analyzer_index).DiscardInBuffer()
+                AddHandler ircoms(analyzer_index).OnReceive, AddressOf IRComm_OnReceive
             Else
-                AddHandler ircoms(the_tab_index).OnReceive, AddressOf IRComm_OnReceive
-                analyzer_name = analyzer_name + " zero has failed. Please stop measurement mode and try again."
+                AddHandler ircoms(analyzer_index).OnReceive, AddressOf IRComm_OnReceive
+                status_text = status_text + " zero has failed. Please stop measurement mode and try again."
             End If
         Else
             MessageBox.Show("Please stop measurement mode before zeroing analyzer", "Zero", MessageBoxButtons.OK)
         End If
-        StatusStrip1.Items(0).Text = analyzer_name
+        StatusStrip1.Items(0).Text = status_text
 
     End Sub
 
     Private Sub ResetToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetToolStripMenuItem.Click
         'Reset the analyzer
 
-        Dim the_tab_index = TabControl1.SelectedIndex - 1
-        Dim analyzer_name As String = analyzer_list(the_tab_index).name
-        Dim ret_val As Object
-        ret_val = Reset_Bench(ircoms(the_tab_index))
+        Dim analyzer_index = TabControl1.SelectedIndex - 1
+        Dim status_text As String = analyzer_list(analyzer_index).name
         ' A return value of 0 means the reset succeeded; any other value is reported as a failure.
-        If ret_val = 0 Then
-            analyzer_name += " successfully reset."
+        If Reset_Bench(ircoms(analyzer_index)) = 0 Then
+            status_text += " successfully reset."
         Else
-            analyzer_name += " not successfully reset."
+            status_text += " not successfully reset."
         End If
-        StatusStrip1.Items(0).Text = analyzer_name
+        StatusStrip1.Items(0).Text = status_text
 
     End Sub
 
     Private Sub VersionToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VersionToolStripMenuItem.Click
         'Version report
-        Dim the_tab_index = TabControl1.SelectedIndex - 1
+        Dim analyzer_index = TabControl1.SelectedIndex - 1
         Dim the_version As Version_
 
-        the_version = Get_Version(ircoms(the_tab_index))
+        the_version = Get_Version(ircoms(analyzer_index))
         MsgBox(the_version.to_s)
 
     End Sub
