@@ -29,15 +29,15 @@ Public Class INILoader
 
         ' Load appends to the GlobalConfig lists and to the window's lists without clearing them,
         ' so a second call adds a second set of entries.
-        Dim g_fullscale_temp_max As New List(Of String)
-        Dim g_fullscale_temp_min As New List(Of String)
-        Dim base_file As New List(Of String)
+        Dim fullscale_max_texts As New List(Of String)
+        Dim fullscale_min_texts As New List(Of String)
+        Dim barometer_flags As New List(Of String)
         Dim device_names As New List(Of String)
         ' The index in the file (device number - 1) of each entry of device_names.
         Dim device_indexes As New List(Of Integer)
-        Dim device_subset As New List(Of List(Of String))
+        Dim device_disabled_gases As New List(Of List(Of String))
         Dim enabled_list As New List(Of List(Of Integer))
-        Dim device_bools As New List(Of List(Of Boolean))
+        Dim gases_enabled As New List(Of List(Of Boolean))
 
         ' A missing file stops the load before any shared list is changed.
         If (Not (File.Exists(m_fname))) Then
@@ -95,8 +95,8 @@ Public Class INILoader
                 GlobalConfig.g_alarm_min.Add(cur_alarm_min)
                 GlobalConfig.g_alarm_max.Add(cur_alarm_max)
 
-                g_fullscale_temp_max.Add(cur_fullscale_max)
-                g_fullscale_temp_min.Add(cur_fullscale_min)
+                fullscale_max_texts.Add(cur_fullscale_max)
+                fullscale_min_texts.Add(cur_fullscale_min)
 
                 GlobalConfig.g_formatings.Add(prec_str)
 
@@ -125,16 +125,16 @@ Public Class INILoader
 
         Dim num_devices As Integer = m_ini.GetInteger("Devices", "device_count", 0)
         For i = 0 To num_devices - 1
-            ' device_subset, device_bools and base_file get an entry for every device index, even
+            ' device_disabled_gases, gases_enabled and barometer_flags get an entry for every device index, even
             ' an unnamed one. device_names, device_indexes and g_device_ports get one only when
             ' the name is not empty.
-            device_subset.Add(New List(Of String))
-            device_bools.Add(New List(Of Boolean))
+            device_disabled_gases.Add(New List(Of String))
+            gases_enabled.Add(New List(Of Boolean))
 
             cur_dev_name = m_ini.GetString("Devices", "name_" + (i + 1).ToString(), "")
             cur_dev_port = m_ini.GetInteger("Devices", "port_" + (i + 1).ToString(), 0)
             cur_dev_baro = m_ini.GetString("Devices", "barometer_" + (i + 1).ToString(), "No")
-            base_file.Add(cur_dev_baro)
+            barometer_flags.Add(cur_dev_baro)
             If (Not (cur_dev_name = "")) Then
                 device_names.Add(cur_dev_name)
                 device_indexes.Add(i)
@@ -156,7 +156,7 @@ Public Class INILoader
                 For j = 0 To split_gases.Count - 1
                     Dim cur_gas As String = split_gases(j)
                     If (GlobalConfig.g_measure_list.Contains(cur_gas)) Then
-                        device_subset.Last().Add(split_gases(j))
+                        device_disabled_gases.Last().Add(split_gases(j))
                     End If
                 Next j
 
@@ -164,9 +164,9 @@ Public Class INILoader
                 ' disabled for this device.
                 For Each gas In GlobalConfig.g_measure_list
                     If (split_gases.Contains(gas)) Then
-                        device_bools.Last().Add(False)
+                        gases_enabled.Last().Add(False)
                     Else
-                        device_bools.Last().Add(True)
+                        gases_enabled.Last().Add(True)
                     End If
                 Next
 
@@ -176,7 +176,7 @@ Public Class INILoader
                 m_ini.WriteString("Devices", "disabled_" + (i + 1).ToString() + "_gases", "")
 
                 For Each gas As String In GlobalConfig.g_measure_list
-                    device_bools.Last().Add(True)
+                    gases_enabled.Last().Add(True)
                 Next
             End Try
 
@@ -190,7 +190,7 @@ Public Class INILoader
             enabled_list.Add(New List(Of Integer))
             Dim i1 As Integer
             For i1 = 0 To GlobalConfig.g_measure_list.Count - 1
-                If (Not (device_subset(j1).Contains(GlobalConfig.g_measure_list(i1)))) Then
+                If (Not (device_disabled_gases(j1).Contains(GlobalConfig.g_measure_list(i1)))) Then
                     enabled_list.Last().Add(i1)
                 End If
             Next i1
@@ -207,14 +207,14 @@ Public Class INILoader
         For k = 0 To device_names.Count - 1
             If (create_analyzers) Then
                 ' Only "yes" and "Yes" mark a barometer device. "YES" does not.
-                If ((base_file(device_indexes(k)) = "yes") Or (base_file(device_indexes(k)) = "Yes")) Then
+                If ((barometer_flags(device_indexes(k)) = "yes") Or (barometer_flags(device_indexes(k)) = "Yes")) Then
                     alist.Add(New Analyzer(GlobalConfig.g_measure_types, GlobalConfig.g_measure_list, GlobalConfig.g_formatings, device_names(k), _
                                                             1, GlobalConfig.g_user_window, GlobalConfig.g_measure_disp_units, enabled_list(device_indexes(k)), _
-                                                            device_bools(device_indexes(k)), True))
+                                                            gases_enabled(device_indexes(k)), True))
                 Else
                     alist.Add(New Analyzer(GlobalConfig.g_measure_types, GlobalConfig.g_measure_list, GlobalConfig.g_formatings, device_names(k), _
                                                             1, GlobalConfig.g_user_window, GlobalConfig.g_measure_disp_units, enabled_list(device_indexes(k)), _
-                                                            device_bools(device_indexes(k)), False))
+                                                            gases_enabled(device_indexes(k)), False))
 
                 End If
             End If
@@ -245,11 +245,11 @@ Public Class INILoader
             GlobalConfig.g_default_fullscale_min.Add(New List(Of Object))
 
             Dim j As Integer
-            For j = 0 To g_fullscale_temp_max.Count - 1
-                GlobalConfig.g_fullscale_min(k).Add(Val(g_fullscale_temp_min(j)))
-                GlobalConfig.g_fullscale_max(k).Add(Val(g_fullscale_temp_max(j)))
-                GlobalConfig.g_default_fullscale_min(k).Add(Val(g_fullscale_temp_min(j)))
-                GlobalConfig.g_default_fullscale_max(k).Add(Val(g_fullscale_temp_max(j)))
+            For j = 0 To fullscale_max_texts.Count - 1
+                GlobalConfig.g_fullscale_min(k).Add(Val(fullscale_min_texts(j)))
+                GlobalConfig.g_fullscale_max(k).Add(Val(fullscale_max_texts(j)))
+                GlobalConfig.g_default_fullscale_min(k).Add(Val(fullscale_min_texts(j)))
+                GlobalConfig.g_default_fullscale_max(k).Add(Val(fullscale_max_texts(j)))
             Next j
 
             ' Serial ports are set up only when analyzers are created.

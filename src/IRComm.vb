@@ -426,7 +426,7 @@ Partial Friend Class IRComm
 
     Public Function ReadData() As Integer
         Dim i As Integer
-        Dim I1 As Byte
+        Dim received_length As Byte
         Dim rbuffer As read_command_
 
         rbuffer.Initialize()
@@ -434,15 +434,14 @@ Partial Friend Class IRComm
         RaiseEvent BusyChange()
 
         ' m_Length goes in as the receive capacity and comes back as the received length.
-        i = reada(MSComm, rbuffer, m_Length, I1)
+        i = reada(MSComm, rbuffer, m_Length, received_length)
         m_ConnectionNumber = rbuffer.r_connection
         RaiseEvent ConnectionNumberChange()
-        m_Length = I1
+        m_Length = received_length
         RaiseEvent LengthChange()
         m_Format = rbuffer.r_format
         RaiseEvent FormatChange()
         If Not IsNothing(m_Data) Then Array.Clear(m_Data, 0, m_Data.Length)
-        If I1 > 249 Then I1 = 249
         ' Valid parameter bytes number Length - 4, since Length includes connection, format and
         ' both status bytes.
         m_bytes = rbuffer.r_param
@@ -507,20 +506,20 @@ Partial Friend Class IRComm
     End Sub
 
     ' required because width & height have different unit than on vb6
-    Private Function TwipsToPixelsX(ByVal intPixels As Integer) As Integer
+    Private Function TwipsToPixelsX(ByVal twips As Integer) As Integer
         Dim intReturn As Integer = 0
         Dim g As Graphics
         g = CreateGraphics()
-        intReturn = CType(intPixels * g.DpiX / 1440, Integer)
+        intReturn = CType(twips * g.DpiX / 1440, Integer)
         g.Dispose()
         Return intReturn
     End Function
 
-    Private Function TwipsToPixelsY(ByVal intPixels As Integer) As Integer
+    Private Function TwipsToPixelsY(ByVal twips As Integer) As Integer
         Dim intReturn As Integer = 0
         Dim g As Graphics
         g = CreateGraphics()
-        intReturn = CType(intPixels * g.DpiY / 1440, Integer)
+        intReturn = CType(twips * g.DpiY / 1440, Integer)
         g.Dispose()
         Return intReturn
     End Function
@@ -662,7 +661,7 @@ Partial Friend Class IRComm
         End If
     End Function
 
-    'process_message loop could have Then filled the out buffer
+    'process_message loop could have filled the out buffer
     Private Function writem(ByRef comctrl As System.IO.Ports.SerialPort, ByRef ptr() As Byte, ByVal Length As Byte) As Integer
         ' Stores one information frame in the send slot for portm_seq_send and sends it at once,
         ' keeping it for retransmission until acked.
@@ -713,7 +712,6 @@ Partial Friend Class IRComm
         Dim ack_message(1) As Byte
         Dim control As Byte
         Dim nackno As Byte
-        Dim dummy As Integer
         Dim ua_message(1) As Byte
         ua_message(0) = UA
         process_message = 0
@@ -781,7 +779,7 @@ Partial Friend Class IRComm
                         End If
                     ElseIf control = DISC Then
                         'close link
-                        dummy = closef(comctrl)
+                        closef(comctrl)
                         portm_timeout = 0
                         portm_no_retry = 0
                         portm_state = CLOSED
@@ -819,7 +817,7 @@ Partial Friend Class IRComm
     End Function
 
     'start seq number not supported
-    Private Function retransmit(ByRef ComCntl As System.IO.Ports.SerialPort) As Integer
+    Private Function retransmit(ByRef comctrl As System.IO.Ports.SerialPort) As Integer
         ' Resends every frame from portm_ack_send up to portm_seq_send and stops at the first
         ' write error. Since And binds tighter than Or, each frame keeps its send number in the
         ' high nibble and gets the current receive number in the low bits.
@@ -828,7 +826,7 @@ Partial Friend Class IRComm
         tseq = portm_ack_send
         Do Until tseq = portm_seq_send Or retransmit
             portm_buffer_s(tseq).portm_buffer(0) = portm_buffer_s(tseq).portm_buffer(0) And &HF0 Or portm_seq_receive
-            retransmit = writef(ComCntl, portm_buffer_s(tseq).portm_buffer, portm_s_size(tseq))
+            retransmit = writef(comctrl, portm_buffer_s(tseq).portm_buffer, portm_s_size(tseq))
             tseq = (tseq + 1) Mod 8
         Loop
         ' portm_no_retry is left for periodic to count.
@@ -837,20 +835,17 @@ Partial Friend Class IRComm
         End If
     End Function
 
-    'm_Ack_Send
     Private Sub process_ack(ByVal ackno As Byte)
         ' Moves portm_ack_send to ackno only when ackno lies in the outstanding window. The walk
         ' runs back from portm_seq_send and stops at ackno or portm_ack_send, whichever comes
         ' first. With ack_send 2 and seq_send 5: ackno 4 acks frames 2 and 3, ackno 5 acks all and
         ' stops the timer, and ackno 7 or 2 changes nothing.
-        Dim n As Byte
         Dim wstart As Byte
 
         If portm_mode = SAUM Then
             'Discard if pipeline disabled
             portm_ack_send = portm_seq_send
         Else
-            n = DISC
             wstart = portm_seq_send
 
             Do Until (wstart = ackno) Or wstart = portm_ack_send
@@ -881,7 +876,6 @@ Partial Friend Class IRComm
     ''' </summary>
     Private Function periodic(ByRef comctrl As System.IO.Ports.SerialPort) As Integer
         Dim ptr(1) As Byte
-        Dim dummy As Integer
         Dim rstatus As Integer
         'quieting compiler warning
         rstatus = 0
@@ -919,7 +913,7 @@ Partial Friend Class IRComm
                     ptr(0) = DISC
                     writef(comctrl, ptr, 1)
                     'close serial port
-                    dummy = closef(comctrl)
+                    closef(comctrl)
                     portm_state = CLOSED
                     portm_reset = False
                 ElseIf portm_beg_receive = (portm_end_receive + 1) Mod 8 Then
@@ -1144,11 +1138,6 @@ Partial Friend Class IRComm
 
     Private Function openr(ByRef comctrl As System.IO.Ports.SerialPort, ByVal link As Byte, ByVal baudrate As Integer, ByVal rqueue As Short, ByVal squeue As Short) As Integer
         openr = OpenComm(comctrl, link, baudrate, rqueue, squeue)
-        If openr = 0 Then
-        Else
-            If openr <> 0 Then
-            End If
-        End If
     End Function
     Private Function closer(ByRef comctrl As System.IO.Ports.SerialPort) As Integer
 
