@@ -191,8 +191,6 @@ Public Class calibration_wizard
     End Sub
 
     Private Sub zero_device()
-        Dim index As Integer
-        index = 0
 
         txt_title.Text = "Zero The Device"
         txt_desc.Text = "The analyzer is currently performing a zero process.  Please wait."
@@ -288,9 +286,9 @@ Public Class calibration_wizard
             If (value = "") Then
                 tags.Add("0")
             Else
-                Dim tag = tags_grid.Rows(i).HeaderCell.ToolTipText
+                Dim gas_name = tags_grid.Rows(i).HeaderCell.ToolTipText
                 For j = 0 To g_measure_list.Count - 1
-                    If tag = g_measure_list(j) Then
+                    If gas_name = g_measure_list(j) Then
                         If g_measure_disp_units(j) <> g_measure_data_units(j) Then
                             value = Str(MainWindow.convert_disp_units(value, j))
                         End If

@@ -21,19 +21,19 @@ Public Class add_new_analyzer
                     If Not g_device_ports.Contains(Val(ComboBox1.SelectedItem.ToString.Remove(0, 3))) Then
                         ' New entries take the next index after the stored count (0 when the key
                         ' is absent), so the first device gets name_1, port_1 and barometer_1.
-                        Dim a_int As Integer = MainWindow.my_ini.GetInteger("Devices", "device_count", 0) + 1
-                        Dim barr As String
-                        MainWindow.my_ini.WriteString("Devices", "name_" & a_int.ToString, TextBox1.Text)
-                        MainWindow.my_ini.WriteString("Devices", "port_" & a_int.ToString, ComboBox1.SelectedItem.ToString.Remove(0, 3))
+                        Dim device_number As Integer = MainWindow.my_ini.GetInteger("Devices", "device_count", 0) + 1
+                        Dim barometer_flag As String
+                        MainWindow.my_ini.WriteString("Devices", "name_" & device_number.ToString, TextBox1.Text)
+                        MainWindow.my_ini.WriteString("Devices", "port_" & device_number.ToString, ComboBox1.SelectedItem.ToString.Remove(0, 3))
                         If chk_barometer.Checked Then
-                            barr = "yes"
+                            barometer_flag = "yes"
                         Else
-                            barr = "no"
+                            barometer_flag = "no"
                         End If
-                        MainWindow.my_ini.WriteString("Devices", "barometer_" & a_int.ToString, barr)
+                        MainWindow.my_ini.WriteString("Devices", "barometer_" & device_number.ToString, barometer_flag)
                         ' The count is written after the entry's keys, so it never covers an index
                         ' whose keys have not been written yet.
-                        MainWindow.my_ini.WriteInteger("Devices", "device_count", a_int)
+                        MainWindow.my_ini.WriteInteger("Devices", "device_count", device_number)
 
                         MainWindow.add_device(TextBox1.Text, Val(ComboBox1.SelectedItem.ToString.Remove(0, 3)), chk_barometer.Checked)
 

@@ -242,12 +242,8 @@ Partial Public Class config_app
 
     Private Sub click_color_box() Handles lbl_color.Click
 
-        Dim MyResult As DialogResult
-
-        MyResult = ColorDialog1.ShowDialog()
-
         ' Only OK stores the colour; cancelling the dialog leaves the staged colour unchanged.
-        If MyResult = Windows.Forms.DialogResult.OK Then
+        If ColorDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             Me.lbl_color.BackColor = ColorDialog1.Color
 
@@ -334,13 +330,13 @@ Partial Public Class config_app
         End If
     End Sub
 
-    Private Sub editButton_Click_1(sender As Object, e As EventArgs) Handles editButton.Click
+    Private Sub editButton_Click(sender As Object, e As EventArgs) Handles editButton.Click
         Dim measure_index As Integer
         Dim analyzer_index As Integer
         Dim data_grid_row_index As Integer
         Dim temp_val1 As Double
-        Dim temp_val2 As Double
-        Dim barInterval As Integer
+        Dim max_value As Double
+        Dim point_index As Integer
         Dim series_index As Integer
 
         SaveSetting(My.Application.Info.Title, "owner_info", "owner_name", changed_name)
@@ -416,15 +412,15 @@ Partial Public Class config_app
 
                 If unit_changed Then
 
-                    ' The analyzer's minimum and current reading are converted to the new unit and
+                    ' The analyzer's minimum and maximum are converted to the new unit and
                     ' written back.
                     temp_val1 = MainWindow.analyzer_list.Item(analyzer_index).the_min_value(g_measure_list.Item(measure_index))
-                    temp_val2 = MainWindow.analyzer_list.Item(analyzer_index)(g_measure_list.Item(measure_index))
+                    max_value = MainWindow.analyzer_list.Item(analyzer_index)(g_measure_list.Item(measure_index))
                     temp_val1 = MainWindow.convert_disp_units(temp_val1, measure_index)
-                    temp_val2 = MainWindow.convert_disp_units(temp_val2, measure_index)
+                    max_value = MainWindow.convert_disp_units(max_value, measure_index)
 
                     MainWindow.analyzer_list.Item(analyzer_index).the_min_value(g_measure_list.Item(measure_index)) = temp_val1
-                    MainWindow.analyzer_list.Item(analyzer_index)(g_measure_list.Item(measure_index)) = temp_val2
+                    MainWindow.analyzer_list.Item(analyzer_index)(g_measure_list.Item(measure_index)) = max_value
 
                     MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_max = MainWindow.convert_disp_units(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_max, measure_index)
                     MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_min = MainWindow.convert_disp_units(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).alarm_min, measure_index)
@@ -435,11 +431,11 @@ Partial Public Class config_app
                     If MainWindow.measurement_dicts.Item(analyzer_index).ContainsKey(g_measure_list.Item(measure_index)) = True Then
                         data_grid_row_index = MainWindow.measurement_dicts.Item(analyzer_index).Item(g_measure_list.Item(measure_index))
 
-                        ' A current reading at or below the Int32 minimum, or a minimum at or
-                        ' above the Int32 maximum, is not written. Column 5 takes the current
-                        ' reading and column 4 the minimum.
-                        If temp_val2 > -2147483648 Then
-                            MainWindow.data_grids.Item(analyzer_index)(5, data_grid_row_index).Value = temp_val2.ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
+                        ' A maximum at or below the Int32 minimum, or a minimum at or
+                        ' above the Int32 maximum, is not written. Column 5 takes the maximum
+                        ' and column 4 the minimum.
+                        If max_value > -2147483648 Then
+                            MainWindow.data_grids.Item(analyzer_index)(5, data_grid_row_index).Value = max_value.ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
                         End If
                         If temp_val1 < 2147483647 Then
                             MainWindow.data_grids.Item(analyzer_index)(4, data_grid_row_index).Value = temp_val1.ToString(MainWindow.analyzer_list.Item(analyzer_index).measurement(g_measure_list.Item(measure_index)).format)
@@ -455,30 +451,30 @@ Partial Public Class config_app
                         ' written by name, so positions and names must refer to the same curves.
                         ' The loop count comes from curve 0, so curves 1 and 2 need at least as
                         ' many points.
-                        For barInterval = 0 To MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(0).Points.Count - 1
-                            temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(0).Points.Item(barInterval).Y, measure_index)
-                            MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(0).Points.Item(barInterval).Y = temp_val1
+                        For point_index = 0 To MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(0).Points.Count - 1
+                            temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(0).Points.Item(point_index).Y, measure_index)
+                            MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(0).Points.Item(point_index).Y = temp_val1
 
-                            temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(1).Points.Item(barInterval).Y, measure_index)
-                            MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("alarm min").Points.Item(barInterval).Y = temp_val1
+                            temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(1).Points.Item(point_index).Y, measure_index)
+                            MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("alarm min").Points.Item(point_index).Y = temp_val1
 
-                            temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(2).Points.Item(barInterval).Y, measure_index)
-                            MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("alarm max").Points.Item(barInterval).Y = temp_val1
+                            temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(2).Points.Item(point_index).Y, measure_index)
+                            MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("alarm max").Points.Item(point_index).Y = temp_val1
 
                         Next
 
                         If g_stats_enabled = True Then
                             ' Statistics curves follow the same pattern, at positions 3 to 5 under
                             ' the names avg, stat_max and stat_min.
-                            For barInterval = 0 To MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("avg").Points.Count - 1
-                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(3).Points.Item(barInterval).Y, measure_index)
-                                MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("avg").Points.Item(barInterval).Y = temp_val1
+                            For point_index = 0 To MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("avg").Points.Count - 1
+                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(3).Points.Item(point_index).Y, measure_index)
+                                MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("avg").Points.Item(point_index).Y = temp_val1
 
-                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(5).Points.Item(barInterval).Y, measure_index)
-                                MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("stat_min").Points.Item(barInterval).Y = temp_val1
+                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(5).Points.Item(point_index).Y, measure_index)
+                                MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("stat_min").Points.Item(point_index).Y = temp_val1
 
-                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(4).Points.Item(barInterval).Y, measure_index)
-                                MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("stat_max").Points.Item(barInterval).Y = temp_val1
+                                temp_val1 = MainWindow.convert_disp_units(MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList.Item(4).Points.Item(point_index).Y, measure_index)
+                                MainWindow.measurement_tabs_panes.Item(analyzer_index).Item(series_index).CurveList("stat_max").Points.Item(point_index).Y = temp_val1
                             Next
 
                         End If
@@ -593,12 +589,6 @@ Partial Public Class config_app
     End Sub
 
     Private Sub lblhelptxt_Click(sender As Object, e As EventArgs) Handles lblhelptxt.Click
-
-    End Sub
-    Private Sub text_updates(sender As Object, e As EventArgs) Handles alarm_min_text.TextChanged, alarm_max_text.TextChanged, txtfullscale.TextChanged, sig_figs_list.SelectedValueChanged, txtMinimum.TextChanged
-
-    End Sub
-    Private Sub update_measurement(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
 
     End Sub
 End Class

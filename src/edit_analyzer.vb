@@ -44,7 +44,6 @@ Public Class edit_analyzer
         Dim check_change As Boolean = False
         Dim i, j As Integer
         Dim gases_disabled As String
-        Dim val_list As List(Of Device) = MainWindow.analyzer_list
         ' Both checks run before any write, so a duplicate leaves the file and the devices
         ' unchanged.
         If Not (are_ports_unique()) Then
@@ -56,14 +55,14 @@ Public Class edit_analyzer
             Exit Sub
         End If
 
-        For i = 0 To val_list.Count - 1
+        For i = 0 To MainWindow.analyzer_list.Count - 1
             ' INI keys are 1-based: analyzer 0 is stored as port_1, name_1 and so on.
             MainWindow.my_ini.WriteString("Devices", "port_" + (i + 1).ToString(), changed_ports(i).ToString())
             If Not GlobalConfig.g_device_ports(i) = changed_ports(i) Then
                 port_change = True
             End If
             GlobalConfig.g_device_ports(i) = changed_ports(i)
-            MainWindow.my_ini.WriteString("Devices", "name_" + (i + 1).ToString(), changed_names(i).ToString())
+            MainWindow.my_ini.WriteString("Devices", "name_" + (i + 1).ToString(), changed_names(i))
             MainWindow.analyzer_list(i).name = changed_names(i)
 
             ' Tab page and grid column i + 1 belong to analyzer i.
@@ -145,7 +144,7 @@ Public Class edit_analyzer
 
         btn_use_global_alarms.Enabled = True
         lst_devices.Enabled = True
-        'Pouple the alarm levels
+        'Populate the alarm levels
         changed_alarm_max.Clear()
         changed_alarm_min.Clear()
         ' Sizes the alarm lists to analyzers × gases so the loop below can assign by index.
@@ -189,7 +188,7 @@ Public Class edit_analyzer
         Next
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lst_devices.SelectedIndexChanged
+    Private Sub lst_devices_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lst_devices.SelectedIndexChanged
 
         'Populate measurements list but check the ones that are enabled in settings file
         Dim i As Integer
@@ -304,29 +303,29 @@ Public Class edit_analyzer
     End Sub
 
     Private Sub btn_use_global_alarms_Click(sender As Object, e As EventArgs) Handles btn_use_global_alarms.Click
-        Dim i, device As Integer
+        Dim i, device_index As Integer
 
-        device = lst_devices.SelectedIndex
-        If device < 0 Then
+        device_index = lst_devices.SelectedIndex
+        If device_index < 0 Then
             Exit Sub
         End If
 
         For i = 0 To GlobalConfig.g_measure_list.Count - 1
-            changed_alarm_max(device)(i) = GlobalConfig.g_alarm_max(i)
-            changed_alarm_min(device)(i) = GlobalConfig.g_alarm_min(i)
-            MainWindow.analyzer_list(device).measurement(GlobalConfig.g_measure_list(i)).alarm_min = GlobalConfig.g_alarm_min(i)
+            changed_alarm_max(device_index)(i) = GlobalConfig.g_alarm_max(i)
+            changed_alarm_min(device_index)(i) = GlobalConfig.g_alarm_min(i)
+            MainWindow.analyzer_list(device_index).measurement(GlobalConfig.g_measure_list(i)).alarm_min = GlobalConfig.g_alarm_min(i)
             ' The file gets "-1" here, while the device and the pending lists get the global
             ' values. This is written at once, even if the dialog is then cancelled.
-            MainWindow.my_ini.WriteString("Devices", "alarm_min_" + (device + 1).ToString() + "_" + GlobalConfig.g_measure_list(i), "-1")
-            MainWindow.analyzer_list(device).measurement(GlobalConfig.g_measure_list(i)).alarm_max = GlobalConfig.g_alarm_max(i)
-            MainWindow.my_ini.WriteString("Devices", "alarm_max_" + (device + 1).ToString() + "_" + GlobalConfig.g_measure_list(i), "-1")
+            MainWindow.my_ini.WriteString("Devices", "alarm_min_" + (device_index + 1).ToString() + "_" + GlobalConfig.g_measure_list(i), "-1")
+            MainWindow.analyzer_list(device_index).measurement(GlobalConfig.g_measure_list(i)).alarm_max = GlobalConfig.g_alarm_max(i)
+            MainWindow.my_ini.WriteString("Devices", "alarm_max_" + (device_index + 1).ToString() + "_" + GlobalConfig.g_measure_list(i), "-1")
         Next
         ' Refreshes the alarm boxes with the new pending values. The handler ignores its
         ' arguments.
         lst_measurements_SelectedIndexChanged(Nothing, Nothing)
     End Sub
 
-    Private Sub lst_measurements_SelectedValueChanged(sender As Object, e As System.EventArgs) Handles lst_measurements.ItemCheck
+    Private Sub lst_measurements_ItemCheck(sender As Object, e As System.EventArgs) Handles lst_measurements.ItemCheck
         Dim event_obj As System.Windows.Forms.ItemCheckEventArgs = e
 
         ' ItemCheck fires before the box changes, so NewValue carries the state being set (0 is

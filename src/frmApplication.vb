@@ -34,7 +34,7 @@ Public Class frmApplication
     ''' Run flag for the measuring loops. Stop Test clears it, and each loop checks it after
     ''' DoEvents and leaves the handler.
     ''' </summary>
-    Private ab As Boolean
+    Private testRunning As Boolean
 
 
 
@@ -120,7 +120,6 @@ Public Class frmApplication
             txtHCre.ReadOnly = True
             txtCOre.ReadOnly = True
             txtCO2re.ReadOnly = True
-            txtCO2re.ReadOnly = True
             txtO2re.ReadOnly = True
             txtIdleHCre.ReadOnly = True
             txtIdleCO2re.ReadOnly = True
@@ -144,14 +143,12 @@ Public Class frmApplication
         Dim sql As String
         Dim query As SQLiteCommand
         Dim reader As SQLiteDataReader
-        Dim startDirectory As String
 
 
         ' The relative DBfilename below reaches Documents\InfraView only while that folder is the
         ' current directory.
         Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments)
         Try
-            startDirectory = Directory.GetCurrentDirectory()
             If Not Directory.Exists("InfraView") Then
                 Directory.CreateDirectory("InfraView")
             End If
@@ -202,19 +199,19 @@ Public Class frmApplication
     ''' more. Each phase is judged with PassFail.
     ''' </summary>
     Private Sub btnStartMeasure_Click(sender As System.Object, e As System.EventArgs) Handles btnStartMeasure.Click
-        Dim tmpCO, tmpCTO, tmpHC, tmpO2, tmpRPM As Single
-        Dim testResult As Boolean
+        Dim tmpCO, tmpCO2, tmpHC, tmpO2, tmpRPM As Single
+        Dim passIdle As Boolean
         Dim message As String = "Please set the transmission to PARK."
         Dim rpmValue As Single
-        Dim tstPass As Boolean
-        Dim message_button As String = "Test Passed"
+        Dim pass2500 As Boolean
+        Dim resultMessage As String = "Test Passed"
 
 
         Dim timeout As Integer = 30
         Dim i, j As Integer
 
         ' Stop arrives as a second click, handled through Application.DoEvents inside the loops
-        ' below while the first click is still running. Clearing ab makes that first run exit.
+        ' below while the first click is still running. Clearing testRunning makes that first run exit.
         If btnStartMeasure.Text = "Stop Test" Then
             If MainWindow.analyzer_list(0).measurement_mode Then      ' detector is recording test. STOP!      
                 MainWindow.start_stop_measurement(0)
@@ -224,10 +221,10 @@ Public Class frmApplication
             btnStartMeasure.Text = "Start Test"
             btnStartMeasure.Refresh()
             lblTimer.Text = ""
-            ab = False
+            testRunning = False
 
         Else
-            ab = True
+            testRunning = True
             lblTimer.Text = ""
             btnAddRecord.Hide()
             MainWindow.StartPosition = FormStartPosition.Manual
@@ -250,7 +247,7 @@ Public Class frmApplication
                 Me.Refresh()
                 btnStartMeasure.Text = "Start Test"
                 btnStartMeasure.Refresh()
-                ab = False
+                testRunning = False
 
             Else
                 MsgBox(message)
@@ -264,7 +261,7 @@ Public Class frmApplication
                 rpmValue = 0
                 Do While rpmValue < 2250 Or rpmValue > 2750
                     Application.DoEvents()
-                    If Not ab Then Exit Sub
+                    If Not testRunning Then Exit Sub
                     rpmValue = MainWindow.DataGridView1(1, 4).Value
 
                 Loop
@@ -276,7 +273,7 @@ Public Class frmApplication
 
                 tmpHC = 0
                 tmpCO = 0
-                tmpCTO = 0
+                tmpCO2 = 0
                 tmpO2 = 0
                 tmpRPM = 0
                 lblTimer.Visible = True
@@ -287,7 +284,7 @@ Public Class frmApplication
                 ' window.
                 For i = 1 To timeout
                     Application.DoEvents()
-                    If Not ab Then Exit Sub
+                    If Not testRunning Then Exit Sub
                     If i = 26 Then
                         lblTimer.ForeColor = Color.Green
                     End If
@@ -309,7 +306,7 @@ Public Class frmApplication
                     If i > 25 Then          '5 sec averaging
                         tmpHC += MainWindow.DataGridView1(1, 0).Value
                         tmpCO += MainWindow.DataGridView1(1, 1).Value
-                        tmpCTO += MainWindow.DataGridView1(1, 2).Value
+                        tmpCO2 += MainWindow.DataGridView1(1, 2).Value
                         tmpO2 += MainWindow.DataGridView1(1, 3).Value
                         tmpRPM += MainWindow.DataGridView1(1, 4).Value
                     End If
@@ -326,7 +323,7 @@ Public Class frmApplication
                 ' and 354 sum to 1762, an average of 352.4.
                 tmpHC = tmpHC / 5
                 tmpCO = tmpCO / 5
-                tmpCTO = tmpCTO / 5
+                tmpCO2 = tmpCO2 / 5
                 tmpO2 = tmpO2 / 5
                 tmpRPM = tmpRPM / 5
                 ' Only HC is rounded to a whole number (352.4 becomes 352, 352.5 becomes 353).
@@ -337,7 +334,7 @@ Public Class frmApplication
                 If Not reTest Then
                     txtHC.Text = Convert.ToString(tmpHC)
                     txtCO.Text = Convert.ToString(tmpCO)
-                    txtCO2.Text = Convert.ToString(tmpCTO)
+                    txtCO2.Text = Convert.ToString(tmpCO2)
                     txtO2.Text = Convert.ToString(tmpO2)
                     txtRPM.Text = Convert.ToString(tmpRPM)
 
@@ -349,7 +346,7 @@ Public Class frmApplication
                 Else
                     txtHCre.Text = Convert.ToString(tmpHC)
                     txtCOre.Text = Convert.ToString(tmpCO)
-                    txtCO2re.Text = Convert.ToString(tmpCTO)
+                    txtCO2re.Text = Convert.ToString(tmpCO2)
                     txtO2re.Text = Convert.ToString(tmpO2)
                     txtRPM.Text = Convert.ToString(tmpRPM)
 
@@ -362,8 +359,8 @@ Public Class frmApplication
 
                 ' txtModelYear.Text is converted implicitly to Int16 here, so it must hold a
                 ' number at this point.
-                tstPass = PassFail(txtModelYear.Text, tmpCO, tmpHC)
-                If tstPass Then
+                pass2500 = PassFail(txtModelYear.Text, tmpCO, tmpHC)
+                If pass2500 Then
                     lbl2500Result.Text = "PASS"
                 Else
                     lbl2500Result.Text = "FAIL"
@@ -376,7 +373,7 @@ Public Class frmApplication
                 ' drops into the 800 to 1050 band.
                 Do While rpmValue < 800 Or rpmValue > 1050
                     Application.DoEvents()
-                    If Not ab Then Exit Sub
+                    If Not testRunning Then Exit Sub
                     rpmValue = MainWindow.DataGridView1(1, 4).Value
 
                 Loop
@@ -395,7 +392,7 @@ Public Class frmApplication
 
                 tmpHC = 0
                 tmpCO = 0
-                tmpCTO = 0
+                tmpCO2 = 0
                 tmpO2 = 0
                 tmpRPM = 0
                 lblTimer.Visible = True
@@ -403,7 +400,7 @@ Public Class frmApplication
                 lblTimer.ForeColor = Color.Red
                 For j = 1 To timeout
                     Application.DoEvents()
-                    If Not ab Then Exit Sub
+                    If Not testRunning Then Exit Sub
                     If j = 26 Then
                         lblTimer.ForeColor = Color.Green
                     End If
@@ -424,7 +421,7 @@ Public Class frmApplication
                     If j > 25 Then          '5 sec averaging
                         tmpHC += MainWindow.DataGridView1(1, 0).Value
                         tmpCO += MainWindow.DataGridView1(1, 1).Value
-                        tmpCTO += MainWindow.DataGridView1(1, 2).Value
+                        tmpCO2 += MainWindow.DataGridView1(1, 2).Value
                         tmpO2 += MainWindow.DataGridView1(1, 3).Value
                         tmpRPM += MainWindow.DataGridView1(1, 4).Value
                     End If
@@ -439,14 +436,14 @@ Public Class frmApplication
                 ' Same five-pass average and HC rounding as the 2500 RPM phase.
                 tmpHC = tmpHC / 5
                 tmpCO = tmpCO / 5
-                tmpCTO = tmpCTO / 5
+                tmpCO2 = tmpCO2 / 5
                 tmpO2 = tmpO2 / 5
                 tmpRPM = tmpRPM / 5
                 tmpHC = Math.Round(tmpHC, 0, MidpointRounding.AwayFromZero)
                 If Not reTest Then
                     txtIdleHC.Text = Convert.ToString(tmpHC)
                     txtIdleCO.Text = Convert.ToString(tmpCO)
-                    txtIdleCO2.Text = Convert.ToString(tmpCTO)
+                    txtIdleCO2.Text = Convert.ToString(tmpCO2)
                     txtIdleO2.Text = Convert.ToString(tmpO2)
                     txtIdleRPM.Text = Convert.ToString(tmpRPM)
 
@@ -458,7 +455,7 @@ Public Class frmApplication
                 Else
                     txtIdleHCre.Text = Convert.ToString(tmpHC)
                     txtIdleCOre.Text = Convert.ToString(tmpCO)
-                    txtIdleCO2re.Text = Convert.ToString(tmpCTO)
+                    txtIdleCO2re.Text = Convert.ToString(tmpCO2)
                     txtIdleO2re.Text = Convert.ToString(tmpO2)
                     txtIdleRPM.Text = Convert.ToString(tmpRPM)
 
@@ -471,8 +468,8 @@ Public Class frmApplication
 
                 ' This second call leaves tstResult reflecting only the idle phase; a failed 2500
                 ' phase sets it to "F" below, so FinalResult and Result are saved for both phases.
-                testResult = PassFail(txtModelYear.Text, tmpCO, tmpHC)
-                If testResult Then
+                passIdle = PassFail(txtModelYear.Text, tmpCO, tmpHC)
+                If passIdle Then
                     lblIdleResult.Text = "PASS"
                 Else
                     lblIdleResult.Text = "FAIL"
@@ -483,14 +480,14 @@ Public Class frmApplication
                 ' is set, so here it switches acquisition off.
                 MainWindow.start_stop_measurement(0)
                 btnAddRecord.Show()
-                If testResult And tstPass Then
+                If passIdle And pass2500 Then
                     lblMessage.Text = "Test PASSED"
                 Else : lblMessage.Text = "Test FAILED"
-                    message_button = "Test Failed"
+                    resultMessage = "Test Failed"
                     tstResult = "F"
                 End If
 
-                MsgBox(message_button)
+                MsgBox(resultMessage)
                 MainWindow.Hide()
                 btnStartMeasure.Text = "Start Test"
                 btnStartMeasure.Refresh()
@@ -975,7 +972,6 @@ Public Class frmApplication
     ''' </summary>
     Private Sub btnPrint_Click(sender As System.Object, e As System.EventArgs) Handles btnPrint.Click
         Dim printResult As System.Windows.Forms.DialogResult
-        Dim psd As New PageSetupDialog
 
         printResult = frmPrintReport.PrintDialog2.ShowDialog() ' Show the printer dialog. 
 

@@ -21,31 +21,31 @@ Public Class remove_analyzer
     End Sub
 
     Private Sub remove_handler(ByVal sender As Object, ByVal e As System.EventArgs) Handles removeButton.Click
-        Dim atLeastOnOneChecked As Boolean
-        Dim checkedLists As New List(Of String)
+        Dim atLeastOneChecked As Boolean
+        Dim checkedNames As New List(Of String)
         For i As Integer = 0 To (CheckedListBox1.Items.Count - 1)
             If CheckedListBox1.GetItemChecked(i) = True Then
                 ' Item i matches analyzer_list(i) because the list is always filled from
                 ' analyzer_list in order.
-                checkedLists.Add(MainWindow.analyzer_list(i).name)
-                atLeastOnOneChecked = True
+                checkedNames.Add(MainWindow.analyzer_list(i).name)
+                atLeastOneChecked = True
             End If
         Next
 
-        If atLeastOnOneChecked = True Then
+        If atLeastOneChecked = True Then
             ' Names are collected before the confirmation dialog because closing that dialog
             ' activates this form again, which rebuilds the list and drops the ticks.
             If confirm_removal.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                If checkedLists.Count < MainWindow.analyzer_list.Count Then
+                If checkedNames.Count < MainWindow.analyzer_list.Count Then
                     ' Devices go from the last checked to the first, each replaced by the last
                     ' device still in the file, so every pass moves a device that stays.
-                    For i = checkedLists.Count - 1 To 0 Step -1
-                        Dim last As Integer = MainWindow.analyzer_list.Count - (checkedLists.Count - 1 - i)
+                    For i = checkedNames.Count - 1 To 0 Step -1
+                        Dim last As Integer = MainWindow.analyzer_list.Count - (checkedNames.Count - 1 - i)
 
                         For k = 0 To MainWindow.analyzer_list.Count - 1
 
-                            If MainWindow.analyzer_list(k).name = checkedLists(i) Then
+                            If MainWindow.analyzer_list(k).name = checkedNames(i) Then
                                 '1. Copy the last analyzer to the position of the one we want to remove
                                 MainWindow.my_ini.WriteString("Devices", "disabled_" & (k + 1).ToString & "_gases", MainWindow.my_ini.GetString("Devices", "disabled_" & last.ToString & "_gases", ""))
                                 MainWindow.my_ini.WriteString("Devices", "name_" & (k + 1).ToString, MainWindow.my_ini.GetString("Devices", "name_" & last.ToString, ""))
@@ -74,22 +74,22 @@ Public Class remove_analyzer
                                 Next
 
                                 '4. Edit the entries
-                                Dim strr As New System.IO.StreamReader(MainWindow.my_ini.FileName, True)
-                                Dim ttext As String = strr.ReadToEnd()
-                                strr.Close()
+                                Dim reader As New System.IO.StreamReader(MainWindow.my_ini.FileName, True)
+                                Dim iniText As String = reader.ReadToEnd()
+                                reader.Close()
                                 ' Each Replace matches only the exact key=value text written
                                 ' above, so this must run after those writes. The removed text
                                 ' leaves its line break behind.
-                                ttext = ttext.Replace("name_" & last.ToString & "=2234098572423096721-0856450694756097092723409276", "")
-                                ttext = ttext.Replace("port_" & last.ToString & "=", "")
-                                ttext = ttext.Replace("barometer_" & last.ToString & "=no", "")
+                                iniText = iniText.Replace("name_" & last.ToString & "=2234098572423096721-0856450694756097092723409276", "")
+                                iniText = iniText.Replace("port_" & last.ToString & "=", "")
+                                iniText = iniText.Replace("barometer_" & last.ToString & "=no", "")
                                 For j = 0 To g_measure_list.Count - 1
-                                    ttext = ttext.Replace("alarm_min_" & last.ToString & "_" & g_measure_list(j) & "=-1", "")
-                                    ttext = ttext.Replace("alarm_max_" & last.ToString & "_" & g_measure_list(j) & "=-1", "")
+                                    iniText = iniText.Replace("alarm_min_" & last.ToString & "_" & g_measure_list(j) & "=-1", "")
+                                    iniText = iniText.Replace("alarm_max_" & last.ToString & "_" & g_measure_list(j) & "=-1", "")
                                 Next
-                                Dim str As New System.IO.StreamWriter(MainWindow.my_ini.FileName, False)
-                                str.Write(ttext)
-                                str.Close()
+                                Dim writer As New System.IO.StreamWriter(MainWindow.my_ini.FileName, False)
+                                writer.Write(iniText)
+                                writer.Close()
 
                                 ' Pushes k past the loop bound so only the first analyzer with a
                                 ' matching name is handled.
@@ -108,7 +108,7 @@ Public Class remove_analyzer
                 End If
 
                 '3. Edit the device count in the ini file
-                MainWindow.my_ini.WriteInteger("Devices", "device_count", MainWindow.analyzer_list.Count - checkedLists.Count)
+                MainWindow.my_ini.WriteInteger("Devices", "device_count", MainWindow.analyzer_list.Count - checkedNames.Count)
 
                 ' Messagebox informing user of completion
                 MsgBox("Changes were successfully made to your configuration file and will appear next time you start the application", MsgBoxStyle.Information, "InfraView")
