@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''FOR .NET 2.0 AND HIGHER APPLICATIONS USE
-''ONLY METHODS: getControlArray() and getMixedControlArrat()...
+''ONLY METHODS: getControlArray() and getMixedControlArray()...
 
 Public Class ControlArrayUtils
     ''' <summary>
@@ -78,7 +78,7 @@ Public Class ControlArrayUtils
     End Function
 
 
-#Region " METODOS }GENERADOS }PARA }PODER }USAR }GETCONTROLARRAY() }EN }FRAMEWORK }2.0 "
+#Region " METODOS GENERADOS PARA PODER USAR GETCONTROLARRAY() EN FRAMEWORK 2.0 "
 
     ''' <summary>
     ''' Case-insensitive exact match on the name. Only the controls in ctlGroup itself are searched,

@@ -205,8 +205,6 @@ Module Displaying
         a_list_view.Groups.Add("Data", "Data")
 
 
-        ''''''''''''''''''''''''' Creates a ListView object for the measurement tab image  '''''''''''''''''''''''''
-        a_list_view.Alignment = ListViewAlignment.Top
         a_list_view.MultiSelect = False
         a_list_view.Cursor = Cursors.Hand
         a_list_view.HoverSelection = True
@@ -366,18 +364,14 @@ Module Displaying
     ''' grid, graph controls and the command shortcuts. The new page is added to
     ''' containing_tabcontrol.
     ''' </summary>
-    Function create_a_device_tab(ByRef pane As GraphPane, ByRef graph As ZedGraph.ZedGraphControl, ByRef grid As DataGridView, ByRef containing_tabcontrol As TabControl, ByRef an_analyzer As Device, ByRef contest_menu As ContextMenuStrip, ByRef graph_label As System.Windows.Forms.Label, ByRef measurement_tabcontrols As List(Of TabControl), ByRef measurement_tabpanes As List(Of List(Of GraphPane)), ByRef measurement_tabgraphs As List(Of List(Of ZedGraph.ZedGraphControl)), ByRef list_view As ListView, ByRef zoom_in_button As Button, ByRef zoom_out_button As Button, ByRef mode_button As Button, ByRef small_images As ImageList, ByRef large_images As ImageList, ByRef normalized_control_label As System.Windows.Forms.Label, ByRef normalized_min_text As TextBox, ByRef normalized_max_text As TextBox, ByVal analyzer_index As Integer, ByRef ref As MainWindow)
+    Function create_a_device_tab(ByRef pane As GraphPane, ByRef graph As ZedGraph.ZedGraphControl, ByRef grid As DataGridView, ByRef containing_tabcontrol As TabControl, ByRef an_analyzer As Device, ByRef context_menu As ContextMenuStrip, ByRef graph_label As System.Windows.Forms.Label, ByRef measurement_tabcontrols As List(Of TabControl), ByRef measurement_tabpanes As List(Of List(Of GraphPane)), ByRef measurement_tabgraphs As List(Of List(Of ZedGraph.ZedGraphControl)), ByRef list_view As ListView, ByRef zoom_in_button As Button, ByRef zoom_out_button As Button, ByRef mode_button As Button, ByRef small_images As ImageList, ByRef large_images As ImageList, ByRef normalized_control_label As System.Windows.Forms.Label, ByRef normalized_min_text As TextBox, ByRef normalized_max_text As TextBox, ByVal analyzer_index As Integer, ByRef ref As MainWindow)
 
         ' for each one of these controls we will create a object
         Dim my_graph As New ZedGraph.ZedGraphControl
         Dim my_tab As New TabPage
-        Dim a_tabcontrol As New TabControl
 
 
         'create the normalized value pane
-        Dim zoom_in As New Button
-        Dim zoom_out As New Button
-        Dim mode As New Button
         Dim normalized_tab As New TabPage
 
         Dim icounter As Integer = 0
@@ -387,7 +381,6 @@ Module Displaying
         pane = setup_a_normalized_graph(pane, my_graph, grid, containing_tabcontrol)
 
 
-        icounter3 = 0
 
 
         For Each elem As String In GlobalConfig.g_measure_list
@@ -419,7 +412,7 @@ Module Displaying
         'create the data grid
         grid = setup_a_device_grid_properties(grid, containing_tabcontrol)
         grid = setup_a_device_grid_columns(grid)
-        grid = setup_a_device_grid_rows(an_analyzer, grid, contest_menu, analyzer_index, ref)
+        grid = setup_a_device_grid_rows(an_analyzer, grid, context_menu, analyzer_index, ref)
 
         'create a graph label 
         graph_label.Text = "Graph Controls"
@@ -456,7 +449,7 @@ Module Displaying
 
                 'create a TabPage object
                 'create a graph object to add the TabPage
-                Dim a_zedgraph As New TabPage
+                Dim measurement_tab As New TabPage
                 measurement_tabgraphs.Last.Add(New ZedGraph.ZedGraphControl)
                 measurement_tabpanes.Last.Add(New GraphPane)
                 ' The Y axis maximum is this analyzer's full-scale maximum for the measurement.
@@ -479,11 +472,11 @@ Module Displaying
 
                     'add the TabPage to the tabcontrol 
 
-                    a_zedgraph.Name = GlobalConfig.g_measure_list(icounter2)
-                    a_zedgraph.Text = GlobalConfig.g_measure_list(icounter2)
-                    a_zedgraph.Controls.Add(measurement_tabgraphs.Last()(icounter))
+                    measurement_tab.Name = GlobalConfig.g_measure_list(icounter2)
+                    measurement_tab.Text = GlobalConfig.g_measure_list(icounter2)
+                    measurement_tab.Controls.Add(measurement_tabgraphs.Last()(icounter))
 
-                    measurement_tabcontrols.Last.TabPages.Add(a_zedgraph)
+                    measurement_tabcontrols.Last.TabPages.Add(measurement_tab)
                     icounter += 1
             End If
             icounter2 += 1
@@ -530,10 +523,10 @@ Module Displaying
 
         ' Clearing starts at column index 1. Column 0 and the full-scale limits in columns 2 and 3
         ' keep their values.
-        For I As Integer = 1 To grid.ColumnCount - 1
-            If I = 2 Or I = 3 Then Continue For
-            For YY As Integer = 0 To grid.RowCount - 1
-                grid.Item(I, YY).Value = ""
+        For col As Integer = 1 To grid.ColumnCount - 1
+            If col = 2 Or col = 3 Then Continue For
+            For row As Integer = 0 To grid.RowCount - 1
+                grid.Item(col, row).Value = ""
             Next
         Next
         Return Nothing

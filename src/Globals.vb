@@ -7,7 +7,7 @@ Module Globals
     Public playbackStarttime As Date
     Public startRecord As Date
     ''' <summary>When each device's last recorded row was written, by device index.</summary>
-    Public startRecordInterval As New List(Of Date)
+    Public lastRecordTime As New List(Of Date)
     Public record_session_open As Boolean
     Public InMeasureMode As Boolean
     Public stillrunning As Boolean
@@ -30,7 +30,7 @@ Module Globals
         For i As Integer = 0 To count - 1
             ContDataOffset(i) = 4 * i
         Next
-        startRecordInterval = Enumerable.Repeat(Date.MinValue, g_device_ports.Count).ToList()
+        lastRecordTime = Enumerable.Repeat(Date.MinValue, g_device_ports.Count).ToList()
         g_stat_began = Enumerable.Repeat(0, g_device_ports.Count).ToList()
         DataPackets = 0
         Num_raw_data = 0

@@ -28,7 +28,7 @@ Partial Public Class MainWindow
         Next
 
         sample_time = Date.Now
-        currenttime = sample_time.Subtract(startRecordInterval(cur))
+        currenttime = sample_time.Subtract(lastRecordTime(cur))
 
         If playback = True And playback_files_open.Contains(True) Then
             If playback_files_open(cur) = True Then
@@ -202,7 +202,7 @@ Partial Public Class MainWindow
                         ' since the last one. For example, with 5 and the last row at 10:00:00,
                         ' 10:00:04 is skipped and 10:00:05 is written.
                         If currenttime.TotalSeconds >= g_device_record_speed Then
-                            startRecordInterval(cur) = sample_time
+                            lastRecordTime(cur) = sample_time
                             Dim data_to_Write As String
                             ' Barometer rows hold, as analyzer rows do, the unquoted seconds since
                             ' startRecord, a quoted timestamp and quoted values, each followed by a
@@ -270,10 +270,10 @@ Partial Public Class MainWindow
                     Dim recordtime As TimeSpan
 
                     If record_session_open Then
-                        currenttime = sample_time.Subtract(startRecordInterval(cur))
+                        currenttime = sample_time.Subtract(lastRecordTime(cur))
                         recordtime = sample_time.Subtract(startRecord)
                         If currenttime.TotalSeconds >= g_device_record_speed Then
-                            startRecordInterval(cur) = sample_time
+                            lastRecordTime(cur) = sample_time
                             Dim data_to_Write As String
                             ' Analyzer rows start with unquoted seconds since startRecord. For
                             ' example, a start of 10:00:00 and a reading at 10:01:30.5 gives 90.5.

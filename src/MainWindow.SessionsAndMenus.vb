@@ -180,16 +180,18 @@ Partial Public Class MainWindow
         PrintAnalyzer.mnuPrint_Click(eventSender, eventsargs, analyzer_list)
     End Sub
     Public Sub mnuPrintImage_Click(ByVal the_form As Form)
+        Dim the_printer_name As String
         Dim dialog_result As DialogResult = frmCustomer.PrintDialog1.ShowDialog()
         If (dialog_result = Windows.Forms.DialogResult.OK) _
         Or (dialog_result = Windows.Forms.DialogResult.Yes) Then
 
             For i = 0 To Printers.Count - 1
                 If Printers(i).DeviceName = frmCustomer.PrintDialog1.PrinterSettings.PrinterName Then
+                    the_printer_name = Printers(i).DeviceName
                     ' Setting i to the count ends the search after the first match. If no name
                     ' matches, PrintForm1 keeps its previous printer.
                     i = Printers.Count
-                    PrintForm1.PrinterSettings.PrinterName = Printers(i).DeviceName
+                    PrintForm1.PrinterSettings.PrinterName = the_printer_name
                 End If
             Next i
 
@@ -264,7 +266,7 @@ Partial Public Class MainWindow
 
         ' add a port for the new device
         g_device_ports.Add(port)
-        startRecordInterval.Add(Date.MinValue)
+        lastRecordTime.Add(Date.MinValue)
         g_stat_began.Add(0)
 
         Dim measure_indices As New List(Of Integer)
@@ -295,7 +297,6 @@ Partial Public Class MainWindow
         ' add  a reasonable "full_scale reading for the graphs."
         For j As Integer = 0 To my_ini.GetInteger("Measurements", "measurement_count", 0) - 1
             ' Full-scale keys are 1-based and default to "0". Val turns non-numeric text into 0.
-
             fullscale_maxes.Add(my_ini.GetString("Measurements", "fullscale_max_" + (j + 1).ToString(), "0"))
             fullscale_mins.Add(my_ini.GetString("Measurements", "fullscale_min_" + (j + 1).ToString(), "0"))
         Next j

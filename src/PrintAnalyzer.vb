@@ -11,17 +11,14 @@ Module PrintAnalyzer
     ''' </summary>
     Public Sub mnuPrint_Analyzer(ByVal index As Integer, ByVal alist As List(Of Device))
 
-        'program to print analyzer readings for selected analyzer. Analyzer name is passed via "index"
+        'program to print analyzer readings for selected analyzer. The analyzer's position in alist is passed via "index"
 
         Dim j As Integer
         Dim col As Integer
 
-        Dim prt As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
-        Dim logo As New PictureBox
         Dim num_rows_per_col As Integer
-        Dim col_width_gap As Integer
+        Dim row_index As Integer
         Dim Sx As Single, Sy As Single, Ratio_X As Single, Ratio_Y As Single
-        Dim blank_logo As Image
 
         With PrintSummaryForm
             ' lblData and txtData are paired by index. txtData must have at least as many elements
@@ -40,7 +37,6 @@ Module PrintAnalyzer
             .txtTitle.Text = alist.Item(index).name
 
 
-            blank_logo = New Bitmap(1, 1)   'need an image in case logo not set. If not, "end" program
             ' With no logo path stored, pbxLogo keeps whatever image and size it already has.
             If GetSetting(My.Application.Info.Title, "printing_info", "logo_path", "") <> "" Then
                 If .pbxLogo.Image IsNot Nothing Then .pbxLogo.Image.Dispose()
@@ -80,17 +76,17 @@ Module PrintAnalyzer
             num_rows_per_col = (j \ 2) + 1  '\ is integer divide
 
             'print in two columns
-            col_width_gap = 0
+            row_index = 0
             ' The upper bound is read once when the loop starts, so it is still the count of
             ' readings filled above, even though j is reset to 0 here.
             For j = 0 To j - 1
-                col_width_gap = j \ 2  'split readings into 2 columns
+                row_index = j \ 2  'split readings into 2 columns
                 ' Readings j and j+1 share a row because j \ 2 is the same for both. For example,
                 ' a height of 300 with 3 rows gives 75: readings 0 and 1 sit at 75, and readings 2
                 ' and 3 at 150. Left positions are not set here, so the two columns come from the
                 ' controls' own Left values.
-                lblData(j).Top = (.grpPrintData.Height / (num_rows_per_col + 1)) * (col_width_gap + 1)
-                txtData(j).Top = (.grpPrintData.Height / (num_rows_per_col + 1)) * (col_width_gap + 1)
+                lblData(j).Top = (.grpPrintData.Height / (num_rows_per_col + 1)) * (row_index + 1)
+                txtData(j).Top = (.grpPrintData.Height / (num_rows_per_col + 1)) * (row_index + 1)
                 lblData(j).Visible = True
                 txtData(j).Visible = True
             Next j
@@ -106,10 +102,9 @@ Module PrintAnalyzer
     ''' </summary>
     Public Sub mnuPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs, ByVal alist As List(Of Device))
 
-        Dim it As String
+        Dim line_text As String
         Dim prt As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Dim logo As New PictureBox
-        Dim blank_logo As Image
         Dim Shr As Single, Swd As Single
 
         With frmCustomer
@@ -130,17 +125,14 @@ Module PrintAnalyzer
 
             'store the parameters selected through dialog in variables
             Dim copies As Integer = .PrintDialog1.PrinterSettings.Copies
-            Dim is_landscape As Boolean = .PrintDialog1.PrinterSettings.DefaultPageSettings.Landscape
 
             'look through printers and try to identify logo with the anticipated printer in order to print. If can't, won't print logo
             'Printer is of printers(#). Ensures correct handle
             prt.ScaleMode = 5  'inches
 
-            Dim Is_Printer_On As Boolean = False    'assume not available
 
             For i As Integer = 0 To (Printers.Count - 1)
                 If Printers.Item(i).DeviceName = .PrintDialog1.PrinterSettings.PrinterName Then
-                    Is_Printer_On = True
                     prt = Printers(i)
                     ' Pushing i to Count makes Next step past the bound and end the loop. If no
                     ' name matches, prt stays the instance created above.
@@ -149,7 +141,6 @@ Module PrintAnalyzer
             Next i
 
 
-            blank_logo = New Bitmap(1, 1)  'in case no logo selected; if printing logo, this adjusts it (like Picture1 was used)
             If GetSetting(My.Application.Info.Title, "printing_info", "logo_path", "") <> "" Then
                 logo.Image = Image.FromFile(GetSetting(My.Application.Info.Title, "printing_info", "logo_path", ""))
                 Dim log_hgt As Single = Support.FromPixelsUserHeight(logo.Image.Height, 8430, 562) 'FromPixelsUserHeight = ScaleY
@@ -187,7 +178,6 @@ FoundError:
                 prt.Print(" ")
                 prt.Print(" ")
                 prt.CurrentX = (prt.ScaleWidth / 2)
-                Dim current_y As Short = prt.CurrentY
 
 
                 prt.Print("Date: " & Today)
@@ -214,46 +204,46 @@ FoundError:
                 prt.FontBold = False
                 prt.Print("Customer: " & frmCustomer.txtName.Text)
 
-                it = "Make:  "
+                line_text = "Make:  "
                 ' An empty field prints an underline so it can be filled in by hand.
                 If frmCustomer.txtMake.Text <> "" Then
-                    it = it & frmCustomer.txtMake.Text & "   "
+                    line_text = line_text & frmCustomer.txtMake.Text & "   "
                 Else
-                    it = it & "__________"
+                    line_text = line_text & "__________"
                 End If
-                it = it & "Model:  "
+                line_text = line_text & "Model:  "
                 If frmCustomer.txtModel.Text <> "" Then
-                    it = it & frmCustomer.txtModel.Text & "   "
+                    line_text = line_text & frmCustomer.txtModel.Text & "   "
                 Else
-                    it = it & "__________"
+                    line_text = line_text & "__________"
                 End If
-                it = it & "Serial:  "
+                line_text = line_text & "Serial:  "
                 If frmCustomer.txtSerial.Text <> "" Then
-                    it = it & frmCustomer.txtSerial.Text
+                    line_text = line_text & frmCustomer.txtSerial.Text
                 Else
-                    it = it & "__________"
+                    line_text = line_text & "__________"
                 End If
-                prt.Print(it)
+                prt.Print(line_text)
 
-                it = "Unit:  "
+                line_text = "Unit:  "
                 If frmCustomer.txtUnit.Text <> "" Then
-                    it = it & frmCustomer.txtUnit.Text & "   "
+                    line_text = line_text & frmCustomer.txtUnit.Text & "   "
                 Else
-                    it = it & "__________"
+                    line_text = line_text & "__________"
                 End If
-                it = it & "  Hours:  "
+                line_text = line_text & "  Hours:  "
                 If frmCustomer.txtHours.Text <> "" Then
-                    it = it & frmCustomer.txtHours.Text & "   "
+                    line_text = line_text & frmCustomer.txtHours.Text & "   "
                 Else
-                    it = it & "__________"
+                    line_text = line_text & "__________"
                 End If
-                it = it & "Tech:  "
+                line_text = line_text & "Tech:  "
                 If frmCustomer.txtTech.Text <> "" Then
-                    it = it & frmCustomer.txtTech.Text
+                    line_text = line_text & frmCustomer.txtTech.Text
                 Else
-                    it = it & "___________"
+                    line_text = line_text & "___________"
                 End If
-                prt.Print(it)
+                prt.Print(line_text)
 
 
                 prt.Print(" ")
@@ -277,16 +267,15 @@ FoundError:
                         ' are printed.
                         If GetSetting(My.Application.Info.Title, "printing_info", g_measure_list.Item(k), CStr(True)) Then
                             prt.CurrentX = (prt.ScaleWidth / 2) - 3
-                            current_y = prt.CurrentY
                             prt.Write(SPC(4), g_measure_list.Item(k))
                             ' Row k follows g_measure_list index k. An empty cell still prints the
                             ' "=" and units with no value.
                             If MainWindow.DataGridView1.Item(j + 1, k).Value Is Nothing Then
                                 prt.Print(SPC(6), "= " + g_measure_disp_units.Item(k))
                             Else
-                                Dim total As Single = Split(MainWindow.DataGridView1.Item(j + 1, k).Value, " / ")(0)
-                                Dim str As String = total.ToString(alist.Item(j).measurement(g_measure_list.Item(k)).Format)
-                                prt.Print(SPC(6), "= " & str & " " & g_measure_disp_units.Item(k))   'J + 1 as skipping col 0
+                                Dim reading As Single = Split(MainWindow.DataGridView1.Item(j + 1, k).Value, " / ")(0)
+                                Dim reading_text As String = reading.ToString(alist.Item(j).measurement(g_measure_list.Item(k)).Format)
+                                prt.Print(SPC(6), "= " & reading_text & " " & g_measure_disp_units.Item(k))   'J + 1 as skipping col 0
                             End If
                         End If
                     Next k

@@ -5,26 +5,21 @@ Public Class PrintSummaryForm
     Dim lblData As Label()
     Dim txtData As TextBox()
 
-    Public Sub PrintSummaryForm_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
+    Public Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
 
 
         Dim result As DialogResult = frmCustomer.PrintDialog1.ShowDialog()
         If (result = Windows.Forms.DialogResult.OK) Or (result = Windows.Forms.DialogResult.Yes) Then
-            Dim myResult As Boolean = False
-            Dim myPrinter, tmpString As String
+            Dim chosenPrinter As String
             For myPrinterCounter = 0 To Printers.Count - 1
                 If Printers(myPrinterCounter).DeviceName = frmCustomer.PrintDialog1.PrinterSettings.PrinterName Then
 
-                    myResult = True
-
-                    tmpString = Printers(myPrinterCounter).DeviceName
+                    chosenPrinter = Printers(myPrinterCounter).DeviceName
                     ' Setting the counter to Printers.Count ends the loop after the first matching
                     ' printer.
                     myPrinterCounter = Printers.Count
 
-
-                    myPrinter = tmpString
-                    PrintForm1.PrinterSettings.PrinterName = myPrinter
+                    PrintForm1.PrinterSettings.PrinterName = chosenPrinter
                 End If
             Next myPrinterCounter
 
@@ -49,7 +44,7 @@ Public Class PrintSummaryForm
         Me.Refresh()
 
     End Sub
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
 
         Me.Close()
 
